@@ -881,7 +881,7 @@ Public Class Addin
     ''' Cancelling or any failure leaves as an exception with HRESULT E_NOTIMPL. Without
     ''' database access, Filename stays Nothing and no dialog is shown.
     ''' </summary>
-    Private Sub OnCreateInPlacePartUI(ByRef Filename As String, ByRef AppendToTitle As String, ByRef Template As String)
+    Private Sub OnCreateInPlacePartUI(ByRef Filename As String, ByRef AppendToTitle As String, ByRef Template As String) Handles FileUIEvents.OnCreateInPlacePartUI
 
         ' Create the Part
         Filename = Nothing

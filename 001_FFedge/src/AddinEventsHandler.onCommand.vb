@@ -660,7 +660,7 @@ Partial Class AddinEventsHandler
         Dim currentProcess As New Process
         currentProcess.StartInfo.UseShellExecute = True
         currentProcess.StartInfo.RedirectStandardOutput = False
-        currentProcess.StartInfo.FileName = """" & DB.Config.AsString(Configuration.ConfigItem.FFViewerPath) & """"
+        currentProcess.StartInfo.FileName = DB.Config.AsString(Configuration.ConfigItem.FFViewerPath)
         Try
             currentProcess.Start()
             SetForegroundWindow(currentProcess.MainWindowHandle)

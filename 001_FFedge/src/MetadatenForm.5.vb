@@ -1,7 +1,6 @@
 Partial Class MetadatenForm
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents Document As FFDocument
 
     ''' <summary>
     ''' Sets every caption and field label, shows the weight and its freshness, then marks mandatory

@@ -802,7 +802,7 @@ Module FFSyncMain
         Catch ex As Exception
             Return ex.Message
         End Try
-        Return Nothing
+        Return ""
     End Function
 
     Private Function isWatched(PathToCheck As String, configWatchFolder As String) As Boolean

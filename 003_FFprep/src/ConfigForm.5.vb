@@ -41,10 +41,10 @@ Partial Public Class ConfigForm
             .BeginUpdate()
             .Items.Clear()
             ' Four group rows come first and hold their UserGroup in Tag. Named user rows hold -1.
-            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Designer)
-            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Checker)
-            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Viewer)
-            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.AllAcess)
+            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Anwender)
+            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Prüfer)
+            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Betrachter)
+            SetDefaultUserItem(.Items.Add(""), Configuration.UserGroup.Benutzerverwalter)
 
             ' Iterates a copy of the loaded user collection rather than the collection itself.
             For Each User As String In New ArrayList(TempConfig.LoadedUsers())
@@ -210,11 +210,11 @@ Partial Public Class ConfigForm
 
                 GrpStr = Nothing
                 Select Case GrpVal
-                    Case Configuration.UserGroup.Designer
+                    Case Configuration.UserGroup.Anwender
                         GrpStr = "DLM_SldEdgeUsers"
-                    Case Configuration.UserGroup.Checker
+                    Case Configuration.UserGroup.Prüfer
                         GrpStr = "DLM_SldEdgePruefer"
-                    Case Configuration.UserGroup.Viewer
+                    Case Configuration.UserGroup.Betrachter
                         GrpStr = "DLM_SldEdgeViewers"
                     ' Any group other than the three named ones maps to the sysadmin server role.
                     ' GrpStr stays Nothing, so no database role is touched for it.
@@ -471,10 +471,10 @@ Partial Public Class ConfigForm
 
     Private Sub ColumnClick(ByVal o As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
         ' Any column toggles the sort. The ListView sorts by item text, that is, the first column.
-        If ListView1.Sorting = SortOrder.None Then
-            ListView1.Sorting = SortOrder.Ascending
+        If ListView1.Sorting = Windows.Forms.SortOrder.None Then
+            ListView1.Sorting = Windows.Forms.SortOrder.Ascending
         Else
-            ListView1.Sorting = SortOrder.None
+            ListView1.Sorting = Windows.Forms.SortOrder.None
         End If
     End Sub
 

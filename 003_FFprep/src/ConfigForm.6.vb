@@ -140,7 +140,7 @@ Partial Public Class ConfigForm
                     Me.CBPruefMayUndoFreigabe.Checked = Rechte.MayUndoFreigabe
 
                     gbPrueferOptions.BringToFront()
-                Case Configuration.UserGroup.Administrator
+                Case Configuration.UserGroup.Benutzerverwalter
                     ' Administrators have no per-user rights in this dialog, so the box stays
                     ' checked.
                     Me.CBStandardBeibehalten.Checked = True
@@ -263,7 +263,7 @@ Partial Public Class ConfigForm
             Case Configuration.UserGroup.Betrachter
                 ConfigItem = Configuration.ConfigItem.ViewerPermissions
                 SetViewerPermissions()
-            Case Configuration.UserGroup.Administrator
+            Case Configuration.UserGroup.Benutzerverwalter
                 ConfigItem = Nothing
         End Select
         ' Administrator leaves ConfigItem at Nothing, so nothing is stored or removed for it.

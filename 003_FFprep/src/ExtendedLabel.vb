@@ -140,6 +140,8 @@ Public Class ExtendedLabel
 
     Protected Overrides Sub OnTextAlignChanged( _
         ByVal e As EventArgs)
+        ' Mono's Label constructor sets TextAlign before this class's constructor has run.
+        If Me.StringFormat Is Nothing Then Me.StringFormat = New StringFormat(StringFormat.GenericDefault)
         ' The vertical part of TextAlign sets LineAlignment and the horizontal part sets
         ' Alignment. For example, BottomCenter gives Far and Center.
         Select Case (TextAlign)

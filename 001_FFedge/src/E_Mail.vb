@@ -1,0 +1,175 @@
+Imports FastFinderCommons
+Imports FastFinderCommons.Configuration
+
+''' <summary>
+''' Notification after a document went to review or back to its editor. The recipient is the
+''' reviewer while the document is in review, otherwise its last editor; the address is the
+''' user's configured e-mail. Sent through the configured SMTP server ("host" or "host:port",
+''' with SMTP login and password when a login is set).
+''' </summary>
+Friend Class E_Mail
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New(ByVal doc As FFDocument, ByVal text As String)
+        MyBase.New()
+        InitializeComponent()
+        Me.Text = DB.trans.late(480, "E-Mail")
+        lblAn.Text = DB.trans.late(1103, "An") & ":"
+        lblBetreff.Text = DB.trans.late(1104, "Betreff") & ":"
+        ButtonSenden.Text = DB.trans.late(1105, "Senden")
+        ButtonCancel.Text = DB.trans.late(192, "Abbrechen")
+
+        Dim empfaenger As String
+        If doc.SEDocument.Status = SolidEdgeFramework.DocumentStatus.igStatusInReview Then
+            empfaenger = doc(DLM.FieldIDs.Pruefer).asString
+            tbBetreff.Text = String.Format(DB.trans.late(1106, "{0} zur Prüfung"), doc.GetFileNameInternal)
+        Else
+            empfaenger = doc(DLM.FieldIDs.Letzte_Aenderung_von).asString
+            If empfaenger.Length = 0 Then empfaenger = doc(DLM.FieldIDs.CreatorName).asString
+            tbBetreff.Text = String.Format(DB.trans.late(1107, "{0} an Bearbeiter zurückgegeben"), doc.GetFileNameInternal)
+        End If
+        tbAn.Text = EMailOf(empfaenger)
+        tbText.Text = text & Configuration.neueZeile & doc.getPathAndNameInternal & Configuration.neueZeile & _
+            doc(DLM.FieldIDs.Bezeichnung).asString & Configuration.neueZeile & DB.GlobalDLM.UserName
+    End Sub
+
+    ''' <summary>
+    ''' The configured e-mail of a user given by account name, with or without domain; "" if unknown.
+    ''' </summary>
+    Friend Shared Function EMailOf(ByVal name As String) As String
+        If name.Length = 0 Then Return ""
+        Dim alle As New ConfigClass
+        alle.Load()
+        For Each key As String In alle.LoadedUsers
+            If key.Length > 0 AndAlso (String.Equals(key, name, StringComparison.OrdinalIgnoreCase) OrElse _
+                    key.EndsWith("\" & name, StringComparison.OrdinalIgnoreCase)) Then
+                Return alle.AsString(ConfigItem.UserEMail, key)
+            End If
+        Next
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' Sends the message as shown. The sender is MailFromAddress, or else the user's own e-mail.
+    ''' </summary>
+    Friend Sub Senden()
+        Dim server() As String = DB.Config.AsString(ConfigItem.SMTPServer).Split(":"c)
+        Dim absender As String = DB.Config.AsString(ConfigItem.MailFromAddress)
+        If absender.Length = 0 Then absender = DB.Config.AsString(ConfigItem.UserEMail)
+        Using mail As New System.Net.Mail.MailMessage(absender, tbAn.Text, tbBetreff.Text, tbText.Text)
+            Using smtp As New System.Net.Mail.SmtpClient(server(0))
+                If server.Length > 1 Then smtp.Port = CInt(server(1))
+                Dim login As String = DB.Config.AsString(ConfigItem.SMTPUser)
+                If login.Length > 0 Then
+                    smtp.Credentials = New System.Net.NetworkCredential(login, DB.Config.AsString(ConfigItem.SMTPPass))
+                End If
+                smtp.Send(mail)
+            End Using
+        End Using
+    End Sub
+
+    Private Sub ButtonSenden_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonSenden.Click
+        Try
+            Senden()
+            Me.DialogResult = DialogResult.OK
+            Me.Close()
+        Catch ex As Exception
+            Utils.ExceptionBox(DB.trans.late(1108, "Fehler beim Senden der E-Mail"), ex)
+        End Try
+    End Sub
+
+    Private WithEvents lblAn As System.Windows.Forms.Label
+    Private WithEvents lblBetreff As System.Windows.Forms.Label
+    Friend WithEvents tbAn As System.Windows.Forms.TextBox
+    Friend WithEvents tbBetreff As System.Windows.Forms.TextBox
+    Friend WithEvents tbText As System.Windows.Forms.TextBox
+    Private WithEvents ButtonSenden As System.Windows.Forms.Button
+    Private WithEvents ButtonCancel As System.Windows.Forms.Button
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.lblAn = New System.Windows.Forms.Label
+        Me.lblBetreff = New System.Windows.Forms.Label
+        Me.tbAn = New System.Windows.Forms.TextBox
+        Me.tbBetreff = New System.Windows.Forms.TextBox
+        Me.tbText = New System.Windows.Forms.TextBox
+        Me.ButtonSenden = New System.Windows.Forms.Button
+        Me.ButtonCancel = New System.Windows.Forms.Button
+        Me.SuspendLayout()
+        '
+        'lblAn
+        '
+        Me.lblAn.Location = New System.Drawing.Point(12, 15)
+        Me.lblAn.Name = "lblAn"
+        Me.lblAn.Size = New System.Drawing.Size(70, 16)
+        Me.lblAn.Text = "An:"
+        '
+        'lblBetreff
+        '
+        Me.lblBetreff.Location = New System.Drawing.Point(12, 41)
+        Me.lblBetreff.Name = "lblBetreff"
+        Me.lblBetreff.Size = New System.Drawing.Size(70, 16)
+        Me.lblBetreff.Text = "Betreff:"
+        '
+        'tbAn
+        '
+        Me.tbAn.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tbAn.Location = New System.Drawing.Point(88, 12)
+        Me.tbAn.Name = "tbAn"
+        Me.tbAn.Size = New System.Drawing.Size(384, 20)
+        Me.tbAn.TabIndex = 0
+        '
+        'tbBetreff
+        '
+        Me.tbBetreff.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tbBetreff.Location = New System.Drawing.Point(88, 38)
+        Me.tbBetreff.Name = "tbBetreff"
+        Me.tbBetreff.Size = New System.Drawing.Size(384, 20)
+        Me.tbBetreff.TabIndex = 1
+        '
+        'tbText
+        '
+        Me.tbText.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.tbText.Location = New System.Drawing.Point(12, 66)
+        Me.tbText.Multiline = True
+        Me.tbText.Name = "tbText"
+        Me.tbText.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.tbText.Size = New System.Drawing.Size(460, 190)
+        Me.tbText.TabIndex = 2
+        '
+        'ButtonSenden
+        '
+        Me.ButtonSenden.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonSenden.Location = New System.Drawing.Point(316, 266)
+        Me.ButtonSenden.Name = "ButtonSenden"
+        Me.ButtonSenden.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonSenden.TabIndex = 3
+        Me.ButtonSenden.Text = "Senden"
+        '
+        'ButtonCancel
+        '
+        Me.ButtonCancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.ButtonCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonCancel.Location = New System.Drawing.Point(397, 266)
+        Me.ButtonCancel.Name = "ButtonCancel"
+        Me.ButtonCancel.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonCancel.TabIndex = 4
+        Me.ButtonCancel.Text = "Abbrechen"
+        '
+        'E_Mail
+        '
+        Me.CancelButton = Me.ButtonCancel
+        Me.ClientSize = New System.Drawing.Size(484, 301)
+        Me.Controls.Add(Me.lblAn)
+        Me.Controls.Add(Me.lblBetreff)
+        Me.Controls.Add(Me.tbAn)
+        Me.Controls.Add(Me.tbBetreff)
+        Me.Controls.Add(Me.tbText)
+        Me.Controls.Add(Me.ButtonSenden)
+        Me.Controls.Add(Me.ButtonCancel)
+        Me.Name = "E_Mail"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+    End Sub
+End Class
