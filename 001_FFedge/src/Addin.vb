@@ -82,7 +82,7 @@ Public Class Addin
             End If
 
             ' Verify correctversion of dll
-            fullSESetupName = String.Concat(System.IO.Path.GetDirectoryName(Process.GetCurrentProcess.MainModule.FileName), _
+            fullSESetupName = String.Concat(System.IO.Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory), _
                                             "\FastFinderCommons.dll")
             ' The version literal here must match the one passed to GuiVersion above. The
             ' shared library is looked for next to the Solid Edge executable, not next to this

@@ -653,8 +653,7 @@ Partial Class AddinEventsHandler
 
     End Sub
     ''' <summary>
-    ''' The configured path is quoted so paths containing spaces start. Start failures are ignored
-    ''' without a message.
+    ''' The configured path is started as it is. Start failures are ignored without a message.
     ''' </summary>
     Private Sub OnFFViewer()
         Dim currentProcess As New Process

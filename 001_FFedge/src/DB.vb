@@ -197,9 +197,11 @@ Friend Module DB
 
 #Region "Open-file records"
     ''' <summary>
-    ''' One row per file and user in tsOpenDoks: path, user, time of opening.
+    ''' One row per file and user in tsOpenDoks: path, user, time of opening. Without a
+    ''' database there are no records.
     ''' </summary>
     Friend Sub setFileIsOpened(ByVal pathAndName As String)
+        If Not isDataAvailable(False) Then Return
         setFileIsClosed(pathAndName)
         GlobalDLM.SQLParam(DLM.tsOpenDoks, DFN(DFNint.Path_and_filename), pathAndName)
         GlobalDLM.SQLParam(DLM.tsOpenDoks, DFN(DFNint.Scan_User_Name), GlobalDLM.UserName)
@@ -208,17 +210,25 @@ Friend Module DB
     End Sub
 
     Friend Sub setFileIsClosed(ByVal pathAndName As String)
-        GlobalDLM.SQLParam(DLM.tsOpenDoks, DFN(DFNint.Path_and_filename), pathAndName)
-        CloseRecords(" AND {0} = @{0}")
+        CloseRecords(pathAndName)
     End Sub
 
     Friend Sub setAllFilesAreClosed()
-        CloseRecords("")
+        CloseRecords(Nothing)
     End Sub
 
-    Private Sub CloseRecords(ByVal pathCondition As String)
+    ''' <summary>
+    ''' Removes the user's record of one file, or with Nothing all of the user's records.
+    ''' </summary>
+    Private Sub CloseRecords(ByVal pathAndName As String)
+        If Not isDataAvailable(False) Then Return
+        Dim sql As String = String.Format("DELETE FROM {0} WHERE {1} = @{1}", DLM.tsOpenDoks.Name, DFN(DFNint.Scan_User_Name))
+        If pathAndName IsNot Nothing Then
+            GlobalDLM.SQLParam(DLM.tsOpenDoks, DFN(DFNint.Path_and_filename), pathAndName)
+            sql &= String.Format(" AND {0} = @{0}", DFN(DFNint.Path_and_filename))
+        End If
         GlobalDLM.SQLParam(DLM.tsOpenDoks, DFN(DFNint.Scan_User_Name), GlobalDLM.UserName)
-        GlobalDLM.SQLExecute(String.Format("DELETE FROM {1} WHERE {2} = @{2}" & pathCondition, DFN(DFNint.Path_and_filename), DLM.tsOpenDoks.Name, DFN(DFNint.Scan_User_Name)), 1, "DLM_SE", Nothing)
+        GlobalDLM.SQLExecute(sql, 1, "DLM_SE", Nothing)
     End Sub
 #End Region
 

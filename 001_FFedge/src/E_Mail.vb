@@ -36,7 +36,7 @@ Friend Class E_Mail
     ''' <summary>
     ''' The configured e-mail of a user given by account name, with or without domain; "" if unknown.
     ''' </summary>
-    Friend Shared Function EMailOf(ByVal name As String) As String
+    Private Shared Function EMailOf(ByVal name As String) As String
         If name.Length = 0 Then Return ""
         Dim alle As New ConfigClass
         alle.Load()

@@ -25,7 +25,8 @@ Friend Class FreigabeForm
     End Sub
 
     ''' <summary>
-    ''' Setting a status that is offered preselects it; any other leaves "Freigegeben" selected.
+    ''' Setting a release status (3 to 5) preselects it; any other leaves "Freigegeben" selected,
+    ''' so discarding is never the default.
     ''' </summary>
     Public Property Status() As Integer
         Get
@@ -34,7 +35,7 @@ Friend Class FreigabeForm
         Set(ByVal value As Integer)
             _status = value
             Dim i As Integer = Array.IndexOf(Stati, value)
-            If i >= 0 Then cbStatus.SelectedIndex = i
+            If i >= 0 AndAlso value > 0 Then cbStatus.SelectedIndex = i
         End Set
     End Property
 

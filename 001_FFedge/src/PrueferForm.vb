@@ -39,7 +39,7 @@ Friend Class PrueferForm
     ''' The configured users of group Prüfer or above, by account name without the domain, the way
     ''' DLM.UserName stamps them into documents.
     ''' </summary>
-    Friend Shared Function Pruefer() As List(Of String)
+    Private Shared Function Pruefer() As List(Of String)
         Dim alle As New ConfigClass
         alle.Load()
         Dim ret As New List(Of String)

@@ -40,8 +40,6 @@ Public Class WizardForm
         PanelHeader.Dock = DockStyle.Top
         PanelHeader.Height = 60
         PanelHeader.Controls.AddRange(New Control() {LabelTitle, LabelDescription})
-        ' The tab headers lie above the panel's edge, so only the page itself shows.
-        PagesControl.Location = New Point(-4, -22)
         PanelPages.Dock = DockStyle.Fill
         PanelPages.Controls.Add(PagesControl)
         Panel5.Dock = DockStyle.Fill
@@ -72,7 +70,9 @@ Public Class WizardForm
     End Property
 
     Public Sub Execute(ByVal trans As TranslationClass)
+        ' The tab headers and borders lie outside the panel, so only the page itself shows.
         Me.trans = trans
+        PagesControl.Bounds = New Rectangle(-4, -22, PanelPages.Width + 8, PanelPages.Height + 26)
         ButtonBack.Text = trans.late(2001, "< Zurück")
         ButtonCancel.Text = trans.late(192, "Abbrechen")
         ShowPage(FirstPage, True)

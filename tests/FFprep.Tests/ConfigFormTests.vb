@@ -66,7 +66,8 @@ Public Class ConfigFormTests
         Dim dlm As DLM = Prep()
         Dim Anna As String = Seed(dlm, UserGroup.Anwender), Bert As String = Seed(dlm, UserGroup.Anwender)
         ' A language is offered when its text file lies beside the program.
-        IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ConfigForm).Assembly.Location), "en.txt"), "")
+        Dim Lang As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(ConfigForm).Assembly.Location), "en.txt")
+        IO.File.WriteAllText(Lang, "")
         Run(dlm, Sub(f)
                      SelectRow(f, Bert)
                      Ctl(Of ComboBox)(f, "cbGroup").SelectedIndex = UserGroup.Betrachter
@@ -79,6 +80,7 @@ Public Class ConfigFormTests
                      Ctl(Of RadioButton())(f, "PrueferStatus2Perm", "Choices")(1).Checked = True
                      Click(f, "BtnOK")
                  End Sub)
+        IO.File.Delete(Lang)
         Dim c As ConfigClass = Reload()
         Assert.Equal(UserGroup.Prüfer, CType(c.AsInteger(ConfigItem.UserGroup, Anna), UserGroup))
         Assert.Equal("anna@example.org", c.AsString(ConfigItem.UserEMail, Anna))
@@ -99,6 +101,7 @@ Public Class ConfigFormTests
         Assert.Contains("Überprüfen Sie die Lizenzdatei!", Messages)
         Assert.False(Reload().LoadedUsers.Cast(Of String).Contains(Bert))
         Assert.Equal(0, Count(dlm, "SELECT COUNT(*) FROM _principals WHERE name = @UserName", Bert))
+        Assert.Equal(0, Count(dlm, "SELECT COUNT(*) FROM srv.logins WHERE name = @UserName", Bert))
     End Sub
 
     <Fact>

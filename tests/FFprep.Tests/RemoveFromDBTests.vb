@@ -16,13 +16,16 @@ Public Class RemoveFromDBTests
         Return CInt(dlm.SQLExecute(String.Format("SELECT COUNT(*) FROM {0} WHERE {1} LIKE @{1}", DLM.tsDoks.Name, DLM.DFN(DFNint.Path_and_filename)), 2, "DLM_SE", Nothing))
     End Function
 
-    ''' <summary>Runs the wizard; Act gets it on its first page and finishes on the result page with Next.</summary>
+    ''' <summary>Runs the wizard: Act on the first page, Next, retry of the failed files, Next; gives both results (removed/failed).</summary>
     Private Function RunWizard(ByVal dlm As DLM, ByVal Act As Action(Of RemoveFromDBForm)) As String
         Dim Result As String = ""
         OnShown(Of RemoveFromDBForm)(Sub(f)
                                          Act(f)
                                          Click(f, "ButtonNext")
                                          Result = Ctl(Of Label)(f, "LabelSuccessFiles").Text & "/" & Ctl(Of Label)(f, "LabelFailedFiles").Text
+                                         ' The failed files are tried once more.
+                                         Click(f, "ButtonRetryErrors")
+                                         Result &= " " & Ctl(Of Label)(f, "LabelSuccessFiles").Text & "/" & Ctl(Of Label)(f, "LabelFailedFiles").Text
                                          Click(f, "ButtonNext")
                                      End Sub)
         Call New RemoveFromDBForm().Execute(dlm, Reload())
@@ -42,7 +45,7 @@ Public Class RemoveFromDBTests
         AddDok(dlm, Dir & "\a.par")
         AddDok(dlm, Dir & "/sub\b.asm")
         AddDok(dlm, Dir & "/sub\b.asm!m1")
-        Assert.Equal("2/1", RunWizard(dlm, Sub(f)
+        Assert.Equal("2/1 0/1", RunWizard(dlm, Sub(f)
                                                 [Call](f, "AddFolderToSelection", Dir, True)
                                                 [Call](f, "SelectedFilesChanged", True)
                                             End Sub))

@@ -1,0 +1,202 @@
+Imports CI = FastFinderCommons.Configuration.ConfigItem
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The add-in's jobs, run as the host stand-in runs them: a stand-in application with the add-in
+''' connected, and a timer that notes the caption of every dialog and closes it (file dialogs get OK).
+''' Needs the SQL stand-in named in the registry.
+''' </summary>
+Public Class JobTests
+    Implements IDisposable
+    Private ReadOnly App As New SolidEdgeFramework.Application
+    Private ReadOnly Host As New SolidEdgeFramework.AddIn
+    Private ReadOnly Plugin As ISolidEdgeAddIn = New FFedge.Addin
+    Private ReadOnly Dialogs As New List(Of String)
+    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath, "ffedge-" & Guid.NewGuid.ToString("N"))
+    Private WithEvents Closer As New Timer With {.Interval = 100}
+
+    Public Sub New()
+        Directory.CreateDirectory(Dir)
+        FFedge.DB.Config.AsString(CI.ParallelDirs) = Dir
+        FFedge.DB.Config.AsInteger(CI.UserGroup) = Configuration.UserGroup.Anwender
+        Closer.Start()
+        App.Documents.Add()
+        Plugin.OnConnection(App, SeConnectMode.seConnectAtStartup, Host)
+        Plugin.OnConnectToEnvironment("{26618394-09D6-11d1-BA07-080036230602}", App, True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Closer.Dispose()
+    End Sub
+
+    Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
+        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToArray
+            Dialogs.Add(f.Text)
+            If TypeOf f Is FFedge.FileForm Then CType(f, FFedge.FileForm).ButtonOK.PerformClick() Else f.Close()
+        Next
+    End Sub
+
+    ''' <summary>A document file made outside the connected application, so no event reaches the add-in.</summary>
+    Private Function NewFile(name As String, kind As DocumentTypeConstants, ParamArray content As Object()) As String
+        Dim d As New Doc(New SolidEdgeFramework.Application, Nothing, kind)
+        d.X.Root.Add(content)
+        d.SaveAs(Path.Combine(Dir, name))
+        Return d.FullName
+    End Function
+
+    Private Function Rows(table As DLM.TableSpec, column As String, value As String, Optional what As String = "COUNT(*)") As Object
+        Dim d As New DLM
+        d.SQLParam(table, column, value)
+        Return d.SQLExecute(String.Format("SELECT {2} FROM {0} WHERE {1} = @{1}", table.Name, column, what), 2, "DLM_SE", Nothing)
+    End Function
+
+    Private Function UpdateUI(id As Integer, Optional ByRef text As String = "") As Boolean
+        Dim flags = 0, bitmap = 0
+        Host.Sink.OnCommandUpdateUI(id, flags, text, bitmap)
+        Return (flags And 1) <> 0
+    End Function
+
+    Private Function Custom(d As Doc, name As String) As Object
+        Return d.Properties.Item("Custom").Item(name).Value
+    End Function
+
+    <Fact>
+    Public Sub Job1_ConnectRegistersCommandsWarnsAndEnables()
+        Assert.Equal(16, Host.Commands.Count)
+        Assert.StartsWith("FFedge15" & vbLf & "über", Host.Commands(15))
+        Assert.Contains("Keine Lizenz", Dialogs)
+        App.Documents.Open(NewFile("connect.par", DocumentTypeConstants.igPartDocument))
+        Assert.True(UpdateUI(0))
+    End Sub
+
+    <Fact>
+    Public Sub CommandEnablingRules()
+        App.Documents.Open(NewFile("rules.par", DocumentTypeConstants.igPartDocument))
+        Assert.False(UpdateUI(3))   ' title block: drafts only
+        Assert.True(UpdateUI(12))
+        Assert.False(UpdateUI(11))  ' release: groups above Anwender
+        Dim text = ""
+        Assert.False(UpdateUI(7, text))
+        Assert.Equal("Verwendete Teile/Modelle austauschen...", text)
+        App.Activate(Nothing)       ' no document: only 9, 13, 14, 15
+        Assert.False(UpdateUI(0))
+        Assert.True(UpdateUI(13))
+    End Sub
+
+    <Fact>
+    Public Sub Job2_OpenCloseQuitKeepRecordsAndRow()
+        Dim p = NewFile("released.par", DocumentTypeConstants.igPartDocument)
+        Dim d = CType(App.Documents.Open(p), Doc)
+        d.Properties.Item("Custom").Add("DLMState", "4")
+        Assert.Equal(1, Rows(DLM.tsOpenDoks, "Path_and_filename", p))
+        d.Save()
+        d.Close()
+        Assert.Equal(0, Rows(DLM.tsOpenDoks, "Path_and_filename", p))
+        Assert.Equal(4, Rows(DLM.tsDoks, "Path_and_filename", p, "Status"))
+        Assert.True((File.GetAttributes(p) And FileAttributes.ReadOnly) <> 0)
+        Dim q = NewFile("open.par", DocumentTypeConstants.igPartDocument)
+        App.Documents.Open(q)
+        App.Quit()
+        Assert.Equal(0, Rows(DLM.tsOpenDoks, "Scan_User_Name", Environment.UserName))
+    End Sub
+
+    <Fact>
+    Public Sub OpenFileRecords()
+        FFedge.DB.setFileIsOpened("/x/a.par")
+        FFedge.DB.setFileIsOpened("/x/a.par")
+        Assert.Equal(1, Rows(DLM.tsOpenDoks, "Path_and_filename", "/x/a.par"))
+        FFedge.DB.setFileIsClosed("/x/a.par")
+        Assert.Equal(0, Rows(DLM.tsOpenDoks, "Path_and_filename", "/x/a.par"))
+    End Sub
+
+    <Fact>
+    Public Sub Job3_BeforeSaveStampsAndPrompts()
+        Dim part = NewFile("shaft.par", DocumentTypeConstants.igPartDocument, New XAttribute("mass", 2.5))
+        Dim p = NewFile("shaft.dft", DocumentTypeConstants.igDraftDocument,
+                        New XElement("View", New XAttribute("scale", 0.5)), New XElement("View", New XAttribute("scale", 2)),
+                        New XElement("Link", New XAttribute("path", part)))
+        Dim g As New DLM
+        g.SQLParam(DLM.tsEigenschaften, "Tabelle", "Pflichtfeld.dft")
+        g.SQLParam(DLM.tsEigenschaften, "Ja_Nein", True)
+        g.SQLParam(DLM.tsEigenschaften, "ID_Nr", "")
+        g.SQLParam(DLM.tsEigenschaften, "Bezeichnung", "Titel")
+        g.SQLExecute(g.CreateInsertCommandText(DLM.tsEigenschaften), 1, "DLM_SE", Nothing)
+        FFedge.DB.Config.AsBoolean(CI.PflichtfelderCheckbeimSpeichern) = True
+        Dim d = CType(App.Documents.Open(p), Doc)
+        d.Status = DocumentStatus.igStatusInWork
+        d.Save()
+        FFedge.DB.Config.AsBoolean(CI.PflichtfelderCheckbeimSpeichern) = False
+        Assert.Equal(Environment.UserName, Custom(d, "Letzte_Aenderung_von"))
+        Assert.Equal(2.5, CDbl(Custom(d, "DLM_Gewicht")))
+        Assert.Equal("1:2; 2:1", Custom(d, "DLM_Massstab"))
+        Assert.Contains("Pflichtfeldeingabe (shaft.dft): Titel", Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub Job4_ActiveDraftUpdatesOutOfDateViews()
+        FFedge.DB.Config.AsBoolean(CI.zeichneProjectionenAutomatisch) = True
+        Dim p = NewFile("views.dft", DocumentTypeConstants.igDraftDocument, New XElement("View", New XAttribute("scale", 1), New XAttribute("upToDate", False)))
+        Dim d = CType(App.Documents.Open(p), Doc)
+        Assert.True(d.ActiveSheet.DrawingViews.Item(1).IsUpToDate)
+    End Sub
+
+    <Fact>
+    Public Sub Job5_InPlacePartGetsPathTemplateAndRow()
+        Dim template = NewFile("template.par", DocumentTypeConstants.igPartDocument)
+        FFedge.DB.Config.AsString(CI.TeileTemplate) = template
+        App.Documents.Open(NewFile("group.asm", DocumentTypeConstants.igAssemblyDocument))
+        Dim fileName As String = Nothing, title As String = Nothing, tmpl As String = Nothing
+        App.FileUI.RaiseCreateInPlacePartUI(fileName, title, tmpl)
+        Assert.Equal(Path.Combine(Dir, "group.par"), fileName)
+        Assert.Equal(template, tmpl)
+        File.Copy(template, fileName)
+        App.Documents.Open(fileName)
+        Assert.Equal(1, Rows(DLM.tsDoks, "Path_and_filename", fileName))
+    End Sub
+
+    <Fact>
+    Public Sub Job6_ScaleInDbViewerDebugAbout()
+        Dim p = NewFile("cmds.dft", DocumentTypeConstants.igDraftDocument, New XElement("View", New XAttribute("scale", 0.2)))
+        Dim d = CType(App.Documents.Open(p), Doc)
+        Host.Sink.OnCommand(4)
+        Assert.Equal("1:5", Custom(d, "DLM_Massstab"))
+        Host.Sink.OnCommand(12)
+        Assert.Equal(1, Rows(DLM.tsDoks, "Path_and_filename", p))
+        Dim viewer = Path.Combine(Dir, "viewer.sh"), marker = Path.Combine(Dir, "viewer.ran")
+        File.WriteAllText(viewer, "#!/bin/sh" & vbLf & "touch " & marker & vbLf)
+        Process.Start("chmod", "+x " & viewer).WaitForExit()
+        FFedge.DB.Config.AsString(CI.FFViewerPath) = viewer
+        Host.Sink.OnCommand(13)
+        For i = 1 To 50
+            If Not File.Exists(marker) Then Threading.Thread.Sleep(100)
+        Next
+        Assert.True(File.Exists(marker))
+        Dim text = ""
+        Host.Sink.OnCommand(14)
+        UpdateUI(14, text)
+        Assert.Equal("Fehlersuchmodus ausschalten", text)
+        Host.Sink.OnCommand(14)
+        UpdateUI(14, text)
+        Assert.Equal("Fehlersuchmodus einschalten", text)
+        Host.Sink.OnCommand(15)
+        Assert.Contains("Über FFedge", Dialogs)
+    End Sub
+
+    <Fact>
+    Public Sub SaveDocToDB_WritesRowCustomPropertiesAndLinks()
+        Dim part = NewFile("bolt.par", DocumentTypeConstants.igPartDocument)
+        Dim p = NewFile("unit.asm", DocumentTypeConstants.igAssemblyDocument, New XElement("Link", New XAttribute("path", part)), New XElement("Link", New XAttribute("path", part)))
+        Dim d = CType(App.Documents.Open(p), Doc)
+        d.Properties.Item("Custom").Add("Farbe", "rot")
+        FFedge.DB.SaveDocToDB(New FFedge.FFDocument(d), False)
+        FFedge.DB.SaveDocToDB(New FFedge.FFDocument(d), False)
+        Assert.Equal(1, Rows(DLM.tsDoks, "Path_and_filename", p))
+        Assert.Equal(".asm", Rows(DLM.tsDoks, "Path_and_filename", p, "FileType"))
+        Dim id = Rows(DLM.tsDoks, "Path_and_filename", p, "Devguid")
+        Dim g As New DLM
+        g.SQLParam(DLM.tsBenutzDef, "DokId", id)
+        Assert.Equal("rot", g.SQLExecute("SELECT SWert FROM BenutzDef WHERE DokId = @DokId AND Name = 'Farbe'", 2, "DLM_SE", Nothing))
+        Assert.Equal(2, Rows(DLM.tsVerbAssembPart, "LinkPathAndName", part, "Anzahl"))
+    End Sub
+End Class
