@@ -64,8 +64,10 @@ Partial Public Class DLM
         BZ = DokuBez
         UserDef1
         zsUserDef1 = UserDef1
+        Benennung = UserDef1
         UserDef2
         zsUserDef2 = UserDef2
+        Zeichnungsnummer = UserDef2
         UserDef3
         zsUserDef3 = UserDef3
         UserDef4
@@ -110,10 +112,13 @@ Partial Public Class DLM
         Materialausprägung
         RevBez
         DLMRevBez = RevBez
+        RevisionsBez = RevBez
         RevDatum
         DLMRevDat = RevDatum
+        Datum = RevDatum
         RevText
         DLMRevText = RevText
+        RevText1 = RevText
         Erstelldatum_von
         ErstelltName = Erstelldatum_von
         zsErstelltVonOriginal = Erstelldatum_von
@@ -128,7 +133,6 @@ Partial Public Class DLM
         ApprovalDate
         Approver
         BenennFeld
-        Benennung
         Breite
         ChangeDate
         Changer
@@ -139,7 +143,6 @@ Partial Public Class DLM
         CreatorID
         CreatorName
         Dateiname
-        Datum
         Datum_Eingestellt
         DLMDWG
         DLMDWGAlt
@@ -174,12 +177,9 @@ Partial Public Class DLM
         ProjectStandardProperty
         PruefDatum
         Pruefer
-        released
         Revision_Description
         RevisionMajor
         RevisionMinor
-        RevisionsBez
-        RevText1
         RevText2
         RevText3
         RootDirectory
@@ -190,9 +190,9 @@ Partial Public Class DLM
         Title2
         Title3
         Volumen
-        Zeichnungsnummer
         zsErstelltVon
         Zukaufteil
+        released = DLMState
     End Enum
 
     ''' <summary>Feste Spalten von tsDoks; DFN(7) bis DFN(10) sind FileName bis ChkSumAll.</summary>

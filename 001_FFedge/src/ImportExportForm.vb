@@ -24,7 +24,7 @@ Friend Class ImportExportForm
     End Sub
 
     ''' <summary>
-    ''' Writes every property with a value of every property set to the sheet "Eigenschaften".
+    ''' Writes every named property with a value of every property set to the sheet "Eigenschaften".
     ''' </summary>
     Friend Sub Export(ByVal xlsxPath As String)
         Using wb As New XLWorkbook()
@@ -42,7 +42,7 @@ Friend Class ImportExportForm
                 End Try
                 For i As Integer = 1 To props.Count
                     Dim p As Object = props.Item(i)
-                    If p.Value Is Nothing Then Continue For
+                    If p.Value Is Nothing OrElse CStr(p.Name).Length = 0 Then Continue For
                     row += 1
                     ws.Cell(row, 1).Value = setName
                     ws.Cell(row, 2).Value = CStr(p.Name)

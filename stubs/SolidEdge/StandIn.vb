@@ -161,15 +161,24 @@ Namespace SolidEdgeStandIn
         ''' <summary>A String ID also matches the name. A missing ID gives an empty property (Value Nothing),
         ''' which is written into the file when a value is set.</summary>
         Public Function PropertyByID(ID As Object) As T
-            Dim key = CStr(ID)
+            Dim key = CStr(ID), name As String = Nothing
+            If TypeOf ID Is String Then name = key Else StandardNames.TryGetValue(Me.Name & "|" & key, name)
             Dim x = E.Elements("Property").FirstOrDefault(Function(p) CStr(p.Attribute("id")) = key OrElse
-                (TypeOf ID Is String AndAlso CStr(p.Attribute("name")) = key))
+                (name IsNot Nothing AndAlso CStr(p.Attribute("name")) = name))
             If x Is Nothing Then
                 x = New XElement("Property", New XAttribute("id", key))
-                If TypeOf ID Is String Then x.SetAttributeValue("name", key)
+                If name IsNot Nothing Then x.SetAttributeValue("name", name)
             End If
             Return Wrap(x)
         End Function
+
+        ''' <summary>The names that the summary property sets give their numbered properties.</summary>
+        Private Shared ReadOnly StandardNames As New Dictionary(Of String, String) From {
+            {"SummaryInformation|2", "Title"}, {"SummaryInformation|3", "Subject"}, {"SummaryInformation|4", "Author"},
+            {"SummaryInformation|5", "Keywords"}, {"SummaryInformation|6", "Comments"}, {"SummaryInformation|8", "Last Author"},
+            {"SummaryInformation|12", "Creation Date"}, {"SummaryInformation|13", "Last Save Date"},
+            {"DocumentSummaryInformation|2", "Category"}, {"DocumentSummaryInformation|14", "Manager"},
+            {"DocumentSummaryInformation|15", "Company"}}
 
         Public Function Add(Name As String, Value As Object) As T
             Dim p = Wrap(New XElement("Property", New XAttribute("name", Name)))

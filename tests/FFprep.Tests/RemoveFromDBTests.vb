@@ -46,8 +46,8 @@ Public Class RemoveFromDBTests
         AddDok(dlm, Dir & "/sub\b.asm")
         AddDok(dlm, Dir & "/sub\b.asm!m1")
         Assert.Equal("2/1 0/1", RunWizard(dlm, Sub(f)
-                                                [Call](f, "AddFolderToSelection", Dir, True)
-                                                [Call](f, "SelectedFilesChanged", True)
+                                                FFPrepMain.WatchFolderBrowser.SelectedPath = Dir
+                                                Ctl(Of MenuItem)(f, "MI_SelectSubfolders").PerformClick()
                                             End Sub))
         Assert.Equal(0, Rows(dlm, Dir))
     End Sub

@@ -25,13 +25,15 @@ Module UI
         Return c
     End Function
 
-    ''' <summary>Runs Act once on the first shown form of type T; message boxes are recorded and answered with Answer.</summary>
+    ''' <summary>Runs Act once on the first shown form of type T; message boxes are recorded and answered with Answer, file and folder dialogs with OK.</summary>
     Sub OnShown(Of T As Form)(ByVal Act As Action(Of T))
         If Boxes IsNot Nothing Then Boxes.Dispose()
         Boxes = New Timer With {.Interval = 50}
         AddHandler Boxes.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                                        If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then Messages.Add(CStr(Member(f, "msgbox_text"))) : f.DialogResult = Answer
+                                       ' A file or folder dialog takes its preset choice.
+                                       If f.GetType.Name = "DialogForm" AndAlso f.Visible Then f.DialogResult = DialogResult.OK
                                    Next
                                End Sub
         Boxes.Start()
