@@ -177,6 +177,7 @@ Partial Public Class DLM
         ProjectStandardProperty
         PruefDatum
         Pruefer
+        released
         Revision_Description
         RevisionMajor
         RevisionMinor
@@ -192,7 +193,6 @@ Partial Public Class DLM
         Volumen
         zsErstelltVon
         Zukaufteil
-        released = DLMState
     End Enum
 
     ''' <summary>Feste Spalten von tsDoks; DFN(7) bis DFN(10) sind FileName bis ChkSumAll.</summary>

@@ -355,7 +355,7 @@ Partial Class AddinEventsHandler
             Dim revbez As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevisionsBez)
             Dim zeichnungsnummer As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer)
             Dim revdatum As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.Datum)
-            Dim released As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.released)
+            Dim released As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.DLMState)
             Dim creator As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.CreatorID)
             Dim revtext1 As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevText1)
             Dim revtext2 As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevText2)
@@ -395,7 +395,7 @@ Partial Class AddinEventsHandler
             daten(FastFinderCommons.DLM.FieldIDs.RevisionsBez) = revbez
             daten(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer) = zeichnungsnummer
             daten(FastFinderCommons.DLM.FieldIDs.Datum) = revdatum
-            daten(FastFinderCommons.DLM.FieldIDs.released) = released
+            daten(FastFinderCommons.DLM.FieldIDs.DLMState) = released
             daten(FastFinderCommons.DLM.FieldIDs.CreatorID) = creator
             daten(FastFinderCommons.DLM.FieldIDs.RevText1) = revtext1
             daten(FastFinderCommons.DLM.FieldIDs.RevText2) = revtext2

@@ -95,9 +95,12 @@ Friend Module DB
     End Sub
 
     ''' <summary>
-    ''' A reserved name gets a placeholder row, so the filename assistant sees it as used.
+    ''' A reserved name gets a placeholder row, so the filename assistant sees it as used; a
+    ''' name already in the database keeps its row.
     ''' </summary>
     Friend Sub SaveReservationToDB(ByVal pathAndName As String)
+        GlobalDLM.SQLParam(DLM.tsDoks, DFN(DFNint.Path_and_filename), pathAndName)
+        If CInt(GlobalDLM.SQLExecute(String.Format("SELECT COUNT(*) FROM {0} WHERE {1} = @{1}", DLM.tsDoks.Name, DFN(DFNint.Path_and_filename)), 2, "DLM_SE", Nothing)) > 0 Then Return
         InsertDok(pathAndName, Nothing)
     End Sub
 

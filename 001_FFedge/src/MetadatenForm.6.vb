@@ -252,6 +252,7 @@ Partial Friend Class MetadatenForm
                             Case DLM.DFN(DLM.FieldIDs.UserDef3)
                                 UserDef3.Text = StringValue
                             Case DLM.DFN(DLM.FieldIDs.UserDef4)
+                                UserDef4.Text = StringValue
                             Case DLM.DFN(DLM.FieldIDs.Nummer)
                                 ANr.Text = StringValue
                             Case DLM.DFN(DLM.FieldIDs.RevText)

@@ -9,7 +9,7 @@ Public Class StringListEditControl
 
     Public Event ItemsChanged(ByVal Sender As StringListEditControl)
 
-    Private WithEvents gbList As New GroupBox
+    Private gbList As New GroupBox
     Private WithEvents lbItems As New ListBox
     Private WithEvents tbItem As New TextBox
     Private WithEvents btnBrowse As New Button

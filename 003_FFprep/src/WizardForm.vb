@@ -70,8 +70,8 @@ Public Class WizardForm
     End Property
 
     Public Sub Execute(ByVal trans As TranslationClass)
-        ' The tab headers and borders lie outside the panel, so only the page itself shows.
         Me.trans = trans
+        ' The tab headers and borders lie outside the panel, so only the page itself shows.
         PagesControl.Bounds = New Rectangle(-4, -22, PanelPages.Width + 8, PanelPages.Height + 26)
         ButtonBack.Text = trans.late(2001, "< Zurück")
         ButtonCancel.Text = trans.late(192, "Abbrechen")

@@ -90,12 +90,10 @@ Public Class ConfigFormTests
         Assert.Equal(DeletePermission.Nein, CType(c.AsObject(ConfigItem.PrueferPermissions, ""), PrueferPermissions).MayDeleteStatus(2))
         Assert.Equal(1, Count(dlm, "SELECT COUNT(*) FROM _members WHERE role = 'DLM_SldEdgePruefer' AND member = @UserName", Anna))
         ' Remove Bert; adding a user is refused without a valid licence.
-        Dim Rows As Integer
         Run(dlm, Sub(f)
                      SelectRow(f, Bert)
                      Click(f, "BtnEntfernen")
                      Click(f, "BtnHinzufuegen")
-                     Rows = Ctl(Of ListView)(f, "ListView1").Items.Count
                      Click(f, "BtnOK")
                  End Sub)
         Assert.Contains("Überprüfen Sie die Lizenzdatei!", Messages)
