@@ -436,7 +436,9 @@ Namespace SolidEdgeStandIn
 
         Public ReadOnly Property Occurrences As SeCollection(Of SolidEdgeAssembly.Occurrence) Implements SolidEdgeAssembly.AssemblyDocument.Occurrences
             Get
-                Return New SeCollection(Of SolidEdgeAssembly.Occurrence)(Links.Select(Function(l) New SolidEdgeAssembly.Occurrence With {.E = l, .Owner = Me}))
+                ' a link placed "count" times is that many occurrences
+                Return New SeCollection(Of SolidEdgeAssembly.Occurrence)(Links.SelectMany(Function(l) Enumerable.Repeat(l, CInt(FileFormat.Num(l, "count", 1)))).
+                    Select(Function(l) New SolidEdgeAssembly.Occurrence With {.E = l, .Owner = Me}))
             End Get
         End Property
 

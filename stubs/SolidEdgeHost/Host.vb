@@ -115,22 +115,27 @@ Public Module Host
             Dim arg = If(i + 1 < args.Count, args(i + 1), Nothing)
             Dim active = CType(App.ActiveDocument, Doc)
             Console.WriteLine("> " & args(i) & If(arg Is Nothing OrElse arg.StartsWith("--"), "", " " & arg))
-            Select Case args(i)
-                Case "--list" : ListCommands()
-                Case "--command" : RunCommand(CInt(arg)) : i += 1
-                Case "--open" : App.Documents.Open(arg) : i += 1
-                Case "--activate"
-                    App.Activate(App.Documents.Cast(Of Doc).First(Function(d) d.FullName = Path.GetFullPath(arg)))
-                    i += 1
-                Case "--new" : App.Documents.Add(KindOf(arg)) : i += 1
-                Case "--save" : active.Save()
-                Case "--saveas" : active.SaveAs(arg) : i += 1
-                Case "--savecopyas" : active.SaveCopyAs(arg) : i += 1
-                Case "--close" : active.Close(False)
-                Case "--inplace" : InPlacePart(active)
-                Case "--quit" : App.Quit()
-                Case Else : Throw New ArgumentException("unknown action " & args(i))
-            End Select
+            Try ' a failing action (e.g. saving a read-only file) is reported, as the host would, and the run goes on
+                Select Case args(i)
+                    Case "--list" : ListCommands()
+                    Case "--command" : RunCommand(CInt(arg)) : i += 1
+                    Case "--open" : App.Documents.Open(arg) : i += 1
+                    Case "--activate"
+                        App.Activate(App.Documents.Cast(Of Doc).First(Function(d) d.FullName = Path.GetFullPath(arg)))
+                        i += 1
+                    Case "--new" : App.Documents.Add(KindOf(arg)) : i += 1
+                    Case "--save" : active.Save()
+                    Case "--saveas" : active.SaveAs(arg) : i += 1
+                    Case "--savecopyas" : active.SaveCopyAs(arg) : i += 1
+                    Case "--close" : active.Close(False)
+                    Case "--inplace" : InPlacePart(active)
+                    Case "--quit" : App.Quit()
+                    Case Else : Throw New ArgumentException("unknown action " & args(i))
+                End Select
+            Catch ex As Exception When Not TypeOf ex Is ArgumentException
+                Console.WriteLine("  failed: " & ex.Message)
+                If arg IsNot Nothing AndAlso Not arg.StartsWith("--") Then i += 1
+            End Try
             EnsureEnvironment()
             i += 1
         Loop
