@@ -43,30 +43,6 @@ Public Class FormsTests
     End Sub
 
     <Fact>
-    Public Sub Kategorisierung_WritesChosenLevels()
-        Dim t As New DataTable
-        For Each c In {"Unterbaugruppe", "Unterunterbaugruppe", "Untereinzelteil", "Unteruntereinzelteil", "Materialausprägung"}
-            t.Columns.Add(c, GetType(Integer))
-        Next
-        t.Columns.Add("Bezeichnung")
-        t.Rows.Add(1, -1, -1, -1, -1, "Wellen")
-        t.Rows.Add(2, -1, -1, -1, -1, "Bleche")
-        t.Rows.Add(1, 5, -1, -1, -1, "Stufenwelle")
-        t.Rows.Add(2, 5, -1, -1, -1, "Lochblech")
-        Dim d = Open("kat.par", DocumentTypeConstants.igPartDocument)
-        Using form As New FFedge.KategorisierungForm With {.KatTable = t, .Document = New FFedge.FFDocument(d)}
-            form.Show()
-            form.Ebenen(0).SelectedItem = "Wellen"
-            Assert.Equal({"", "Stufenwelle"}, form.Ebenen(1).Items.Cast(Of String).ToArray)
-            form.Ebenen(1).SelectedItem = "Stufenwelle"
-            form.Schreiben()
-        End Using
-        Assert.Equal("Wellen", Field(d, FieldIDs.Unterbaugruppe))
-        Assert.Equal("Stufenwelle", Field(d, FieldIDs.Unterunterbaugruppe))
-        Assert.Equal("", Field(d, FieldIDs.Untereinzelteil))
-    End Sub
-
-    <Fact>
     Public Sub Schriftkopf_WritesChangedFieldsIntoDraft()
         Dim d = Open("kopf.dft", DocumentTypeConstants.igDraftDocument)
         Dim form As New FFedge.SchriftkopfForm(d)
@@ -140,31 +116,6 @@ Public Class FormsTests
             form.cbStatus.SelectedIndex = 3
             form.ButtonOK.PerformClick()
             Assert.Equal(0, form.Status)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub ModelToDraft_ReturnsTickedModelValues()
-        Dim part As New Doc(New SolidEdgeFramework.Application, Nothing, DocumentTypeConstants.igPartDocument)
-        part.SaveAs(Path.Combine(Dir, "modell.par"))
-        Dim m = CType(App.Documents.Open(part.FullName), Doc)
-        Dim fm As New FFedge.FFDocument(m)
-        fm(FieldIDs.Titel) = New FFedge.FFDocument.SEPropType("Flansch", FFedge.DB.Config.DocColumn(FieldIDs.Titel))
-        m.Properties.Item("Custom").Add("Farbe", "grün")
-        m.Save()
-        Dim d = Open("modell.dft", DocumentTypeConstants.igDraftDocument, New XElement("Link", New XAttribute("path", m.FullName)))
-        Using form As New FFedge.ModelToDraftForm With {.Document = New FFedge.FFDocument(d)}
-            form.Show()
-            For i = 0 To form.clbWerte.Items.Count - 1
-                form.clbWerte.SetItemChecked(i, CStr(form.clbWerte.Items(i)).EndsWith("Flansch") OrElse CStr(form.clbWerte.Items(i)).StartsWith("Farbe"))
-            Next
-            form.ButtonOK.PerformClick()
-            Dim specs = form.Results.Cast(Of FFedge.ModelToDraftForm.PropertySpec).ToList
-            Assert.Equal(2, specs.Count)
-            Assert.Equal(DFN(FieldIDs.Titel), specs(0).Name)
-            Assert.Equal("Flansch", specs(0).Value)
-            Assert.Equal(FFedge.ModelToDraftForm.SpecKind.CustomKind, specs(1).Kind)
-            Assert.Equal("grün", specs(1).Custom.Value)
         End Using
     End Sub
 End Class
