@@ -57,5 +57,15 @@ Public Class StatusLabel
         If _UseDescription AndAlso _Status >= 0 AndAlso _Status < names.Length Then Text = names(_Status) Else Text = CStr(_Status)
         Dim iconWidth As Integer = If(ImageList Is Nothing, 0, ImageList.ImageSize.Width)
         Padding = New Padding(iconWidth + _TextDistance, 0, 0, 0)
+        Invalidate()
+    End Sub
+
+    ''' <summary>Draws the icon and, after Padding, the text itself: Mono's Label ignores Padding.</summary>
+    Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+        If ImageList IsNot Nothing AndAlso ImageIndex >= 0 AndAlso ImageIndex < ImageList.Images.Count Then
+            e.Graphics.DrawImage(ImageList.Images(ImageIndex), 0, (Height - ImageList.ImageSize.Height) \ 2)
+        End If
+        TextRenderer.DrawText(e.Graphics, Text, Font, New Rectangle(Padding.Left, 0, Math.Max(0, Width - Padding.Left), Height), ForeColor,
+                              TextFormatFlags.Left Or TextFormatFlags.VerticalCenter)
     End Sub
 End Class
