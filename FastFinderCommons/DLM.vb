@@ -84,7 +84,7 @@ Public Class DLM
     ''' <summary>Prüfsumme eines Pfads (Groß-/Kleinschreibung egal) als Hex-Text.</summary>
     Public Shared Function Checksum(pathAndName As String) As String
         Using md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
-            Return BitConverter.ToString(md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(pathAndName.ToLowerInvariant()))).Replace("-", "")
+            Return BitConverter.ToString(md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(pathAndName.Replace("/"c, "\"c).ToLowerInvariant()))).Replace("-", "")
         End Using
     End Function
 

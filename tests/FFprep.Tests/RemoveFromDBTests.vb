@@ -53,6 +53,22 @@ Public Class RemoveFromDBTests
     End Sub
 
     <Fact>
+    Public Sub Job7_SingleFilesStoredByFFSyncRemoved()
+        Dim dlm As DLM = Prep()
+        Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ffone" & Id)
+        IO.Directory.CreateDirectory(Dir)
+        ' FFSync joins folder and name with "\"; the file dialog gives "/".
+        For Each f As String In {"a.par", "b.asm"}
+            IO.File.WriteAllText(Dir & "/" & f, "")
+            AddDok(dlm, Dir & "\" & f)
+        Next
+        FFPrepMain.OpenSolidEdgeFiles.InitialDirectory = Dir
+        FileNames = """a.par"" ""b.asm"""
+        Assert.Equal("2/0 0/0", RunWizard(dlm, Sub(f) Ctl(Of MenuItem)(f, "MI_SelectFiles").PerformClick()))
+        Assert.Equal(0, Rows(dlm, Dir))
+    End Sub
+
+    <Fact>
     Public Sub Job7_PurgeRemovesRowsOfMissingFilesOnly()
         Dim dlm As DLM = Prep()
         Dim Kept As String = IO.Path.GetTempFileName

@@ -7,6 +7,8 @@ Imports System.Reflection
 Module UI
     Public Messages As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
+    ''' <summary>What a test types into the next file dialog's name box.</summary>
+    Public FileNames As String
     Private Boxes As Timer
 
     Function Prep() As DLM
@@ -16,6 +18,7 @@ Module UI
         FFPrepMain.trans = cfg.trans
         Messages.Clear()
         Answer = DialogResult.Yes
+        FileNames = Nothing
         Return dlm
     End Function
 
@@ -32,8 +35,11 @@ Module UI
         AddHandler Boxes.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                                        If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then Messages.Add(CStr(Member(f, "msgbox_text"))) : f.DialogResult = Answer
-                                       ' A file or folder dialog takes its preset choice.
-                                       If f.GetType.Name = "DialogForm" AndAlso f.Visible Then f.DialogResult = DialogResult.OK
+                                       ' A file or folder dialog takes its preset choice, or the names typed into a file dialog.
+                                       If f.GetType.Name = "DialogForm" AndAlso f.Visible Then
+                                           If FileNames IsNot Nothing Then Controls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileNames
+                                           If TypeOf f.AcceptButton Is Button Then CType(f.AcceptButton, Button).PerformClick() Else f.DialogResult = DialogResult.OK
+                                       End If
                                    Next
                                End Sub
         Boxes.Start()
@@ -54,6 +60,10 @@ Module UI
                             End Sub
         tm.Start()
     End Sub
+
+    Private Function Controls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(Controls(x)))
+    End Function
 
     ''' <summary>A private field or property of the program's classes, by name.</summary>
     Function Member(ByVal o As Object, ByVal Name As String) As Object
