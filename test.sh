@@ -3,7 +3,7 @@
 # with a fresh data folder and a private Mono registry (HOME) that points the programs at it.
 set -euo pipefail
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
+export MONO_IOMAP=all FONTCONFIG_FILE=$PWD/fonts.conf
 dotnet build FastFinder.sln -nologo -v q -clp:ErrorsOnly
 port=${FF_SQL_PORT:-14330}
 work=$(mktemp -d)

@@ -199,6 +199,17 @@ Partial Public NotInheritable Class Configuration
                 Case ConfigItem.Keywords : Return "Kategorie"
                 Case ConfigItem.Material : Return "Material"
                 Case ConfigItem.Author : Return "Autor"
+                ' the add-in's own custom properties: the name under which it writes the matching field
+                Case ConfigItem.ecName : Return DocColumn(DLM.FieldIDs.CreatorID).SEProperty.ID
+                Case ConfigItem.DLMName : Return DocColumn(DLM.FieldIDs.DLMState).SEProperty.ID
+                Case ConfigItem.revName : Return DocColumn(DLM.FieldIDs.DLMRev).SEProperty.ID
+                Case ConfigItem.revDatum : Return DocColumn(DLM.FieldIDs.RevDatum).SEProperty.ID
+                Case ConfigItem.revBez : Return DocColumn(DLM.FieldIDs.RevBez).SEProperty.ID
+                Case ConfigItem.revText : Return DocColumn(DLM.FieldIDs.RevText).SEProperty.ID
+                Case ConfigItem.revVon : Return DocColumn(DLM.FieldIDs.DLMRevision).SEProperty.ID
+                Case ConfigItem.massstabName : Return DocColumn(DLM.FieldIDs.DLMMassstab).SEProperty.ID
+                Case ConfigItem.gewichtName : Return DocColumn(DLM.FieldIDs.DLMGewicht).SEProperty.ID
+                Case ConfigItem.materialName : Return DocColumn(DLM.FieldIDs.DLMMat).SEProperty.ID
                 Case ConfigItem.RevBaseIndex : Return "A"
                 Case ConfigItem.filetypes_aton : Return ".par;.psm;.asm;.dft;.pwd"
                 Case ConfigItem.filetypes_pdf : Return ".pdf"

@@ -10,9 +10,9 @@ Partial Public NotInheritable Class Configuration
     Private Sub New()
     End Sub
 
-    ''' <summary>The add-in compares this with its own literal.</summary>
+    ''' <summary>This library's version; the add-in compares it with its own literal.</summary>
     Public Shared Function FFCVersion() As String
-        Return "5.500.34.96"
+        Return GetType(Configuration).Assembly.GetName.Version.ToString
     End Function
 
     Public Shared ReadOnly neueZeile As String = vbCrLf

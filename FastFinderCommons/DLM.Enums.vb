@@ -177,7 +177,6 @@ Partial Public Class DLM
         ProjectStandardProperty
         PruefDatum
         Pruefer
-        released
         Revision_Description
         RevisionMajor
         RevisionMinor

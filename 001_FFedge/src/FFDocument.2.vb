@@ -14,6 +14,13 @@ Partial Friend Class FFDocument
     End Class
 
     ''' <summary>
+    ''' True for a custom property that holds a column of tsDoks; the form shows it in that field.
+    ''' </summary>
+    Private Function isColumnProperty(ByVal name As String) As Boolean
+        Return DLM.tsDoks.Fields.Any(Function(f) f.FieldID <> DLM.FieldIDs.none AndAlso Config.DocColumn(f.FieldID).SEProperty IsNot Nothing AndAlso Config.DocColumn(f.FieldID).SEProperty.SetNameId = DLM.SEPropertySetNameIds.Custom AndAlso CStr(Config.DocColumn(f.FieldID).SEProperty.ID) = name)
+    End Function
+
+    ''' <summary>
     ''' The default indexer SEProp under the names Addin.vb and MetadatenForm use.
     ''' </summary>
     Public Property Item(ByVal fid As FastFinderCommons.DLM.FieldIDs) As SEPropType

@@ -128,8 +128,8 @@ Partial Friend Class FFDocument
                        prop.Name.StartsWith("DLM_") Or _
                        prop.Name.StartsWith("Hauptmerkmal ") Or _
                        prop.Name.StartsWith("Hauptwert ") Or _
-                       prop.Name.StartsWith("Benennung ") OrElse _
-                       DLM.tsDoks.Fields.Any(Function(f) f.FieldID <> DLM.FieldIDs.none AndAlso Config.DocColumn(f.FieldID).SEProperty IsNot Nothing AndAlso Config.DocColumn(f.FieldID).SEProperty.SetNameId = DLM.SEPropertySetNameIds.Custom AndAlso CStr(Config.DocColumn(f.FieldID).SEProperty.ID) = prop.Name) Then
+                       prop.Name.StartsWith("Benennung ") Or _
+                       isColumnProperty(prop.Name) Then
                     propToAdd = False
                 Else
                     Select Case prop.Name

@@ -8,8 +8,6 @@ Imports ClosedXML.Excel
 ''' is not saved.
 ''' </summary>
 Friend Class ImportExportForm
-    Inherits System.Windows.Forms.Form
-
     Private ReadOnly _Document As FFDocument
 
     Public Sub New(ByVal doc As SolidEdgeFramework.SolidEdgeDocument)
@@ -79,14 +77,14 @@ Friend Class ImportExportForm
                     Case Else : Continue For
                 End Select
                 If setName = DLM.SEPropertySetNames(DLM.SEPropertySetNameIds.Custom) Then
-                    _Document.setCustomProperty(name, value)
+                    _Document.setCustomProperty(name, Typed(_Document.SEDocument.Properties.Item(setName), name, value))
                     count += 1
                 Else
                     Try
                         Dim props As Object = _Document.SEDocument.Properties.Item(setName)
                         For i As Integer = 1 To props.Count
                             If props.Item(i).Name = name Then
-                                props.Item(i).Value = value
+                                props.Item(i).Value = Typed(props, name, value)
                                 count += 1
                                 Exit For
                             End If
@@ -98,6 +96,18 @@ Friend Class ImportExportForm
             Next
         End Using
         Return count
+    End Function
+
+    ''' <summary>
+    ''' A whole number read into a property that holds an Integer stays an Integer (the workbook
+    ''' gives every number as a Double).
+    ''' </summary>
+    Private Shared Function Typed(ByVal props As Object, ByVal name As String, ByVal value As Object) As Object
+        If Not TypeOf value Is Double OrElse CDbl(value) <> Math.Truncate(CDbl(value)) Then Return value
+        For i As Integer = 1 To props.Count
+            If props.Item(i).Name = name AndAlso TypeOf props.Item(i).Value Is Integer Then Return CInt(value)
+        Next
+        Return value
     End Function
 
     Private Sub ButtonExport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonExport.Click
@@ -127,66 +137,5 @@ Friend Class ImportExportForm
                 Utils.ExceptionBox(DB.trans.late(1131, "Fehler beim Import"), ex)
             End Try
         End Using
-    End Sub
-
-    Private WithEvents lblDatei As System.Windows.Forms.Label
-    Private WithEvents ButtonExport As System.Windows.Forms.Button
-    Private WithEvents ButtonImport As System.Windows.Forms.Button
-    Private WithEvents ButtonClose As System.Windows.Forms.Button
-
-    <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponent()
-        Me.lblDatei = New System.Windows.Forms.Label
-        Me.ButtonExport = New System.Windows.Forms.Button
-        Me.ButtonImport = New System.Windows.Forms.Button
-        Me.ButtonClose = New System.Windows.Forms.Button
-        Me.SuspendLayout()
-        '
-        'lblDatei
-        '
-        Me.lblDatei.AutoEllipsis = True
-        Me.lblDatei.Location = New System.Drawing.Point(12, 12)
-        Me.lblDatei.Name = "lblDatei"
-        Me.lblDatei.Size = New System.Drawing.Size(400, 32)
-        '
-        'ButtonExport
-        '
-        Me.ButtonExport.Location = New System.Drawing.Point(12, 52)
-        Me.ButtonExport.Name = "ButtonExport"
-        Me.ButtonExport.Size = New System.Drawing.Size(120, 23)
-        Me.ButtonExport.TabIndex = 0
-        Me.ButtonExport.Text = "Exportieren..."
-        '
-        'ButtonImport
-        '
-        Me.ButtonImport.Location = New System.Drawing.Point(138, 52)
-        Me.ButtonImport.Name = "ButtonImport"
-        Me.ButtonImport.Size = New System.Drawing.Size(120, 23)
-        Me.ButtonImport.TabIndex = 1
-        Me.ButtonImport.Text = "Importieren..."
-        '
-        'ButtonClose
-        '
-        Me.ButtonClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.ButtonClose.Location = New System.Drawing.Point(332, 52)
-        Me.ButtonClose.Name = "ButtonClose"
-        Me.ButtonClose.Size = New System.Drawing.Size(80, 23)
-        Me.ButtonClose.TabIndex = 2
-        Me.ButtonClose.Text = "Schließen"
-        '
-        'ImportExportForm
-        '
-        Me.CancelButton = Me.ButtonClose
-        Me.ClientSize = New System.Drawing.Size(424, 87)
-        Me.Controls.Add(Me.lblDatei)
-        Me.Controls.Add(Me.ButtonExport)
-        Me.Controls.Add(Me.ButtonImport)
-        Me.Controls.Add(Me.ButtonClose)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.Name = "ImportExportForm"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.ResumeLayout(False)
     End Sub
 End Class

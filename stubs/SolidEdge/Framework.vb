@@ -55,6 +55,7 @@ Namespace SolidEdgeFramework
         Sub OnDisconnection(DisconnectMode As SeDisconnectMode)
     End Interface
 
+    <Guid("0F539244-4816-11D2-B5AC-080036E8B802")>
     Public Interface ISEAddInEvents
         Sub OnCommand(CommandID As Integer)
         Sub OnCommandHelp(hFrameWnd As Integer, HelpCommandID As Integer, CommandID As Integer)
@@ -145,7 +146,7 @@ Namespace SolidEdgeFramework
         End Function
 
         Public Sub FindConnectionPoint(ByRef riid As Guid, ByRef ppCP As ComTypes.IConnectionPoint) Implements ComTypes.IConnectionPointContainer.FindConnectionPoint
-            ppCP = New ConnectionPoint(Me)
+            ppCP = If(riid = GetType(ISEAddInEvents).GUID, New ConnectionPoint(Me), Nothing)
         End Sub
 
         Public Sub EnumConnectionPoints(ByRef ppEnum As ComTypes.IEnumConnectionPoints) Implements ComTypes.IConnectionPointContainer.EnumConnectionPoints

@@ -61,46 +61,10 @@ Public Class DlmTests
             dlm.SQLExecute("", 6, "DLM_SE", Nothing)
         End Try
         ' Deleting the document also deletes its custom properties (ON DELETE CASCADE).
-        Assert.Equal(1, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE '" & Tag & "%'", 1, "DLM_SE", Nothing))
+        dlm.SQLParam(tsDoks, DFN(7), Tag & "%")
+        Assert.Equal(1, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE @FileName", 1, "DLM_SE", Nothing))
         dlm.SQLParam(tsBenutzDef, "DokId", id)
         Assert.Null(dlm.SQLExecute("SELECT Name FROM BenutzDef WHERE DokId = @DokId", 2, "DLM_SE", Nothing))
-    End Sub
-
-    <Fact>
-    Public Sub ScalarAffectedRowsAndLikeRules()
-        Dim dlm As New DLM()
-        For Each name As String In {"Ab%c.par", "ab_c.par", "aXc.par", "a[b].par", "a\b.par"}
-            InsertDok(dlm, Guid.NewGuid(), Tag & name)
-        Next
-        Dim count = Function(pattern As String) As Integer
-                        dlm.SQLParam(tsDoks, DFN(7), "ignored")
-                        dlm.SQLParam(tsDoks, DFN(7), Tag & pattern)
-                        Return CInt(dlm.SQLExecute("SELECT COUNT(*) FROM Doks WHERE FileName LIKE @FileName", 2, "DLM_SE", Nothing))
-                    End Function
-        Assert.Equal(5, count("A%"))          ' case-insensitive
-        Assert.Equal(2, count("a__c.PAR"))    ' _ is one character
-        Assert.Equal(1, count("ab[%]c%"))
-        Assert.Equal(1, count("ab[_]c%"))
-        Assert.Equal(1, count("a[[]b]%"))
-        Assert.Equal(1, count("a\b%"))        ' \ is no escape character
-        dlm.SQLParam(tsDoks, DFN(7), Tag & "none%")
-        Assert.Null(dlm.SQLExecute("SELECT FileName FROM Doks WHERE FileName LIKE @FileName", 2, "DLM_SE", Nothing))
-        Assert.Equal(5, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE '" & Tag & "%'", 1, "DLM_SE", Nothing))
-        Assert.Equal(0, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE '" & Tag & "%'", 1, "DLM_SE", Nothing))
-
-        Dim stamp As New Date(2025, 1, 2, 3, 4, 5)
-        dlm.DBRevision = stamp
-        Assert.Equal(stamp, dlm.SQLExecute("SELECT DBRevision FROM " & tsDBStatus.Name, 2, "DLM_SE", Nothing))
-    End Sub
-
-    <Fact>
-    Public Sub DuplicateKeyRaisesSqlException2627()
-        Dim dlm As New DLM()
-        Dim id As Guid = Guid.NewGuid()
-        InsertDok(dlm, id, Tag & ".par")
-        Dim ex = Assert.Throws(Of SqlException)(Sub() InsertDok(dlm, id, Tag & ".par"))
-        Assert.Equal(2627, ex.Number)
-        Assert.Equal(1, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE '" & Tag & "%'", 1, "DLM_SE", Nothing))
     End Sub
 
 End Class

@@ -1,64 +1,17 @@
 Imports CI = FastFinderCommons.Configuration.ConfigItem
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
-''' <summary>
-''' The add-in's jobs, run as the host stand-in runs them: a stand-in application with the add-in
-''' connected, and a timer that notes the caption of every dialog and closes it (file dialogs get OK).
-''' Needs the SQL stand-in named in the registry.
-''' </summary>
+''' <summary>The add-in's events and the commands that need no dialog, run as the host runs them.</summary>
 Public Class JobTests
-    Implements IDisposable
-    Private ReadOnly App As New SolidEdgeFramework.Application
-    Private ReadOnly Host As New SolidEdgeFramework.AddIn
-    Private ReadOnly Plugin As ISolidEdgeAddIn = New FFedge.Addin
-    Private ReadOnly Dialogs As New List(Of String)
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath, "ffedge-" & Guid.NewGuid.ToString("N"))
-    Private WithEvents Closer As New Timer With {.Interval = 100}
+    Inherits AddinTest
 
     Public Sub New()
-        Directory.CreateDirectory(Dir)
-        FFedge.DB.Config.AsString(CI.ParallelDirs) = Dir
-        FFedge.DB.Config.AsInteger(CI.UserGroup) = Configuration.UserGroup.Anwender
-        Closer.Start()
-        App.Documents.Add()
-        Plugin.OnConnection(App, SeConnectMode.seConnectAtStartup, Host)
-        Plugin.OnConnectToEnvironment("{26618394-09D6-11d1-BA07-080036230602}", App, True)
+        MyBase.New(Configuration.UserGroup.Anwender)
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Closer.Dispose()
-    End Sub
-
-    Private Sub Closer_Tick(sender As Object, e As EventArgs) Handles Closer.Tick
-        For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToArray
-            Dialogs.Add(f.Text)
-            If TypeOf f Is FFedge.FileForm Then CType(f, FFedge.FileForm).ButtonOK.PerformClick() Else f.Close()
-        Next
-    End Sub
-
-    ''' <summary>A document file made outside the connected application, so no event reaches the add-in.</summary>
-    Private Function NewFile(name As String, kind As DocumentTypeConstants, ParamArray content As Object()) As String
-        Dim d As New Doc(New SolidEdgeFramework.Application, Nothing, kind)
-        d.X.Root.Add(content)
-        d.SaveAs(Path.Combine(Dir, name))
-        Return d.FullName
-    End Function
-
-    Private Function Rows(table As DLM.TableSpec, column As String, value As String, Optional what As String = "COUNT(*)") As Object
-        Dim d As New DLM
-        d.SQLParam(table, column, value)
-        Return d.SQLExecute(String.Format("SELECT {2} FROM {0} WHERE {1} = @{1}", table.Name, column, what), 2, "DLM_SE", Nothing)
-    End Function
 
     Private Function UpdateUI(id As Integer, Optional ByRef text As String = "") As Boolean
         Dim flags = 0, bitmap = 0
         Host.Sink.OnCommandUpdateUI(id, flags, text, bitmap)
         Return (flags And 1) <> 0
-    End Function
-
-    Private Function Custom(d As Doc, name As String) As Object
-        Return d.Properties.Item("Custom").Item(name).Value
     End Function
 
     <Fact>
@@ -97,17 +50,10 @@ Public Class JobTests
         Assert.True((File.GetAttributes(p) And FileAttributes.ReadOnly) <> 0)
         Dim q = NewFile("open.par", DocumentTypeConstants.igPartDocument)
         App.Documents.Open(q)
+        App.Documents.Open(q)
+        Assert.Equal(1, Rows(DLM.tsOpenDoks, "Path_and_filename", q))
         App.Quit()
         Assert.Equal(0, Rows(DLM.tsOpenDoks, "Scan_User_Name", Environment.UserName))
-    End Sub
-
-    <Fact>
-    Public Sub OpenFileRecords()
-        FFedge.DB.setFileIsOpened("/x/a.par")
-        FFedge.DB.setFileIsOpened("/x/a.par")
-        Assert.Equal(1, Rows(DLM.tsOpenDoks, "Path_and_filename", "/x/a.par"))
-        FFedge.DB.setFileIsClosed("/x/a.par")
-        Assert.Equal(0, Rows(DLM.tsOpenDoks, "Path_and_filename", "/x/a.par"))
     End Sub
 
     <Fact>

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports CI = FastFinderCommons.Configuration.ConfigItem
 
 ''' <summary>
@@ -7,62 +6,15 @@ Imports CI = FastFinderCommons.Configuration.ConfigItem
 ''' would; and the naming and revision rules they rest on. Needs the SQL stand-in and a display (xvfb).
 ''' </summary>
 Public Class NamingTests
-    Implements IDisposable
-    Private ReadOnly App As New SolidEdgeFramework.Application
-    Private ReadOnly Host As New SolidEdgeFramework.AddIn
-    Private ReadOnly Plugin As ISolidEdgeAddIn = New FFedge.Addin
-    Private ReadOnly Dir As String = Path.Combine(Path.GetTempPath, "ffnaming-" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly Bez As String = "W" & Guid.NewGuid.ToString("N").Substring(0, 8)
-    Private ReadOnly Steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
-    Private ReadOnly Ticks As New Dictionary(Of Form, Integer)
-    Private WithEvents Clicker As New Timer With {.Interval = 100}
+    Inherits AddinTest
 
     Public Sub New()
-        Directory.CreateDirectory(Dir)
-        FFedge.DB.Config.AsString(CI.ParallelDirs) = Dir
-        FFedge.DB.Config.AsString(CI.cfg60) = Dir
-        FFedge.DB.Config.AsString(CI.cfg61) = Dir
-        FFedge.DB.Config.AsInteger(CI.UserGroup) = Configuration.UserGroup.Benutzerverwalter
-        Clicker.Start()
-        App.Documents.Add()
-        Plugin.OnConnection(App, SeConnectMode.seConnectAtStartup, Host)
-        Plugin.OnConnectToEnvironment("{26618394-09D6-11d1-BA07-080036230602}", App, True)
+        MyBase.New(Configuration.UserGroup.Benutzerverwalter)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Clicker.Dispose()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         FFedge.DB.Config.AsBoolean(CI.UseNameGenerationHelper) = False
-    End Sub
-
-    ''' <summary>The next dialog whose caption contains title gets act; other dialogs are closed after a while.</summary>
-    Private Sub Expect(title As String, act As Action(Of Form))
-        Steps.Enqueue(New KeyValuePair(Of String, Action(Of Form))(title, act))
-    End Sub
-
-    Private Sub Clicker_Tick(sender As Object, e As EventArgs) Handles Clicker.Tick
-        Dim f = System.Windows.Forms.Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Visible)
-        If f Is Nothing Then Return
-        Dim n = If(Ticks.ContainsKey(f), Ticks(f), 0) + 1
-        Ticks(f) = n
-        If n >= 2 AndAlso Steps.Count > 0 AndAlso f.Text.Contains(Steps.Peek.Key) Then
-            Ticks(f) = -1000
-            Dim act = Steps.Dequeue.Value
-            f.BeginInvoke(New Action(Sub()
-                                         act(f)
-                                         Ticks(f) = 0
-                                     End Sub))
-        ElseIf n = 15 Then
-            f.Close()
-        End If
-    End Sub
-
-    Private Shared Function Ctl(Of T As Control)(f As Form, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>Clicks or enters a control also on a tab page that is not shown.</summary>
-    Private Shared Sub Raise(c As Control, Optional what As String = "OnClick")
-        GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
     Private Shared Sub Ok(f As Form, Optional name As String = Nothing)
@@ -70,28 +22,8 @@ Public Class NamingTests
         Raise(Ctl(Of Button)(f, "ButtonOK"))
     End Sub
 
-    Private Function NewFile(name As String, kind As DocumentTypeConstants, ParamArray props As String()) As String
-        Dim d As New Doc(New SolidEdgeFramework.Application, Nothing, kind)
-        For i = 0 To props.Length - 1 Step 2
-            d.Properties.Item("Custom").Add(props(i), props(i + 1))
-        Next
-        d.SaveAs(Path.Combine(Dir, name))
-        Return d.FullName
-    End Function
-
-    Private Function Open(name As String, ParamArray props As String()) As Doc
-        Return CType(App.Documents.Open(NewFile(name, DocumentTypeConstants.igPartDocument, props)), Doc)
-    End Function
-
-    Private Shared Function Custom(d As Doc, name As String) As Object
-        Dim p = d.Properties.Item("Custom").Cast(Of SolidEdgeFramework.Property).FirstOrDefault(Function(x) x.Name = name)
-        Return If(p Is Nothing, Nothing, p.Value)
-    End Function
-
     Private Shared Function Row(path As String, column As String) As Object
-        Dim d As New DLM
-        d.SQLParam(DLM.tsDoks, "Path_and_filename", path)
-        Return d.SQLExecute("SELECT " & column & " FROM Doks WHERE Path_and_filename = @Path_and_filename", 2, "DLM_SE", Nothing)
+        Return Rows(DLM.tsDoks, "Path_and_filename", path, column)
     End Function
 
     <Fact>
@@ -99,10 +31,12 @@ Public Class NamingTests
         Dim other = Open("other.par", "DokuBez", Bez)
         other.Properties.Item("SummaryInformation").PropertyByID(2).Value = "Titel " & Bez
         FFedge.DB.SaveDocToDB(New FFedge.FFDocument(other), False)
-        Dim d = Open("meta.par", "DokuBez", "alt", "Farbe", "rot")
-        Dim shown = "", titles As String() = Nothing
+        Dim d = Open("meta.par", "DokuBez", "alt", "Farbe", "rot", "CreatorID", "anna")
+        Dim shown = "", titles As String() = Nothing, listed As String() = Nothing
         Expect("Metadaten", Sub(f)
                                 shown = Ctl(Of TextBox)(f, "DokuBez").Text
+                                listed = Ctl(Of ListView)(f, "LVBenDef").Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray
+                                Ctl(Of TextBox)(f, "RevText").Text = "Nut"
                                 Raise(Ctl(Of Control)(f, "Titel"), "OnEnter")
                                 titles = Ctl(Of ComboBox)(f, "Titel").Items.Cast(Of String).ToArray
                                 Ctl(Of TextBox)(f, "DokuBez").Text = "neu"
@@ -119,19 +53,18 @@ Public Class NamingTests
         d.Close()
         d = CType(App.Documents.Open(d.FullName), Doc)
         Assert.Equal("alt", shown)
+        Assert.Equal({"Farbe"}, listed)
         Assert.Contains("Titel " & Bez, titles)
         Assert.Equal("neu", Custom(d, "DokuBez"))
         Assert.Equal("Halle", Custom(d, "Ort"))
         Assert.Null(Custom(d, "Farbe"))
+        Assert.Equal(Environment.UserName, Custom(d, "DLMRevision"))
     End Sub
 
     <Fact>
     Public Sub Job0_DraftTakesChosenValuesOfItsModel()
         Dim model = NewFile("model.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "C")
-        Dim x As New Doc(New SolidEdgeFramework.Application, Nothing, DocumentTypeConstants.igDraftDocument)
-        x.X.Root.Add(New XElement("Link", New XAttribute("path", model)))
-        x.SaveAs(Path.Combine(Dir, "model.dft"))
-        Dim d = CType(App.Documents.Open(x.FullName), Doc)
+        Dim d = Open("model.dft", New XElement("Link", New XAttribute("path", model)))
         Expect("Metadaten", Sub(f) Raise(Ctl(Of Button)(f, "ButtonModelToDraft")))
         Expect("Von Modell", Sub(f)
                                  Ctl(Of CheckedListBox)(f, "clbWerte").SetItemChecked(0, True)
@@ -152,7 +85,7 @@ Public Class NamingTests
             g.SQLParam(DLM.tsAsmKat, "Bezeichnung", r(2))
             g.SQLExecute("INSERT INTO AsmKat (Unterbaugruppe, Unterunterbaugruppe, Untereinzelteil, Unteruntereinzelteil, Materialausprägung, Bezeichnung) VALUES (@Unterbaugruppe, @Unterunterbaugruppe, -1, -1, -1, @Bezeichnung)", 1, "DLM_SE", Nothing)
         Next
-        Dim d = CType(App.Documents.Open(NewFile("kat.asm", DocumentTypeConstants.igAssemblyDocument)), Doc)
+        Dim d = Open("kat.asm")
         Expect("Kategorisierung", Sub(f)
                                       Dim kf = CType(f, FFedge.KategorisierungForm)
                                       kf.Ebenen(0).SelectedItem = "Gehäuse"
