@@ -81,7 +81,7 @@ Public Class DLM
         Return String.Format("INSERT INTO {0} ({1}) VALUES (@{2})", table.Name, String.Join(", ", cols), String.Join(", @", cols))
     End Function
 
-    ''' <summary>Prüfsumme eines Pfads (Groß-/Kleinschreibung egal) als Hex-Text.</summary>
+    ''' <summary>Prüfsumme eines Pfads (Groß-/Kleinschreibung und "/" oder "\" egal) als Hex-Text.</summary>
     Public Shared Function Checksum(pathAndName As String) As String
         Using md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
             Return BitConverter.ToString(md5.ComputeHash(System.Text.Encoding.UTF8.GetBytes(pathAndName.Replace("/"c, "\"c).ToLowerInvariant()))).Replace("-", "")
