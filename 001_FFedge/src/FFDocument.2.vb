@@ -17,7 +17,11 @@ Partial Friend Class FFDocument
     ''' True for a custom property that holds a column of tsDoks; the form shows it in that field.
     ''' </summary>
     Private Function isColumnProperty(ByVal name As String) As Boolean
-        Return DLM.tsDoks.Fields.Any(Function(f) f.FieldID <> DLM.FieldIDs.none AndAlso Config.DocColumn(f.FieldID).SEProperty IsNot Nothing AndAlso Config.DocColumn(f.FieldID).SEProperty.SetNameId = DLM.SEPropertySetNameIds.Custom AndAlso CStr(Config.DocColumn(f.FieldID).SEProperty.ID) = name)
+        Return DLM.tsDoks.Fields.Any(Function(f)
+                                         If f.FieldID = DLM.FieldIDs.none Then Return False
+                                         Dim p As DLM.SEProperty = Config.DocColumn(f.FieldID).SEProperty
+                                         Return p IsNot Nothing AndAlso p.SetNameId = DLM.SEPropertySetNameIds.Custom AndAlso CStr(p.ID) = name
+                                     End Function)
     End Function
 
     ''' <summary>
