@@ -457,6 +457,7 @@ Public Class Addin
                 ' The description is stored under the Summary subkey of the same CLSID key.
                 fileinfokey = key.CreateSubKey("Summary\")
                 fileinfokey.SetValue("409", "Verwaltung von Solid Edge Dokumenten")
+                fileinfokey.Close()
 
                 ' Close the registry entry.
                 key.Close()
@@ -566,7 +567,8 @@ Public Class Addin
             If IsMainDocument(CType(theDocument, SolidEdgeFramework.SolidEdgeDocument)) Then
                 Try
                     DB.setFileIsClosed(myDocument.getPathAndNameInternal)
-                Catch
+                Catch ex As Exception
+                    MsgBox(DB.trans.late(734, "Fehler beim Speichern in Datenbank") & Configuration.neueZeile & myDocument.getPathAndNameInternal & Configuration.neueZeile & ex.Message, MsgBoxStyle.Critical, DB.trans.late(733, "Verwendung"))
                 End Try
             End If
 
@@ -956,8 +958,8 @@ Public Class Addin
                 AIPW.Original = New FFDocument(CType(DB.seApp.ActiveDocument, SolidEdgeFramework.SolidEdgeDocument))
 
                 ' Collapses doubled backslashes, so "C:\T\\din part.par" becomes "C:\T\din
-                ' part.par".
-                AIPW.Template = Template.Replace("\\", "\")
+                ' part.par"; the leading "\\" of a share path ("\\srv\vorlagen\teil.par") stays.
+                AIPW.Template = If(Template.StartsWith("\\"), "\", "") & Template.Replace("\\", "\")
 
                 If AIPW.ShowDialog = DialogResult.OK Then
                     Try

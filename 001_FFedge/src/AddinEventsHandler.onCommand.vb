@@ -168,9 +168,10 @@ Partial Class AddinEventsHandler
     Private Sub onRevision(ByVal theDocument As SolidEdgeFramework.SolidEdgeDocument)
         Dim doc As FFDocument = New FFDocument(theDocument)
         If DB.isDataAvailable(False) Then
-            ' Pending changes can be saved to the current file first. No continues without saving,
-            ' because the changes go into the new revision anyway. Cancel aborts.
-            If doc.SEDocument.Dirty AndAlso Not doc.SEDocument.ReadOnly AndAlso Not doc.isSaved Then
+            ' Pending changes of a saved, writable document can be saved to its current file
+            ' first. No continues without saving, because the changes go into the new revision
+            ' anyway. Cancel aborts.
+            If doc.SEDocument.Dirty AndAlso Not doc.SEDocument.ReadOnly AndAlso doc.isSaved Then
                 Select Case MsgBox(String.Format(DB.trans.late(768, "Möchten Sie die Änderungen in {0} speichern?{1}Hinweis:{1} 1. Sie sollten auf jeden Fall speichern, wenn Sie den Dokumentnamen geändert haben.{1} 2. Auch wenn Sie das momentane Dokument nicht speichern, werden alle Änderungen in die neue Revision übernommen."), doc.getPathAndNameReal, Configuration.neueZeile, Configuration.neueZeile), MsgBoxStyle.Question Or MsgBoxStyle.YesNoCancel, DB.trans.late(769, "Änderungen speichern?"))
                     Case MsgBoxResult.Yes
                         doc.SEDocument.Save()
@@ -552,25 +553,28 @@ Partial Class AddinEventsHandler
                 End If
                 Utils.WaitBox()
                 ' The COM collections are walked from 1 to Count. Occurrences whose file does not
-                ' exist are left out.
-                For index As Integer = 1 To myAsm.Occurrences.Count
-                    Dim occ As Object = myAsm.Occurrences.Item(index)
-                    Dim occDocName As String
-                    occDocName = occ.OccurrenceFileName
-                    If IO.File.Exists(occDocName) Then
-                        Dim tmpModel As SolidEdgeFramework.SolidEdgeDocument = occ.OccurrenceDocument
-                        Dim tmpDoc = New FFDocument(tmpModel)
-                        Dim rlist As List(Of DB.Revision) = DB.findRevisions(tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, tmpDoc.GetExtension)
-                        ' When the database knows no revisions, the current file becomes the only
-                        ' choice. Every listed link therefore has at least one entry.
-                        If rlist.Count = 0 Then
-                            rlist = New List(Of DB.Revision)
-                            rlist.Add(New DB.Revision(tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, tmpDoc.RevBez, tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer).asString, tmpDoc(FastFinderCommons.DLM.FieldIDs.Benennung).asString))
+                ' exist are left out. The wait box closes also when a lookup throws.
+                Try
+                    For index As Integer = 1 To myAsm.Occurrences.Count
+                        Dim occ As Object = myAsm.Occurrences.Item(index)
+                        Dim occDocName As String
+                        occDocName = occ.OccurrenceFileName
+                        If IO.File.Exists(occDocName) Then
+                            Dim tmpModel As SolidEdgeFramework.SolidEdgeDocument = occ.OccurrenceDocument
+                            Dim tmpDoc = New FFDocument(tmpModel)
+                            Dim rlist As List(Of DB.Revision) = DB.findRevisions(tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, tmpDoc.GetExtension)
+                            ' When the database knows no revisions, the current file becomes the only
+                            ' choice. Every listed link therefore has at least one entry.
+                            If rlist.Count = 0 Then
+                                rlist = New List(Of DB.Revision)
+                                rlist.Add(New DB.Revision(tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, tmpDoc.RevBez, tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer).asString, tmpDoc(FastFinderCommons.DLM.FieldIDs.Benennung).asString))
+                            End If
+                            listeList.Add(New DB.Link(tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rlist, occ))
                         End If
-                        listeList.Add(New DB.Link(tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rlist, occ))
-                    End If
-                Next
-                Utils.closeWaitBox()
+                    Next
+                Finally
+                    Utils.closeWaitBox()
+                End Try
             Case DocumentTypeConstants.igDraftDocument
                 ' A draft must be saved before its models are exchanged. No aborts.
                 If theDocument.Dirty Then
@@ -662,6 +666,8 @@ Partial Class AddinEventsHandler
         currentProcess.StartInfo.FileName = DB.Config.AsString(Configuration.ConfigItem.FFViewerPath)
         Try
             currentProcess.Start()
+            ' The main window exists only once the viewer waits for input.
+            currentProcess.WaitForInputIdle(5000)
             SetForegroundWindow(currentProcess.MainWindowHandle)
         Catch ex As Exception
         End Try

@@ -98,7 +98,7 @@ Friend Class CopyFilenameForm
                 Me.frmAssiDateiname.AutoGenerateFileName()
                 GeneratedFileName = "\" & Me.frmAssiDateiname.GenFilename
             Else
-                GeneratedFileName = "\" & myExtension
+                GeneratedFileName = "\neu" & myExtension
             End If
 
             Select Case myExtension

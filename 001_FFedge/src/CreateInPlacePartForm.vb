@@ -2,7 +2,7 @@ Imports FastFinderCommons.Configuration
 
 Friend Class CreateInPlacePartForm
 
-    Private frmAssiDateiname As FFedge.frmAssiDateiname
+    Private frmAssiDateiname As New FFedge.frmAssiDateiname
 
     Public Sub New()
         MyBase.New()
@@ -15,8 +15,8 @@ Friend Class CreateInPlacePartForm
         Set(ByVal Value As FFDocument)
             If Value.isSaved Then
 
-                ' This is the only place the assistant is created. Load and ButtonAssi_Click use
-                ' it, so Original must be set with a saved document before the form is shown.
+                ' The assistant is created with the form, so Load and ButtonAssi_Click find it
+                ' also when Original was set with an unsaved document or not at all.
                 If Me.frmAssiDateiname Is Nothing Then
                     Me.frmAssiDateiname = New frmAssiDateiname
                 End If

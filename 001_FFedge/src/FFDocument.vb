@@ -1234,6 +1234,9 @@ Partial Friend Class FFDocument
         ' Wahrscheinlich Getypten im this-Indexer
 
         ' Gewicht aus dem Document
+        ' Set before the computation, so a draft keeps the False that the call for its model
+        ' leaves when that model's weight is not current.
+        _GewichtIsUpToDate = True
         Try
 
             Select Case CInt(SEDoc.Type)
@@ -1270,7 +1273,6 @@ Partial Friend Class FFDocument
         Catch ex As Exception
             Gewicht = 0
         End Try
-        _GewichtIsUpToDate = True
         If Gewicht = 0 Then
             _GewichtIsUpToDate = False
             Return CDbl(Me.getPropertyByName("Custom", "DLM_Gewicht", 0))

@@ -8,6 +8,7 @@ Partial Class MetadatenForm
     ''' and for the document type below.
     ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
         ' Each caption is translated from a text number together with a German text. The same
         ' number always goes with the same text, for example 416 for both remove buttons and 905
         ' for both from-filename buttons.

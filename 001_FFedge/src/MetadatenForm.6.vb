@@ -29,6 +29,8 @@ Partial Friend Class MetadatenForm
                 Document.PropertyItems(DLM.FieldIDs.RevDatum) = New FFDocument.SEPropType(Now, DB.Config.DocColumn(DLM.FieldIDs.RevDatum))
                 Document.RevisionVon = DB.GlobalDLM.UserName
             End If
+            ' A revision date taken over from the model replaces the stamp.
+            If ModelRevDatum IsNot Nothing Then Document.PropertyItems(DLM.FieldIDs.RevDatum) = New FFDocument.SEPropType(ModelRevDatum, DB.Config.DocColumn(DLM.FieldIDs.RevDatum))
             ' Material is assigned only when it differs, so an unchanged value is never written.
             If Me.Material.Text <> Document.Material Then Document.Material = Me.Material.Text
             Document.PropertyItems(DLM.FieldIDs.Projekt) = New FFDocument.SEPropType(Me.Projekt.Text, DB.Config.DocColumn(DLM.FieldIDs.Projekt))
@@ -130,6 +132,7 @@ Partial Friend Class MetadatenForm
                 Document.BenDef = CType(al.ToArray(GetType(FFDocument.CustomProperty)), FFDocument.CustomProperty())
             End If
         End If
+        MyBase.OnClosed(e)
 
     End Sub
 
@@ -203,6 +206,9 @@ Partial Friend Class MetadatenForm
         End Try
     End Function
 
+    ''' <summary>The model's revision date, when taken over; the form has no field for it.</summary>
+    Private ModelRevDatum As String
+
     ''' <summary>
     ''' Values picked from the model only fill the dialog controls; the document changes on OK. A
     ''' property name without a matching case throws and stops the loop, and values already applied
@@ -258,7 +264,7 @@ Partial Friend Class MetadatenForm
                             Case DLM.DFN(DLM.FieldIDs.RevText)
                                 RevText.Text = StringValue
                             Case DLM.DFN(DLM.FieldIDs.RevDatum)
-                                RevBez.Text = StringValue
+                                ModelRevDatum = StringValue
                             Case DLM.DFN(DLM.FieldIDs.prjA)
                                 Me.cbAliasA.Text = StringValue
                             Case DLM.DFN(DLM.FieldIDs.prjB)
@@ -344,7 +350,8 @@ Partial Friend Class MetadatenForm
 
     ''' <summary>
     ''' Each chosen file gets the lowest slot from 0 to 99 that no list item's Tag uses. The search
-    ''' restarts per file, so slots freed by removal are reused and at most 100 slots exist.
+    ''' restarts per file, so slots freed by removal are reused and at most 100 slots exist. When all
+    ''' are used, a message is shown and no further file is added.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.OpenZusDoku.FileName = "*.*"
@@ -369,6 +376,7 @@ Partial Friend Class MetadatenForm
                 Next
                 If insertPos = -1 Then
                     MsgBox(DB.trans.late(908, "Die maximale Anzahl an zusätzlichen Dokumenten ist erreicht."), MsgBoxStyle.Exclamation)
+                    Exit For
                 End If
                 AddZusDoku(dn, insertPos)
             Next

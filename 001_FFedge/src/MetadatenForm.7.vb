@@ -390,6 +390,7 @@ Partial Friend Class MetadatenForm
         ' The dialog result is not checked. The aliases below are read after the dialog closes,
         ' however it was closed.
         KF.ShowDialog()
+        KF.Dispose()
         'Nach der Kategorisierung erhält das Dokument die Aliase, die in der Kategorisierungs-
         'Datenbank eingetragen sind.
         If cbAliasA.Text.Length + cbAliasB.Text.Length + cbAliasC.Text.Length + _

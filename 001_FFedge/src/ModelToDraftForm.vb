@@ -22,7 +22,7 @@ Friend Class ModelToDraftForm
 
     Private Shared ReadOnly StringFields() As FieldIDs = {FieldIDs.DokuBez, FieldIDs.RevBez, FieldIDs.Titel, FieldIDs.Thema, _
         FieldIDs.Manager, FieldIDs.Firma, FieldIDs.Kategorie, FieldIDs.Stichwort, FieldIDs.Anmerkung, FieldIDs.Projekt, _
-        FieldIDs.UserDef1, FieldIDs.UserDef2, FieldIDs.UserDef3, FieldIDs.UserDef4, FieldIDs.Nummer, FieldIDs.RevText, _
+        FieldIDs.UserDef1, FieldIDs.UserDef2, FieldIDs.UserDef3, FieldIDs.UserDef4, FieldIDs.Nummer, FieldIDs.RevText, FieldIDs.RevDatum, _
         FieldIDs.prjA, FieldIDs.prjB, FieldIDs.prjC, FieldIDs.prjD, FieldIDs.prjE, FieldIDs.prjF, FieldIDs.prjG}
     Private Shared ReadOnly CharFields() As FieldIDs = {FieldIDs.prjAHW, FieldIDs.prjBHW, FieldIDs.prjCHW, FieldIDs.prjDHW, _
         FieldIDs.prjEHW, FieldIDs.prjFHW, FieldIDs.prjGHW}

@@ -11,6 +11,8 @@ Partial Friend Class MultiComboBox
             If Not components Is Nothing Then
                 components.Dispose()
             End If
+            ' The drop-down form (and its list box) is no child of this control.
+            F.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

@@ -107,6 +107,8 @@ Partial Friend Class MultiComboBox
     End Sub
 
     Private Sub DropDownDeactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' A click on the button itself closes the list in Button1_Click.
+        If Button1.RectangleToScreen(Button1.ClientRectangle).Contains(Control.MousePosition) Then Return
         CType(sender, System.Windows.Forms.Form).Hide()
 
     End Sub

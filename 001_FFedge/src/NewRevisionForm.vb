@@ -219,11 +219,12 @@ Class NewRevisionForm
             Dim Ext As String = IO.Path.GetExtension(OrigFilename)
             Dim newFName As String = IO.Path.GetFileNameWithoutExtension(OrigFilename)
             If newFName.EndsWith(OrigRevBez) Then
-                ' The old code is replaced only when the character before it is the delimiter or
-                ' lies outside "0" to "z". Otherwise that character counts as part of the name and
-                ' the new code is appended. With delimiter "-", old "B" and new "C": "Part-B"
-                ' gives "Part-C", but "ShaftB" gives "ShaftB-C".
-                Dim c As Char = newFName.Substring(newFName.Length - OrigRevBez.Length - 1, 1)
+                ' The old code is replaced when the name is only the code, or when the character
+                ' before it is the delimiter or lies outside "0" to "z". Otherwise that character
+                ' counts as part of the name and the new code is appended. With delimiter "-", old
+                ' "B" and new "C": "Part-B" gives "Part-C", "B" gives "C", but "ShaftB" gives
+                ' "ShaftB-C".
+                Dim c As Char = If(newFName.Length > OrigRevBez.Length, newFName.Substring(newFName.Length - OrigRevBez.Length - 1, 1), SERevDelim)
                 ' wann wird nicht angefügt sondern ersetzt ?
                 If c < "0" Or c > "z" Or c = SERevDelim Then
                     Return newFName.Substring(0, newFName.Length - OrigRevBez.Length) & tbRevision.Text & Ext

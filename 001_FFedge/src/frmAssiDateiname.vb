@@ -174,7 +174,7 @@ Friend Class frmAssiDateiname
                                 ' right before the extension. Names too short to hold it leave
                                 ' sLfdLocal empty and are skipped by IsNumeric.
                                 If Prefix.Text = "%" Then
-                                    If SText.Length - 4 > iLfdStellenGes Then
+                                    If SText.Length - 4 >= iLfdStellenGes Then
                                         sPreLocal = SText.Substring(0, SText.Length - iLfdStellenGes - 4)
                                         sLfdLocal = SText.Substring(SText.Length - iLfdStellenGes - 4, iLfdStellenGes)
                                     Else
@@ -226,12 +226,18 @@ Friend Class frmAssiDateiname
                 End Try
                 Prefix.EndUpdate()
                 Postfix.EndUpdate()
-                ' "%" means any postfix, so none is written into the name. Format pads the number
-                ' to the digit count: 3 digits and 7 give "007".
+                ' When the highest number of the range is taken, there is no free one.
+                If lLfdNr > nTo.Value Then
+                    MsgBox(DB.trans.late(933, "Der Dateiname kann nicht automatisch generiert werden."), MsgBoxStyle.Exclamation)
+                    Return False
+                End If
+                ' "%" means any prefix or postfix, so none is written into the name. Format pads
+                ' the number to the digit count: 3 digits and 7 give "007".
+                Dim sPrefix As String = If(Prefix.Text = "%", "", Prefix.Text)
                 If Postfix.Text = "%" Then
-                    lGenFilename = Prefix.Text & Format(lLfdNr, sFormat) & lErweiterung
+                    lGenFilename = sPrefix & Format(lLfdNr, sFormat) & lErweiterung
                 Else
-                    lGenFilename = Prefix.Text & Format(lLfdNr, sFormat) & Postfix.Text & lErweiterung
+                    lGenFilename = sPrefix & Format(lLfdNr, sFormat) & Postfix.Text & lErweiterung
                 End If
                 Return True
             Finally
@@ -532,6 +538,12 @@ Friend Class frmAssiDateiname
         ButtonListeErzeugen.Text = DB.trans.late(833, "Liste erzeugen")
         cbDateinamenAssiSaveChanges.Text = DB.trans.late(834, "Einstellungen abspeichern")
         Text = DB.trans.late(835, "Assistent für Dateiname")
+        ' These raise ValueChanged only when the stored value differs from the current one. Change
+        ' then rebuilds the controls, so they come before the Prefix text is restored below. A
+        ' stored value outside a control's Minimum to Maximum throws.
+        PrefixAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiPrefixAnzahlStellen, Nothing)
+        LfdNummerAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiLfdNrAnzahlStellen, Nothing)
+        PostfixAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiPostFixAnzahlStellen, Nothing)
         If DB.Config.AsInteger(ConfigItem.DateinamenAssiLetzteMethode, Nothing) = 0 Then
             Prefix.Text = DB.Config.AsString(ConfigItem.DateinamenAssiPrefix, Nothing)
             rbLfdNr.Checked = True
@@ -548,12 +560,6 @@ Friend Class frmAssiDateiname
         Else
             LblÜberschrift.Text &= "nur für" & lErweiterung
         End If
-        ' These raise ValueChanged only when the stored value differs from the current one. Change
-        ' then rebuilds the controls, and ChangePrefix replaces the Prefix text restored above. A
-        ' stored value outside a control's Minimum to Maximum throws.
-        PrefixAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiPrefixAnzahlStellen, Nothing)
-        LfdNummerAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiLfdNrAnzahlStellen, Nothing)
-        PostfixAnzahlStellen.Value = DB.Config.AsInteger(ConfigItem.DateinamenAssiPostFixAnzahlStellen, Nothing)
 
         Dim tooltxt As String = "Bei _ als Platzhalter wird über alle Pre/Postfixe gesucht, sonst über den eingegebenen." & Chr(13) &
                                 "Nach Erzeugen der Liste stehen die möglichen Pre/Postfixe in der DropDown Liste zur Auswahl." & Chr(13) &

@@ -61,6 +61,7 @@ Module FFSyncMain
                 errorList.Add(New FileError("", "kein überwachtes Verzeichnis angegeben"))
             End If
         Catch ex As Exception
+            Debug.WriteLine(Now & ": " & ex.Message)
         End Try
 
         theDLM.SQLExecute("", 6, "DLM_SE", Nothing)
@@ -130,6 +131,7 @@ Module FFSyncMain
                 dr.Close()
             End Try
         Catch ex As Exception
+            errorList.Add(New FileError("", ex.Message))
         End Try
         ' Deletes run only after the reader has been read to the end and closed, so the table is
         ' not changed while it is being read.
@@ -269,12 +271,23 @@ Module FFSyncMain
                 Return True
             Case Else
                 ' And binds tighter than Or, so each list counts only when its own flag is set.
-                ' The extension is matched as a substring of the configured list text.
-                Return config.AsBoolean(ConfigItem.filetypes_is_aton, Nothing) And config.AsString(ConfigItem.filetypes_aton, Nothing).ToLower.Contains(extension) _
-                Or config.AsBoolean(ConfigItem.filetypes_is_pdf, Nothing) And config.AsString(ConfigItem.filetypes_pdf, Nothing).ToLower.Contains(extension) _
-                Or config.AsBoolean(ConfigItem.filetypes_is_other, Nothing) And config.AsString(ConfigItem.filetypes_other, Nothing).ToLower.Contains(extension)
+                ' The extension must equal one entry of the configured list.
+                Return config.AsBoolean(ConfigItem.filetypes_is_aton, Nothing) And isListed(config.AsString(ConfigItem.filetypes_aton, Nothing), extension) _
+                Or config.AsBoolean(ConfigItem.filetypes_is_pdf, Nothing) And isListed(config.AsString(ConfigItem.filetypes_pdf, Nothing), extension) _
+                Or config.AsBoolean(ConfigItem.filetypes_is_other, Nothing) And isListed(config.AsString(ConfigItem.filetypes_other, Nothing), extension)
         End Select
 
+    End Function
+
+    ''' <summary>
+    ''' True when extension (without dot) is one of the ";"-separated entries of list, each with or
+    ''' without its leading dot.
+    ''' </summary>
+    Private Function isListed(list As String, extension As String) As Boolean
+        For Each entry As String In list.ToLower.Split(";"c)
+            If entry.Trim.TrimStart("."c) = extension Then Return True
+        Next
+        Return False
     End Function
 
     Private Function AddSldEdgeDoks(BaseFileName As String, oRevManager As RevisionManager.Application) As String
@@ -714,20 +727,19 @@ Module FFSyncMain
     ''' <returns>returns an error message or an empty string</returns>
     ''' <remarks></remarks>
     Private Function DeleteDokFromDB(PathAndName As String) As String
-        ' The trailing % makes this delete every row whose path starts with PathAndName, so
-        ' family-of-assembly member rows stored as "file.asm!member" go together with their base
-        ' file. Quotes are doubled and [, % and _ are bracketed so they match literally in the
-        ' LIKE pattern.
+        ' The row of PathAndName goes together with the family-of-assembly member rows stored as
+        ' "file.asm!member"; other files whose path merely starts with it stay. Quotes are doubled
+        ' and [, % and _ are bracketed so they match literally in the LIKE pattern.
         Dim likePattern As String = PathAndName.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
-        Dim mySql As String = "DELETE FROM " & tsDoks.Name & " WHERE " & DFN(DFNint.Path_and_filename) & " LIKE '" & likePattern & "%'"
+        Dim mySql As String = "DELETE FROM " & tsDoks.Name & " WHERE " & DFN(DFNint.Path_and_filename) & " LIKE '" & likePattern & "' OR " & DFN(DFNint.Path_and_filename) & " LIKE '" & likePattern & "!%'"
         Try
             ' A zero row count is reported as "not in the database". DeleteCount goes up once per
-            ' call, not once per deleted row. Exceptions are logged here and still return "", so
-            ' the caller carries on as if the delete worked.
+            ' call, not once per deleted row. An exception returns its message, so the caller
+            ' does not add the file again.
             If CInt(theDLM.SQLExecute(mySql, 1, "DLM_SE", Nothing)) = 0 Then Return trans.late(677, "Dokument ist nicht in der Datenbank enthalten")
             DeleteCount += 1
         Catch ex As Exception
-            errorList.Add(New FileError(PathAndName, ex.Message))
+            Return ex.Message
         End Try
         Return ""
     End Function
@@ -906,11 +918,11 @@ Module FFSyncMain
             If isUNC(Filename) Then Return Filename
             Dim fs As New Scripting.FileSystemObject
 
-            ' Drives whose ShareName is not Nothing are tried in turn. Example: share "\\srv\proj"
-            ' on "Z:" turns "Z:\a\b.par" into "\\srv\proj\a\b.par". The input is returned
-            ' unchanged when no drive matches.
+            ' Drives with a ShareName (local drives have none, or an empty one) are tried in turn.
+            ' Example: share "\\srv\proj" on "Z:" turns "Z:\a\b.par" into "\\srv\proj\a\b.par". The
+            ' input is returned unchanged when no drive matches.
             For Each d As Scripting.Drive In fs.Drives
-                If Not d.ShareName Is Nothing AndAlso Filename.ToLower.StartsWith(d.Path.ToLower) Then
+                If Not String.IsNullOrEmpty(d.ShareName) AndAlso Filename.ToLower.StartsWith(d.Path.ToLower) Then
                     Dim rest = Filename.Substring(d.Path.Length)
                     ' A "\" is inserted only when the remainder lacks one, so the separator is
                     ' never doubled.
@@ -931,7 +943,7 @@ Module FFSyncMain
                 For Each d As Scripting.Drive In fs.Drives
                     ' This is the reverse of toUNC: a share-name prefix is replaced by the drive
                     ' path. Example: "\\srv\proj\a\b.par" becomes "Z:\a\b.par".
-                    If Not d.ShareName Is Nothing AndAlso Filename.ToLower.StartsWith(d.ShareName.ToLower) Then
+                    If Not String.IsNullOrEmpty(d.ShareName) AndAlso Filename.ToLower.StartsWith(d.ShareName.ToLower) Then
                         Dim rest As String = Filename.Substring(d.ShareName.Length)
                         If rest.StartsWith("\") Then
                             Return d.Path & rest

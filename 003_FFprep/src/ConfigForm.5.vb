@@ -365,7 +365,7 @@ Partial Public Class ConfigForm
         If _global Then
             data = TempConfig.AsString(CI)
         Else
-            data = TempConfig.AsString(CI, TempConfig.AsString(CI, tbUsername.Text))
+            data = TempConfig.AsString(CI, tbUsername.Text)
         End If
         If ComboBox.Items.Contains(data) Then
             ComboBox.SelectedIndex = ComboBox.Items.IndexOf(data)
@@ -413,7 +413,8 @@ Partial Public Class ConfigForm
     Private Sub ComboBoxU_SelectedIndexChanged(ByVal Sender As Object, ByVal e As EventArgs)
         If Not DuringInit Then
             Dim ComboBox As ComboBox = Sender
-            TempConfig.AsString(ComboBox.Tag, tbUsername.Text) = CStr(ComboBox.Items(ComboBox.SelectedIndex))
+            ' A user whose value is not in the list selects nothing, and nothing is written.
+            If ComboBox.SelectedIndex >= 0 Then TempConfig.AsString(ComboBox.Tag, tbUsername.Text) = CStr(ComboBox.Items(ComboBox.SelectedIndex))
         End If
     End Sub
 

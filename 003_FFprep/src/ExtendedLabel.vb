@@ -116,11 +116,13 @@ Public Class ExtendedLabel
         ' Text is laid out in a box the size of the whole control, in control coordinates starting
         ' at 0,0.
         Dim r As New RectangleF(0, 0, Me.Width, Me.Height)
-        e.Graphics.DrawString(Me.Text, _
-           Me.Font, _
-           New SolidBrush(Me.ForeColor), _
-           r, _
-           Me.StringFormat)
+        Using b As New SolidBrush(Me.ForeColor)
+            e.Graphics.DrawString(Me.Text, _
+               Me.Font, _
+               b, _
+               r, _
+               Me.StringFormat)
+        End Using
     End Sub
 
     Protected Overrides Sub OnRightToLeftChanged( _

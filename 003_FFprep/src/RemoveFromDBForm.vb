@@ -172,7 +172,7 @@ Public Class RemoveFromDBForm
         Dim Directory As New DirectoryInfo(Path)
         ' Takes every file in the folder whatever its extension.
         For Each File As FileInfo In Directory.GetFiles
-            AddToSelection(Path & "\" & File.Name)
+            AddToSelection(Path.TrimEnd("\"c) & "\" & File.Name)
         Next
         If IncludeSubFolders Then
             ' An access error in any subfolder aborts the whole walk. Files added before it stay
@@ -259,15 +259,17 @@ Public Class RemoveFromDBForm
             Me.Cursor = Cursors.WaitCursor
             Try
                 If MsgBox(String.Format(trans.late(675, "Die ausgewählten {0} Dokumente wirklich aus der Datenbank entfernen?"), ""),
-                                     MsgBoxStyle.Question Or MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, trans.late(676, "Wirklich löschen?")) = MsgBoxResult.Yes Then
+                                     MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, trans.late(676, "Wirklich löschen?")) = MsgBoxResult.Yes Then
                     Try
                         Dim SqlText As String
                         SqlText = "DELETE FROM " & FastFinderCommons.DLM.tsDoks.Name
                         DeletedCount = _dlm.SQLExecute(SqlText, 1, "DLM_SE", Nothing)
+                    Catch ex As Exception
+                        FastFinderCommons.Utils.ExceptionBox(trans.late(663, "Alle Dokumente aus der Datenbank entfernen"), ex)
                     Finally
                         Me.Cursor = Cursors.Default
-                        ' Reports only when rows were deleted. Zero rows or an exception shows no
-                        ' message here.
+                        ' Reports only when rows were deleted. Zero rows show no message, an
+                        ' exception its error box.
                         If DeletedCount > 0 Then MsgBox(DeletedCount & " " & trans.late(662, "Dateien erfolgreich entfernt"), MsgBoxStyle.Information, trans.late(663, "Alle Dokumente aus der Datenbank entfernen"))
                     End Try
 
@@ -364,9 +366,11 @@ Public Class RemoveFromDBForm
     Private Function RemoveFile(ByVal Filename As String) As String
         Dim cString As String
         Dim Error_ As String
-        ' Prefix match, so rows whose stored path starts with this name are also deleted (e.g.
-        ' "a.par" also removes "a.par!x"). Single quotes are doubled to keep the literal closed.
-        cString = String.Concat("DELETE FROM ", FastFinderCommons.DLM.tsDoks.Name, " WHERE ", FastFinderCommons.DLM.DFN(9), " LIKE '", Filename.Replace("'", "''"), "%'")
+        ' The name's own row and its family members ("a.par" also removes "a.par!x"), not other
+        ' names that start with it. Single quotes are doubled to keep the literal closed, and
+        ' [, % and _ are bracketed so they match literally.
+        Dim Pattern As String = Filename.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
+        cString = String.Concat("DELETE FROM ", FastFinderCommons.DLM.tsDoks.Name, " WHERE ", FastFinderCommons.DLM.DFN(9), " LIKE '", Pattern, "' OR ", FastFinderCommons.DLM.DFN(9), " LIKE '", Pattern, "!%'")
         Try
             If CInt(_dlm.SQLExecute(cString, 1, "DLM_SE", Nothing)) = 0 Then
                 ' When nothing matched and the name has "!" after its first character, it counts

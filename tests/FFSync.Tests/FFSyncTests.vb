@@ -44,16 +44,18 @@ Public Class FFSyncTests
         Assert.Equal(0, Run("SolidEdgeHost.exe", "new", d, "--link", p))
         Assert.Equal(0, Run("SolidEdgeHost.exe", "new", Path.Combine(Watch, "a.asm"), "--link", p & "*2", "--member", "M1", "--member", "M2"))
         File.WriteAllText(Path.Combine(Watch, "x.pdf"), "pdf")
+        File.WriteAllText(Path.Combine(Watch, "sub", "q.par.pdf"), "pdf")
         WatchOnly(Watch)
 
         Assert.Equal(0, Run("FFSync.exe", Watch))
-        Assert.Equal({"a.asm", "a.asm!M1", "a.asm!M2", "d.dft", "p.par", "q.par", "x.pdf"}, Rows("", "D.Path_and_filename", Watch).OrderBy(Function(s) s))
+        Assert.Equal({"a.asm", "a.asm!M1", "a.asm!M2", "d.dft", "p.par", "q.par", "q.par.pdf", "x.pdf"}, Rows("", "D.Path_and_filename", Watch).OrderBy(Function(s) s))
         Assert.Equal({"p.par"}, Rows(" JOIN VerbDraftModell L ON L.Devguid = D.Devguid", "L.LinkPathAndName", Watch))
         Assert.Equal({"p.par"}, Rows(" JOIN VerbAssembPart L ON L.Devguid = D.Devguid", "L.LinkPathAndName", Watch))
         Assert.Equal({"Farbe"}, Rows(" JOIN BenutzDef B ON B.DokId = D.Devguid", "B.Name", Watch))
 
         Assert.Equal(1, Run("FFSync.exe"))   ' nothing changed; without a folder the first watch folder is taken
         Dim before = Rows("", "D.Devguid", Path.Combine(Watch, "sub"))
+        Dim pdf = Rows("", "D.Devguid", Path.Combine(Watch, "sub") & "\q.par.pdf")
 
         Assert.Equal(0, Run("SolidEdgeHost.exe", "new", q, "--prop", "Custom|Farbe=blau"))
         File.Delete(d)
@@ -61,6 +63,7 @@ Public Class FFSyncTests
         Assert.DoesNotContain("d.dft", Rows("", "D.Path_and_filename", Watch))
         Assert.Empty(Rows(" JOIN VerbDraftModell L ON L.Devguid = D.Devguid", "L.LinkPathAndName", Watch))
         Assert.NotEqual(before, Rows("", "D.Devguid", Path.Combine(Watch, "sub")))
+        Assert.Equal(pdf, Rows("", "D.Devguid", Path.Combine(Watch, "sub") & "\q.par.pdf"))   ' the PDF beside q.par keeps its row
         Assert.Equal({"blau"}, Rows(" JOIN BenutzDef B ON B.DokId = D.Devguid", "B.SWert", Path.Combine(Watch, "sub")))
     End Sub
 

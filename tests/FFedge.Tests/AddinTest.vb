@@ -64,6 +64,17 @@ Public MustInherit Class AddinTest
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Types a file name into a file dialog and takes it.</summary>
+    Protected Shared Sub Choose(f As Form, name As String)
+        Dim box = AllControls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+        box.Text = name
+        CType(f.AcceptButton, Button).PerformClick()
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
     ''' <summary>Clicks or enters a control also on a tab page that is not shown.</summary>
     Protected Shared Sub Raise(c As Control, Optional what As String = "OnClick")
         GetType(Control).GetMethod(what, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})

@@ -11,17 +11,6 @@ Public Class CommandTests
         MyBase.New(Configuration.UserGroup.Benutzerverwalter)
     End Sub
 
-    ''' <summary>Types a file name into a file dialog and takes it.</summary>
-    Private Shared Sub Choose(f As Form, name As String)
-        Dim box = AllControls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-        box.Text = name
-        CType(f.AcceptButton, Button).PerformClick()
-    End Sub
-
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
     Private Shared Function Field(d As Doc, fid As DLM.FieldIDs) As String
         Dim f As New FFedge.FFDocument(d)
         Return f(fid).asString

@@ -89,7 +89,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Job5_InPlacePartGetsPathTemplateAndRow()
-        Dim template = NewFile("template.par", DocumentTypeConstants.igPartDocument)
+        Dim template = "\" & NewFile("template.par", DocumentTypeConstants.igPartDocument).Replace("/", "\")   ' on a share
         FFedge.DB.Config.AsString(CI.TeileTemplate) = template
         App.Documents.Open(NewFile("group.asm", DocumentTypeConstants.igAssemblyDocument))
         Dim fileName As String = Nothing, title As String = Nothing, tmpl As String = Nothing
@@ -99,6 +99,15 @@ Public Class JobTests
         File.Copy(template, fileName)
         App.Documents.Open(fileName)
         Assert.Equal(1, Rows(DLM.tsDoks, "Path_and_filename", fileName))
+        ' An assembly never saved: after the message the dialog opens all the same.
+        App.Documents.Add(DocumentTypeConstants.igAssemblyDocument)
+        Expect("", Sub(f) f.Close())
+        Expect("", Sub(f)
+                       Ctl(Of TextBox)(f, "tbFilename").Text = Path.Combine(Dir, "loose.par")
+                       Raise(Ctl(Of Button)(f, "ButtonOK"))
+                   End Sub)
+        App.FileUI.RaiseCreateInPlacePartUI(fileName, title, tmpl)
+        Assert.Equal(Path.Combine(Dir, "loose.par"), fileName)
     End Sub
 
     <Fact>

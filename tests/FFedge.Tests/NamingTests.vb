@@ -63,17 +63,44 @@ Public Class NamingTests
 
     <Fact>
     Public Sub Job0_DraftTakesChosenValuesOfItsModel()
-        Dim model = NewFile("model.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "C")
-        Dim d = Open("model.dft", New XElement("Link", New XAttribute("path", model)))
-        Expect("Metadaten", Sub(f) Raise(Ctl(Of Button)(f, "ButtonModelToDraft")))
+        Dim model = NewFile("model.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "C", "RevDatum", "06.05.2024")
+        Dim d = Open("model.dft", New XElement("Link", New XAttribute("path", model)), "DLM_Gewicht", 2.5)
+        Dim weight As Drawing.Color
+        Expect("Metadaten", Sub(f)
+                                weight = Ctl(Of Control)(f, "Gewicht").BackColor
+                                Raise(Ctl(Of Button)(f, "ButtonModelToDraft"))
+                            End Sub)
         Expect("Von Modell", Sub(f)
-                                 Ctl(Of CheckedListBox)(f, "clbWerte").SetItemChecked(0, True)
+                                 Dim list = Ctl(Of CheckedListBox)(f, "clbWerte")
+                                 list.SetItemChecked(0, True)
+                                 list.SetItemChecked(list.Items.Cast(Of String).ToList.FindIndex(Function(i) i.EndsWith("06.05.2024")), True)
                                  Raise(Ctl(Of Button)(f, "ButtonOK"))
                              End Sub)
         Expect("Metadaten", Sub(f) Raise(Ctl(Of Button)(f, "ButtonOK")))
         Host.Sink.OnCommand(0)
         Assert.Equal(Bez, Custom(d, "DokuBez"))
         Assert.Null(Custom(d, "RevBez"))
+        Assert.Equal("06.05.2024", Custom(d, "RevDatum"))
+        Assert.Equal(Drawing.Color.LightCoral, weight)   ' the stored weight, as the model has no current one
+    End Sub
+
+    <Fact>
+    Public Sub Job0_NoAdditionalDocumentBeyondTheHundredSlots()
+        Dim content As New List(Of Object)
+        For i = 0 To 99
+            content.AddRange({"ZusDoku_" & i.ToString("00"), "doc" & i})
+        Next
+        Dim d = Open("zus.par", content.ToArray)
+        Dim count = 0
+        Expect("Metadaten", Sub(f)
+                                Raise(Ctl(Of TabPage)(f, "TabZusDoku").Controls("Button1"))
+                                count = Ctl(Of ListView)(f, "lvZusDoku").Items.Count
+                                Raise(Ctl(Of Button)(f, "ButtonOK"))
+                            End Sub)
+        Expect("", Sub(f) Choose(f, d.FullName))
+        Host.Sink.OnCommand(0)
+        Assert.Equal(100, count)
+        Assert.Equal("doc99", Custom(d, "ZusDoku_99"))
     End Sub
 
     <Fact>
@@ -118,7 +145,9 @@ Public Class NamingTests
     Public Sub Job6_NewRevisionSkipsKnownCodesAndProtectsReleasedSource()
         FFedge.DB.SaveDocToDB(New FFedge.FFDocument(New Doc(App, NewFile("welle-B.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "B"))), False)
         Dim d = Open("welle-A.par", "DokuBez", Bez, "RevBez", "A", "DLMState", "4")
+        d.Properties.Item("Custom").Add("Farbe", "rot")   ' not saved yet
         Dim source = d.FullName, proposed = ""
+        Expect("speichern", Sub(f) f.DialogResult = DialogResult.Yes)
         Expect("Revision", Sub(f)
                                proposed = Ctl(Of TextBox)(f, "tbRevision").Text & " " & Ctl(Of TextBox)(f, "tbFilename").Text
                                Ctl(Of TextBox)(f, "tbRevText").Text = "Nut"
@@ -131,6 +160,7 @@ Public Class NamingTests
         Assert.Equal("Nut", Custom(d, "RevText"))
         Assert.Equal("C", Row(target, "RevBez"))
         Assert.True((File.GetAttributes(source) And FileAttributes.ReadOnly) <> 0)
+        Assert.Equal("rot", Custom(New Doc(New SolidEdgeFramework.Application, source), "Farbe"))
     End Sub
 
     <Fact>
@@ -174,11 +204,25 @@ Public Class NamingTests
         Dim assi As New FFedge.frmAssiDateiname With {.Erweiterung = ".asm"}
         assi.AutoGenerateFileName()
         Assert.Equal(Bez & "0001.asm", assi.GenFilename)
+        Using shown As New FFedge.frmAssiDateiname With {.Erweiterung = ".asm"}
+            shown.Show()
+            Assert.Equal(Bez, shown.Controls.Find("Prefix", True)(0).Text)   ' the saved prefix, also with "any prefix" saved
+        End Using
+        ' Any prefix: a name of only the number counts, "%" stays out of the name, and past the range's end there is none.
+        FFedge.DB.Config.AsString(CI.DateinamenAssiPrefix) = "%"
+        FFedge.DB.SaveReservationToDB(Path.Combine(Dir, "5005.asm"))
+        assi = New FFedge.frmAssiDateiname With {.Erweiterung = ".asm"}
+        assi.AutoGenerateFileName()
+        Assert.Equal("5006.asm", assi.GenFilename)
+        FFedge.DB.SaveReservationToDB(Path.Combine(Dir, "9999.asm"))
+        assi = New FFedge.frmAssiDateiname With {.Erweiterung = ".asm"}
+        assi.AutoGenerateFileName()
+        Assert.Null(assi.GenFilename)
     End Sub
 
     <Fact>
     Public Sub NextRevisionCodeAndName()
-        For Each c In {({"007", "teil-007.par", "008 teil-008.par"}), ({"Az", "ShaftAz.par", "Ba ShaftAz-Ba.par"}), ({"", "neu.par", "A neu-A.par"})}
+        For Each c In {({"007", "teil-007.par", "008 teil-008.par"}), ({"Az", "ShaftAz.par", "Ba ShaftAz-Ba.par"}), ({"", "neu.par", "A neu-A.par"}), ({"B", "B.par", "C C.par"})}
             Dim d = Open(c(1), "DokuBez", Bez & c(0), "RevBez", c(0))
             Using f As New FFedge.NewRevisionForm With {.Daten = New FFedge.FFDocument(d)}
                 f.Show()

@@ -89,13 +89,17 @@ Public Class ConfigFormTests
         Assert.Equal(DeletePermission.inDB, CType(c.AsObject(ConfigItem.PrueferPermissions, Anna), PrueferPermissions).MayDeleteStatus(2))
         Assert.Equal(DeletePermission.Nein, CType(c.AsObject(ConfigItem.PrueferPermissions, ""), PrueferPermissions).MayDeleteStatus(2))
         Assert.Equal(1, Count(dlm, "SELECT COUNT(*) FROM _members WHERE role = 'DLM_SldEdgePruefer' AND member = @UserName", Anna))
-        ' Remove Bert; adding a user is refused without a valid licence.
+        ' Anna's own language shows; remove Bert; adding a user is refused without a valid licence.
+        Dim Shown As String = ""
         Run(dlm, Sub(f)
+                     SelectRow(f, Anna)
+                     Shown = Ctl(Of ComboBox)(f, "cbSprache").Text
                      SelectRow(f, Bert)
                      Click(f, "BtnEntfernen")
                      Click(f, "BtnHinzufuegen")
                      Click(f, "BtnOK")
                  End Sub)
+        Assert.Equal("en", Shown)
         Assert.Contains("Überprüfen Sie die Lizenzdatei!", Messages)
         Assert.False(Reload().LoadedUsers.Cast(Of String).Contains(Bert))
         Assert.Equal(0, Count(dlm, "SELECT COUNT(*) FROM _principals WHERE name = @UserName", Bert))

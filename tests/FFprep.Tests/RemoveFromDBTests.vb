@@ -111,5 +111,12 @@ Public Class RemoveFromDBTests
         Assert.Null([Call](f, "RemoveFile", Dir & "\b.par"))
         Assert.Equal(0, Rows(dlm, "Y:\moved" & Id))
         Assert.Equal("Dokument ist nicht in der Datenbank enthalten", [Call](f, "RemoveFile", Dir & "\c.par"))
+        ' "_" matches only itself, and a longer name that starts with the removed one stays.
+        For Each n As String In {"\d_1.par", "\dx1.par", "\dx1.par.pdf"}
+            AddDok(dlm, Dir & n)
+        Next
+        Assert.Null([Call](f, "RemoveFile", Dir & "\d_1.par"))
+        Assert.Null([Call](f, "RemoveFile", Dir & "\dx1.par"))
+        Assert.Equal(1, Rows(dlm, Dir & "\dx1.par.pdf"))
     End Sub
 End Class
