@@ -2,6 +2,8 @@ Imports FastFinderCommons.Configuration
 
 Friend Class CreateInPlacePartForm
 
+    ' Created with the form, so Load and ButtonAssi_Click find it also when Original was set with
+    ' an unsaved document or not at all.
     Private frmAssiDateiname As New FFedge.frmAssiDateiname
 
     Public Sub New()
@@ -14,12 +16,6 @@ Friend Class CreateInPlacePartForm
     WriteOnly Property Original() As FFDocument
         Set(ByVal Value As FFDocument)
             If Value.isSaved Then
-
-                ' The assistant is created with the form, so Load and ButtonAssi_Click find it
-                ' also when Original was set with an unsaved document or not at all.
-                If Me.frmAssiDateiname Is Nothing Then
-                    Me.frmAssiDateiname = New frmAssiDateiname
-                End If
 
                 Me.tbFilename.Text = ""
                 Me.OriginalFolder = Nothing
