@@ -111,7 +111,7 @@ Module FFSyncMain
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub removeFromDB()
-        Dim myList As Object = New List(Of String)
+        Dim missingFiles As New List(Of String)
         Dim mySql As String
         Dim dr As SqlDataReader
         Try
@@ -124,7 +124,7 @@ Module FFSyncMain
                     ' fail for them. The prefix delete of their base file removes them instead.
                     If CStr(dr.Item(0)).Contains("!") Then Continue Do 'assembly member - see AddSldEdgeDoks
                     If Not System.IO.File.Exists(CStr(dr.Item(0))) Then
-                        myList.add(CStr(dr.Item(0)))
+                        missingFiles.Add(CStr(dr.Item(0)))
                     End If
                 Loop
             Finally
@@ -135,12 +135,12 @@ Module FFSyncMain
         End Try
         ' Deletes run only after the reader has been read to the end and closed, so the table is
         ' not changed while it is being read.
-        For Each f As String In myList
+        For Each f As String In missingFiles
             Dim res As String = DeleteDokFromDB(f)
             If res.Length > 0 Then errorList.Add(New FileError(f, res))
             Application.DoEvents()
         Next
-        myList.Clear()
+        missingFiles.Clear()
     End Sub
 
 
