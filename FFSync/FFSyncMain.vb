@@ -444,7 +444,7 @@ Module FFSyncMain
         Dim isFirmenEig As Boolean = False
         ' For this set on an assembly, no lookup is done. The value stays Nothing and ends up as
         ' "", False or DBNull, depending on the column type below.
-        If pSetName.Equals(SEPropertySetNames(3)) And FileName.ToLower.EndsWith(".asm") Then
+        If pSetName.Equals(SEPropertySetNames(SEPropertySetNameIds.MechanicalModeling)) And FileName.ToLower.EndsWith(".asm") Then
 
         Else
 
@@ -465,7 +465,7 @@ Module FFSyncMain
             Next
         End If
         If isFirmenEig Then
-            If pSetName.Equals(SEPropertySetNames(0)) Then
+            If pSetName.Equals(SEPropertySetNames(SEPropertySetNameIds.Custom)) Then
                 ' The dictionary is built once per document, from the first field that reads this
                 ' set. Later fields only look values up in it.
                 If CustomProperties Is Nothing Then
