@@ -251,7 +251,7 @@ Module FFSyncMain
         Select Case ext
             ' Names starting with "~" are excluded, just as in IsFileToAdd.
             Case ".par", ".psm", ".pwd", ".asm", ".dft"
-                Return Not IO.Path.GetFileName(Filename).StartsWith(CStr("~"))
+                Return Not IO.Path.GetFileName(Filename).StartsWith("~")
             Case Else
                 Return False
         End Select
@@ -260,7 +260,7 @@ Module FFSyncMain
     Private Function IsFileToAdd([Filename] As String) As Boolean
 
         ' Names starting with "~" are skipped, and so is any name without an extension.
-        If Filename.StartsWith(CStr("~")) Then Return False
+        If Filename.StartsWith("~") Then Return False
         Dim extension As String = IO.Path.GetExtension(Filename).ToLower
         If extension.Length = 0 Then Return False
         extension = extension.Substring(1)
@@ -598,7 +598,7 @@ Module FFSyncMain
                 ' A missing Bit value is stored as False, while missing Int and Float values
                 ' become DBNull.
                 If myValue Is Nothing Then
-                    myValue = CBool(False)
+                    myValue = False
                 Else
                     myValue = CBool(myValue)
                 End If
