@@ -345,7 +345,7 @@ Module FFSyncMain
                 theDLM.SQLParam(tsDoks, DFN(DFNint.SEFileVersionCreated), version)
                 oRevManager.GetSavedSEFileVersion(FileName, version)
                 theDLM.SQLParam(tsDoks, DFN(DFNint.SEFileVersionSaved), version)
-                Dim fe As RevisionManager.DocFOPStatus = CType(0, RevisionManager.DocFOPStatus)
+                Dim fopStatus As RevisionManager.DocFOPStatus = CType(0, RevisionManager.DocFOPStatus)
                 ' Only the main file or a non-family document gets the FOP status and its links.
                 ' Members keep status 0 and get no link rows.
                 Dim isMainfileOrNoAsm As Boolean = RemoveMemberName(FileName).Equals(FileName)
@@ -354,9 +354,9 @@ Module FFSyncMain
                     ' The status comes back through the ByRef argument. This reuses version after
                     ' the saved-version parameter was already set.
                     Dim res = oDocument.IsDocumentFOP(version)
-                    fe = CType(version, RevisionManager.DocFOPStatus)
+                    fopStatus = CType(version, RevisionManager.DocFOPStatus)
                 End If
-                theDLM.SQLParam(tsDoks, DFN(DFNint.FOPStatus), fe)
+                theDLM.SQLParam(tsDoks, DFN(DFNint.FOPStatus), fopStatus)
 
                 For Each MyField As FieldSpec In tsDoks.Fields
                     If TypeOf (MyField) Is AdditionalField Then
@@ -618,9 +618,9 @@ Module FFSyncMain
         Dim pStorage As String = Path.GetDirectoryName(ParentFileName)
         For Each oLinkedDocAuto As RevisionManager.Document In oLinkedDocsAuto
             Dim linkFileFullNamePath As String
-            Dim numOcc As Integer
+            Dim fopStatus As Integer
             Dim linkName As String = oLinkedDocAuto.FullName
-            Dim linkDocStatus As Integer = oLinkedDocAuto.IsDocumentFOP(numOcc)
+            Dim linkDocStatus As Integer = oLinkedDocAuto.IsDocumentFOP(fopStatus)
 
             ' 20.3 patch 5.500.17.02.24
             ' DB check aborted sometimes because Link (Linkname) with memberName
@@ -652,13 +652,13 @@ Module FFSyncMain
                 nam = links(linkName)
                 links.Remove(linkName)
                 nam(0) += oLinkedDocAuto.Occurrences
-                If Not nam(1) = numOcc Then
+                If Not nam(1) = fopStatus Then
                     Debug.WriteLine(Now & ": " & linkName & " different FOP - Information")
                 End If
                 links.Add(linkName, nam)
             Else
                 nam(0) = oLinkedDocAuto.Occurrences
-                nam(1) = numOcc
+                nam(1) = fopStatus
                 links.Add(linkName, nam)
             End If
         Next
