@@ -644,22 +644,22 @@ Module FFSyncMain
             End If
             'if datafile does not exist, the fullfileName is treated
 
-            Dim nam As Integer() = New Integer() {0, 0}
+            Dim countAndType As Integer() = New Integer() {0, 0}
 
             ' Repeated links to the same path are merged into one row: occurrences are added up.
             ' The FOP status of the first one is kept, and a different status is only logged.
             If links.ContainsKey(linkName) Then
-                nam = links(linkName)
+                countAndType = links(linkName)
                 links.Remove(linkName)
-                nam(0) += oLinkedDocAuto.Occurrences
-                If Not nam(1) = fopStatus Then
+                countAndType(0) += oLinkedDocAuto.Occurrences
+                If Not countAndType(1) = fopStatus Then
                     Debug.WriteLine(Now & ": " & linkName & " different FOP - Information")
                 End If
-                links.Add(linkName, nam)
+                links.Add(linkName, countAndType)
             Else
-                nam(0) = oLinkedDocAuto.Occurrences
-                nam(1) = fopStatus
-                links.Add(linkName, nam)
+                countAndType(0) = oLinkedDocAuto.Occurrences
+                countAndType(1) = fopStatus
+                links.Add(linkName, countAndType)
             End If
         Next
 
