@@ -441,7 +441,7 @@ Module FFSyncMain
 
         myValue = Nothing
         'summary
-        Dim isFirmenEig As Boolean = False
+        Dim isSetInFile As Boolean = False
         ' For this set on an assembly, no lookup is done. The value stays Nothing and ends up as
         ' "", False or DBNull, depending on the column type below.
         If pSetName.Equals(SEPropertySetNames(SEPropertySetNameIds.MechanicalModeling)) And FileName.ToLower.EndsWith(".asm") Then
@@ -456,15 +456,15 @@ Module FFSyncMain
                 Catch ex As Exception
                     Name = ""
                 End Try
-                ' Only a set that actually exists in the file is read. Otherwise isFirmenEig stays
+                ' Only a set that actually exists in the file is read. Otherwise isSetInFile stays
                 ' False and the field gets its empty value.
                 If Name.Equals(pSetName) Then
-                    isFirmenEig = True
+                    isSetInFile = True
                     Exit For
                 End If
             Next
         End If
-        If isFirmenEig Then
+        If isSetInFile Then
             If pSetName.Equals(SEPropertySetNames(SEPropertySetNameIds.Custom)) Then
                 ' The dictionary is built once per document, from the first field that reads this
                 ' set. Later fields only look values up in it.
