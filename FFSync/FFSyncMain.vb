@@ -866,18 +866,18 @@ Module FFSyncMain
         Dim confSplit() As String = configWatchFolder.Split(";"c)
         Dim confUNC As String = Nothing
         Dim confLocal As String = Nothing
-        Dim WatchFolder As String = ""
+        Dim relativePath As String = ""
         For Each conf As String In confSplit
             If unc.isUNC(conf) Then
                 If confUNC Is Nothing Then confUNC = unc.toUNC(PathToCheck)
                 If confUNC.ToLower.StartsWith(conf.ToLower.Trim) Then
-                    WatchFolder = confUNC.Substring(conf.Trim.Length)
+                    relativePath = confUNC.Substring(conf.Trim.Length)
                     Exit For
                 End If
             Else
                 If confLocal Is Nothing Then confLocal = unc.toLocal(PathToCheck)
                 If confLocal.ToLower.StartsWith(conf.ToLower.Trim) Then
-                    WatchFolder = confLocal.Substring(conf.Trim.Length)
+                    relativePath = confLocal.Substring(conf.Trim.Length)
                     Exit For
                 End If
             End If
@@ -887,21 +887,21 @@ Module FFSyncMain
         ' Example: watch folder "\\srv\cad", file "\\srv\cad\A\B\x.par". The remainder
         ' "\A\B\x.par" loses its leading "\", GetDirectoryName gives "A\B", and the levels become
         ' {"A","B","","",""}.
-        If WatchFolder.StartsWith("\") Then WatchFolder = WatchFolder.Substring(1) ' ab 1.7.2008
-        WatchFolder = IO.Path.GetDirectoryName(WatchFolder)
+        If relativePath.StartsWith("\") Then relativePath = relativePath.Substring(1) ' ab 1.7.2008
+        relativePath = IO.Path.GetDirectoryName(relativePath)
         Dim Ebenen(4) As String
         Ebenen(0) = ""
         Ebenen(1) = ""
         Ebenen(2) = ""
         Ebenen(3) = ""
         Ebenen(4) = ""
-        Dim aktion() As String = WatchFolder.Split("\"c)
-        Dim UBound As Integer = aktion.Length - 1
+        Dim folders() As String = relativePath.Split("\"c)
+        Dim UBound As Integer = folders.Length - 1
         ' Only the first five folder levels are stored, and deeper ones are dropped. A file
         ' directly in the watch folder gets five empty levels.
         If UBound > 4 Then UBound = 4
         For i = 0 To UBound
-            Ebenen(i) = aktion(i)
+            Ebenen(i) = folders(i)
         Next
         Return Ebenen
     End Function
