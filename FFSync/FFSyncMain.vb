@@ -309,10 +309,10 @@ Module FFSyncMain
                 oPropSets = New SolidEdgeFileProperties.PropertySets
                 oPropSets.IsFileFamilyOfAssembly(BaseFileName, IsFileFamilyOfAssembly)
                 Dim membercount As Integer
-                Dim arr As Array = Nothing
+                Dim memberNames As Array = Nothing
                 If IsFileFamilyOfAssembly Then
-                    oPropSets.GetFamilyOfAssemblyMemberNames(BaseFileName, membercount, arr)
-                    For Each member As String In arr
+                    oPropSets.GetFamilyOfAssemblyMemberNames(BaseFileName, membercount, memberNames)
+                    For Each member As String In memberNames
                         coll.Add(BaseFileName & "!" & member)
                     Next
                 End If
