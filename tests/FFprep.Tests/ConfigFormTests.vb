@@ -28,7 +28,7 @@ Public Class ConfigFormTests
     End Function
 
     <Fact>
-    Public Sub Job1_StartGrantsRightsAndCaptionsTabs()
+    Public Sub StartGrantsRightsAndCaptionsTabs()
         Dim dlm As DLM = Prep(), Tabs As String = ""
         Run(dlm, Sub(f)
                      For Each p As TabPage In Ctl(Of TabControl)(f, "tcConfig").TabPages
@@ -41,7 +41,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub Job2_GeneralTabSavedOnOkNotOnCancel()
+    Public Sub GeneralTabSavedOnOkNotOnCancel()
         Dim dlm As DLM = Prep()
         Dim Flag As Boolean = Not Reload().AsBoolean(ConfigItem.RequiredFieldRev)
         Run(dlm, Sub(f)
@@ -62,7 +62,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub Job3_UsersEditedRemovedAndSyncedToServer()
+    Public Sub UsersEditedRemovedAndSyncedToServer()
         Dim dlm As DLM = Prep()
         Dim Anna As String = Seed(dlm, UserGroup.Anwender), Bert As String = Seed(dlm, UserGroup.Anwender)
         ' A language is offered when its text file lies beside the program.
@@ -107,7 +107,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub Job4_TablesListsLabelsAndUserFieldsSaved()
+    Public Sub TablesListsLabelsAndUserFieldsSaved()
         Dim dlm As DLM = Prep()
         Run(dlm, Sub(f)
                      Ctl(Of CheckBox)(f, "cbST1").Checked = True
@@ -130,7 +130,7 @@ Public Class ConfigFormTests
     End Sub
 
     <Fact>
-    Public Sub Job5_MailAccountAndRevisionSchemeSaved()
+    Public Sub MailAccountAndRevisionSchemeSaved()
         Dim dlm As DLM = Prep()
         Run(dlm, Sub(f)
                      Ctl(Of TextBox)(f, "EmailAbsender").Text = "cad" & Id & "@example.org"

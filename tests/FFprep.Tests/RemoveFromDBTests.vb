@@ -34,7 +34,7 @@ Public Class RemoveFromDBTests
     End Function
 
     <Fact>
-    Public Sub Job7_FolderWithSubfoldersRemovedWithCounts()
+    Public Sub FolderWithSubfoldersRemovedWithCounts()
         Dim dlm As DLM = Prep()
         Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ffrm" & Id)
         IO.Directory.CreateDirectory(Dir & "/sub")
@@ -53,7 +53,7 @@ Public Class RemoveFromDBTests
     End Sub
 
     <Fact>
-    Public Sub Job7_SingleFilesStoredByFFSyncRemoved()
+    Public Sub SingleFilesStoredByFFSyncRemoved()
         Dim dlm As DLM = Prep()
         Dim Dir As String = IO.Path.Combine(IO.Path.GetTempPath, "ffone" & Id)
         IO.Directory.CreateDirectory(Dir)
@@ -69,7 +69,7 @@ Public Class RemoveFromDBTests
     End Sub
 
     <Fact>
-    Public Sub Job7_PurgeRemovesRowsOfMissingFilesOnly()
+    Public Sub PurgeRemovesRowsOfMissingFilesOnly()
         Dim dlm As DLM = Prep()
         Dim Kept As String = IO.Path.GetTempFileName
         AddDok(dlm, Kept)
@@ -80,7 +80,7 @@ Public Class RemoveFromDBTests
     End Sub
 
     <Fact>
-    Public Sub Job7_CleanAsksAndDeletesAllRows()
+    Public Sub CleanAsksAndDeletesAllRows()
         Dim dlm As DLM = Prep()
         AddDok(dlm, "/tmp/x" & Id & ".par")
         Dim All As Integer = Rows(dlm, "")
