@@ -26,9 +26,9 @@ Public Class AddUserForm
         Dim trans As TranslationClass = FFPrepMain.trans
         Text = trans.late(335, "Hinzufügen")
         lblName.Text = trans.late(482, "Benutzername:")
-        Dim Text0 As String = cbDomain.Text
+        Dim Domain As String = cbDomain.Text
         If Domains IsNot Nothing Then cbDomain.Items.AddRange(Domains.ToArray)
-        cbDomain.Text = Text0
+        cbDomain.Text = Domain
         BtnOK.Text = trans.late(193, "OK")
         BtnAbbrechen.Text = trans.late(192, "Abbrechen")
         ActiveControl = tbName

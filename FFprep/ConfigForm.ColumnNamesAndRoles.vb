@@ -20,8 +20,8 @@ Partial Public Class ConfigForm
         End If
 
         ' Es muss auch brücksichtigt werden, wenn die Anzeigenamen umbenannt werden.
-        Dim FieldID As FastFinderCommons.DLM.FieldIDs = 0
-        Dim IDTextID As FastFinderCommons.DLM.FieldIDs = 0
+        Dim FieldID As FastFinderCommons.DLM.FieldIDs = DLM.FieldIDs.none
+        Dim IDTextID As FastFinderCommons.DLM.FieldIDs = DLM.FieldIDs.none
 
         If which = ConfigItem.DrawNumber_Name Then
             FieldID = DLM.FieldIDs.DrawNumber
@@ -70,7 +70,7 @@ Partial Public Class ConfigForm
         End If
 
         Dim ColumnInfos As ColumnConfig()
-        ' Both IDs stay 0, which is Nothing for an enum, unless which is one of the label items
+        ' Both IDs stay none (0, Nothing for an enum) unless which is one of the label items
         ' above. The If/ElseIf chain sets at most one of them, so each event renames only one kind
         ' of column.
         If FieldID <> Nothing Or IDTextID <> Nothing Then

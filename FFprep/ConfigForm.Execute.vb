@@ -275,8 +275,8 @@ Partial Public Class ConfigForm
         End Try
 
         Try
-            Dim sql7 = "DROP LOGIN [" & Replace(VBUserName, "]", "]]") & "]"
-            _dlm.SQLExecute(sql7, 1, "DLM_SE", Nothing)
+            Dim sql = "DROP LOGIN [" & Replace(VBUserName, "]", "]]") & "]"
+            _dlm.SQLExecute(sql, 1, "DLM_SE", Nothing)
         Catch ex As SqlException
             ExceptionBox("DB.LOGIN.DROP", ex)
         End Try

@@ -190,7 +190,7 @@ Public Class RemoveFromDBForm
                 ' Cleared first so the purge list replaces any earlier selection instead of
                 ' appending to it.
                 SelectedFiles.Clear()
-                Dim Drs As SqlDataReader = _dlm.SQLExecute("SELECT " & FastFinderCommons.DLM.DFN(9) & " FROM " & FastFinderCommons.DLM.tsDoks.Name, 3, "DLM_SE", Nothing)
+                Dim Drs As SqlDataReader = _dlm.SQLExecute("SELECT " & FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.Path_and_filename) & " FROM " & FastFinderCommons.DLM.tsDoks.Name, 3, "DLM_SE", Nothing)
                 Try
                     While Drs.Read()
                         ' Keeps only non-null paths without "!" whose file is gone from disk. Rows
@@ -224,7 +224,7 @@ Public Class RemoveFromDBForm
             Cursor = Cursors.WaitCursor
             Try
                 SelectedFiles.Clear()
-                Dim Drs As SqlDataReader = _dlm.SQLExecute("SELECT " & FastFinderCommons.DLM.DFN(9) & " from " & FastFinderCommons.DLM.tsDoks.Name, 3, "DLM_SE", Nothing)
+                Dim Drs As SqlDataReader = _dlm.SQLExecute("SELECT " & FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.Path_and_filename) & " from " & FastFinderCommons.DLM.tsDoks.Name, 3, "DLM_SE", Nothing)
                 Try
                     While Drs.Read()
                         If Not Drs(0) Is DBNull.Value Then
@@ -370,7 +370,7 @@ Public Class RemoveFromDBForm
         ' names that start with it. Single quotes are doubled to keep the literal closed, and
         ' [, % and _ are bracketed so they match literally.
         Dim Pattern As String = Filename.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
-        cString = String.Concat("DELETE FROM ", FastFinderCommons.DLM.tsDoks.Name, " WHERE ", FastFinderCommons.DLM.DFN(9), " LIKE '", Pattern, "' OR ", FastFinderCommons.DLM.DFN(9), " LIKE '", Pattern, "!%'")
+        cString = String.Concat("DELETE FROM ", FastFinderCommons.DLM.tsDoks.Name, " WHERE ", FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.Path_and_filename), " LIKE '", Pattern, "' OR ", FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.Path_and_filename), " LIKE '", Pattern, "!%'")
         Try
             If CInt(_dlm.SQLExecute(cString, 1, "DLM_SE", Nothing)) = 0 Then
                 ' When nothing matched and the name has "!" after its first character, it counts
@@ -378,9 +378,9 @@ Public Class RemoveFromDBForm
                 ' checksum.
                 If Filename.IndexOf("!") > 0 Then Return Nothing
                 ' Fallback for rows whose path no longer matches: delete by the filename's
-                ' checksum in DFN(10), passed as a parameter instead of spliced into the SQL.
-                _dlm.SQLParam(FastFinderCommons.DLM.tsDoks, FastFinderCommons.DLM.DFN(10), FastFinderCommons.DLM.Checksum(Filename))
-                cString = "DELETE FROM " & FastFinderCommons.DLM.tsDoks.Name & String.Format(" WHERE {0} LIKE @{0}", FastFinderCommons.DLM.DFN(10))
+                ' checksum in ChkSumAll, passed as a parameter instead of spliced into the SQL.
+                _dlm.SQLParam(FastFinderCommons.DLM.tsDoks, FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.ChkSumAll), FastFinderCommons.DLM.Checksum(Filename))
+                cString = "DELETE FROM " & FastFinderCommons.DLM.tsDoks.Name & String.Format(" WHERE {0} LIKE @{0}", FastFinderCommons.DLM.DFN(FastFinderCommons.DLM.DFNint.ChkSumAll))
                 If CInt(_dlm.SQLExecute(cString, 1, "DLM_SE", Nothing)) = 0 Then
                     Error_ = trans.late(677, "Dokument ist nicht in der Datenbank enthalten")
                 Else
