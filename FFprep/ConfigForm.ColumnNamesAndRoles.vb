@@ -90,8 +90,7 @@ Partial Public Class ConfigForm
                                 ' Englisch
                                 Dim OldLang As String = trans.Language
                                 trans.Language = TempConfig.AsString(ConfigItem.Language, user)
-                                Dim tID As Integer = DLM.tID(FieldID)
-                                CC.UserFriendlyName = trans.late(tID, "can not happen")
+                                CC.UserFriendlyName = trans.late(DLM.tID(FieldID), "can not happen")
                                 trans.Language = OldLang
                             End If
                             ColumnInfos(i) = CC

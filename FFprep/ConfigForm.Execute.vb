@@ -291,8 +291,7 @@ Partial Public Class ConfigForm
             ' An empty string leaves List.Items unchanged. Otherwise "C:\a;D:\b" gives two
             ' entries.
             If DA.Length > 0 Then
-                Dim DirArr() As String = DA.Split(";"c)
-                List.Items = DirArr
+                List.Items = DA.Split(";"c)
             End If
         Else
             List.Items = TempConfig.AsObject(CI)

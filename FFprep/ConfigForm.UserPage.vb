@@ -34,14 +34,12 @@ Partial Public Class ConfigForm
                 Me.cbGroup.SelectedIndex = Gruppe
                 Me.cbGroup.Enabled = True
 
-                Dim eMail As String = TempConfig.AsString(Configuration.ConfigItem.UserEMail, Username)
-                Me.tbEMail.Text = eMail
+                Me.tbEMail.Text = TempConfig.AsString(Configuration.ConfigItem.UserEMail, Username)
                 Me.tbEMail.Enabled = True
 
                 Me.cbSprache.SelectedItem = TempConfig.AsString(Configuration.ConfigItem.UserLanguage, Username)
 
-                Dim Alias_ As String = TempConfig.AsString(Configuration.ConfigItem.UserAlias, Username)
-                Me.tbAlias.Text = Alias_
+                Me.tbAlias.Text = TempConfig.AsString(Configuration.ConfigItem.UserAlias, Username)
                 Me.tbAlias.Enabled = True
 
                 Me.BtnEntfernen.Enabled = True
@@ -62,12 +60,10 @@ Partial Public Class ConfigForm
                 Me.cbGroup.Enabled = False
 
                 Me.tbEMail.Enabled = False
-                Dim eMail As String = ""
-                Me.tbEMail.Text = eMail
+                Me.tbEMail.Text = ""
 
                 Me.tbAlias.Enabled = False
-                Dim Alias_ As String = ""
-                Me.tbAlias.Text = Alias_
+                Me.tbAlias.Text = ""
 
                 Me.cbSprache.SelectedItem = TempConfig.AsString(Configuration.ConfigItem.UserLanguage, "")
 
@@ -308,8 +304,7 @@ Partial Public Class ConfigForm
 
             If TempConfig.IsSet(Configuration.ConfigItem.AnwenderPermissions, Username) Then
                 Dim Rechte As Configuration.AnwenderPermissions = _
-                   CType(TempConfig.AsObject(Configuration.ConfigItem.AnwenderPermissions, Username),  _
-                              Global.FastFinderCommons.Configuration.AnwenderPermissions)
+                   TempConfig.AsObject(Configuration.ConfigItem.AnwenderPermissions, Username)
 
                 Rechte.MayDeleteStatus(0) = Me.AnwenderStatus0Perm.Permission
                 Rechte.MayDeleteStatus(1) = Me.AnwenderStatus1Perm.Permission
@@ -394,8 +389,7 @@ Partial Public Class ConfigForm
 
             If TempConfig.IsSet(Configuration.ConfigItem.PrueferPermissions, Username) Then
                 Dim Rechte As Configuration.PrueferPermissions = _
-                   CType(TempConfig.AsObject(Configuration.ConfigItem.PrueferPermissions, Username),  _
-                       Global.FastFinderCommons.Configuration.PrueferPermissions)
+                   TempConfig.AsObject(Configuration.ConfigItem.PrueferPermissions, Username)
 
                 Rechte.MayDeleteStatus(0) = Me.PrueferStatus0Perm.Permission
                 Rechte.MayDeleteStatus(1) = Me.PrueferStatus1Perm.Permission
@@ -452,8 +446,7 @@ Partial Public Class ConfigForm
 
             If TempConfig.IsSet(Configuration.ConfigItem.ViewerPermissions, Username) Then
                 Dim Rechte As Configuration.ViewerPermissions = _
-                   CType(TempConfig.AsObject(Configuration.ConfigItem.ViewerPermissions, Username),  _
-                      Global.FastFinderCommons.Configuration.ViewerPermissions)
+                   TempConfig.AsObject(Configuration.ConfigItem.ViewerPermissions, Username)
 
                 Rechte.MayViewStatus(0) = Me.CheckBoxViewerStatus1.Checked
                 Rechte.MayViewStatus(1) = Me.CheckBoxViewerStatus2.Checked
@@ -607,7 +600,7 @@ Partial Public Class ConfigForm
                     If CType(ausgewählt.Tag, Integer) = -1 Then
                         Dim Username As String = ausgewählt.Text
                         Dim Items() As Configuration.ConfigItem = _
-                            CType([Enum].GetValues(GetType(Configuration.ConfigItem)), Global.System.Array)
+                            [Enum].GetValues(GetType(Configuration.ConfigItem))
                         For index As Integer = 0 To Items.Length - 1
                             If TempConfig.IsSet(Items(index), Username) Then
                                 ' Every set item is copied except e-mail, alias and password,
@@ -644,7 +637,7 @@ Partial Public Class ConfigForm
                 If MsgBox(String.Format(trans.late(549, "Benutzer '{0}' unwiederruflich löschen?"), ausgewählt.Text), MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo, trans.late(550, "Bestätigen")) = MsgBoxResult.Yes Then
 
                     Dim Items() As Configuration.ConfigItem = _
-                       CType([Enum].GetValues(GetType(Configuration.ConfigItem)), Global.System.Array)
+                       [Enum].GetValues(GetType(Configuration.ConfigItem))
                     For index As Integer = 0 To Items.Length - 1
                         ' Every item stored under the name is unset, not only the group.
                         If TempConfig.IsSet(Items(index), ausgewählt.Text) Then

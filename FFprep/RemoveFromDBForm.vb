@@ -261,9 +261,7 @@ Public Class RemoveFromDBForm
                 If MsgBox(String.Format(trans.late(675, "Die ausgewählten {0} Dokumente wirklich aus der Datenbank entfernen?"), ""),
                                      MsgBoxStyle.Critical Or MsgBoxStyle.YesNo, trans.late(676, "Wirklich löschen?")) = MsgBoxResult.Yes Then
                     Try
-                        Dim SqlText As String
-                        SqlText = "DELETE FROM " & FastFinderCommons.DLM.tsDoks.Name
-                        DeletedCount = _dlm.SQLExecute(SqlText, 1, "DLM_SE", Nothing)
+                        DeletedCount = _dlm.SQLExecute("DELETE FROM " & FastFinderCommons.DLM.tsDoks.Name, 1, "DLM_SE", Nothing)
                     Catch ex As Exception
                         FastFinderCommons.Utils.ExceptionBox(trans.late(663, "Alle Dokumente aus der Datenbank entfernen"), ex)
                     Finally
@@ -398,6 +396,6 @@ Public Class RemoveFromDBForm
     Private Sub ButtonSeeErrors_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonSeeErrors.Click
         Dim ErrorsForm As New SelectedFilesErrorsForm
         ErrorsForm.ShowRetryButton = False
-        Dim StillFailed As ArrayList = ErrorsForm.Execute(ErrorsList, Config.firstWatchFolder(), trans)
+        ErrorsForm.Execute(ErrorsList, Config.firstWatchFolder(), trans)
     End Sub
 End Class
