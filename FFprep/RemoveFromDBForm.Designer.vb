@@ -72,7 +72,7 @@ Partial Class RemoveFromDBForm
         Me.Label14 = New System.Windows.Forms.Label
         Me.LabelSuccessFiles = New System.Windows.Forms.Label
         Me.PanelPages.SuspendLayout()
-        Me.Panel5.SuspendLayout()
+        Me.PanelContent.SuspendLayout()
         Me.PagesControl.SuspendLayout()
         Me.PageSelectFiles.SuspendLayout()
         Me.PanelSelectedFiles.SuspendLayout()
@@ -84,9 +84,9 @@ Partial Class RemoveFromDBForm
         '
         Me.PanelPages.Size = New System.Drawing.Size(442, 234)
         '
-        'Panel5
+        'PanelContent
         '
-        Me.Panel5.Size = New System.Drawing.Size(442, 294)
+        Me.PanelContent.Size = New System.Drawing.Size(442, 294)
         '
         'PagesControl
         '
@@ -347,7 +347,7 @@ Partial Class RemoveFromDBForm
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Dokumente aus der Datenbank entfernen"
         Me.PanelPages.ResumeLayout(False)
-        Me.Panel5.ResumeLayout(False)
+        Me.PanelContent.ResumeLayout(False)
         Me.PagesControl.ResumeLayout(False)
         Me.PageSelectFiles.ResumeLayout(False)
         Me.PanelSelectedFiles.ResumeLayout(False)

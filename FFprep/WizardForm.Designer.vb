@@ -2,7 +2,7 @@ Partial Class WizardForm
     Inherits Form
 
     Protected PanelHeader As New Panel
-    Protected Panel5 As New Panel
+    Protected PanelContent As New Panel
     Protected PanelPages As New Panel
     Protected PagesControl As New TabControl
     Private LabelTitle As New Label
@@ -25,14 +25,14 @@ Partial Class WizardForm
         PanelHeader.Controls.AddRange(New Control() {LabelTitle, LabelDescription})
         PanelPages.Dock = DockStyle.Fill
         PanelPages.Controls.Add(PagesControl)
-        Panel5.Dock = DockStyle.Fill
-        Panel5.Controls.AddRange(New Control() {PanelPages, PanelHeader})
+        PanelContent.Dock = DockStyle.Fill
+        PanelContent.Controls.AddRange(New Control() {PanelPages, PanelHeader})
         ButtonBack.SetBounds(192, 8, 75, 23)
         ButtonNext.SetBounds(270, 8, 75, 23)
         ButtonCancel.SetBounds(356, 8, 75, 23)
         PanelButtons.Dock = DockStyle.Bottom
         PanelButtons.Height = 40
         PanelButtons.Controls.AddRange(New Control() {ButtonBack, ButtonNext, ButtonCancel})
-        Controls.AddRange(New Control() {Panel5, PanelButtons})
+        Controls.AddRange(New Control() {PanelContent, PanelButtons})
     End Sub
 End Class
