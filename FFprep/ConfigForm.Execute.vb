@@ -37,7 +37,7 @@ Partial Public Class ConfigForm
         DuringInit = True
 
 
-        With ListView1
+        With lvBenutzer
             .BeginUpdate()
             .Items.Clear()
             ' Four group rows come first and hold their UserGroup in Tag. Named user rows hold -1.
@@ -55,8 +55,8 @@ Partial Public Class ConfigForm
             Next
 
             ' A width of -1 sizes each column to its longest item.
-            ColumnHeader1.Width = -1
-            ColumnHeader2.Width = -1
+            ColumnHeaderName.Width = -1
+            ColumnHeaderGruppe.Width = -1
             .EndUpdate()
         End With
 
@@ -469,12 +469,12 @@ Partial Public Class ConfigForm
         Item.Tag = Group
     End Sub
 
-    Private Sub ColumnClick(ByVal o As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListView1.ColumnClick
+    Private Sub ColumnClick(ByVal o As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles lvBenutzer.ColumnClick
         ' Any column toggles the sort. The ListView sorts by item text, that is, the first column.
-        If ListView1.Sorting = Windows.Forms.SortOrder.None Then
-            ListView1.Sorting = Windows.Forms.SortOrder.Ascending
+        If lvBenutzer.Sorting = Windows.Forms.SortOrder.None Then
+            lvBenutzer.Sorting = Windows.Forms.SortOrder.Ascending
         Else
-            ListView1.Sorting = Windows.Forms.SortOrder.None
+            lvBenutzer.Sorting = Windows.Forms.SortOrder.None
         End If
     End Sub
 

@@ -5,10 +5,10 @@ Partial Class ConfigForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ConfigForm))
-        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.PanelButtons = New System.Windows.Forms.Panel
         Me.BtnAbbrechen = New System.Windows.Forms.Button
         Me.BtnOK = New System.Windows.Forms.Button
-        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.PanelUserDetails = New System.Windows.Forms.Panel
         Me.PanelSelection = New System.Windows.Forms.Panel
         Me.PanelPages = New System.Windows.Forms.Panel
         Me.gbAnwenderOptions = New System.Windows.Forms.GroupBox
@@ -50,7 +50,7 @@ Partial Class ConfigForm
         Me.CheckBoxViewerStatus3 = New System.Windows.Forms.CheckBox
         Me.CheckBoxViewerStatus2 = New System.Windows.Forms.CheckBox
         Me.CheckBoxViewerStatus1 = New System.Windows.Forms.CheckBox
-        Me.Panel6 = New System.Windows.Forms.Panel
+        Me.PanelUserHeader = New System.Windows.Forms.Panel
         Me.cbSprache = New System.Windows.Forms.ComboBox
         Me.Label45 = New System.Windows.Forms.Label
         Me.ButtonImportUserXLS = New System.Windows.Forms.Button
@@ -64,12 +64,12 @@ Partial Class ConfigForm
         Me.cbGroup = New System.Windows.Forms.ComboBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.LabelNoSelection = New System.Windows.Forms.Label
-        Me.Panel1 = New System.Windows.Forms.Panel
-        Me.Panel4 = New System.Windows.Forms.Panel
-        Me.ListView1 = New System.Windows.Forms.ListView
-        Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader
-        Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader
-        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.PanelUsers = New System.Windows.Forms.Panel
+        Me.PanelUserList = New System.Windows.Forms.Panel
+        Me.lvBenutzer = New System.Windows.Forms.ListView
+        Me.ColumnHeaderName = New System.Windows.Forms.ColumnHeader
+        Me.ColumnHeaderGruppe = New System.Windows.Forms.ColumnHeader
+        Me.PanelUserButtons = New System.Windows.Forms.Panel
         Me.BtnEntfernen = New System.Windows.Forms.Button
         Me.BtnHinzufuegen = New System.Windows.Forms.Button
         Me.tcConfig = New System.Windows.Forms.TabControl
@@ -203,8 +203,8 @@ Partial Class ConfigForm
         Me.rbOlderRevisionsShowDimmed = New System.Windows.Forms.RadioButton
         Me.rbOlderRevisionsHide = New System.Windows.Forms.RadioButton
         Me.FolderBrowserDialog1 = New System.Windows.Forms.FolderBrowserDialog
-        Me.Panel2.SuspendLayout()
-        Me.Panel3.SuspendLayout()
+        Me.PanelButtons.SuspendLayout()
+        Me.PanelUserDetails.SuspendLayout()
         Me.PanelSelection.SuspendLayout()
         Me.PanelPages.SuspendLayout()
         Me.gbAnwenderOptions.SuspendLayout()
@@ -214,10 +214,10 @@ Partial Class ConfigForm
         Me.gbAdminOptions.SuspendLayout()
         Me.gbViewerOptions.SuspendLayout()
         Me.gbBetrachterOptionen.SuspendLayout()
-        Me.Panel6.SuspendLayout()
-        Me.Panel1.SuspendLayout()
-        Me.Panel4.SuspendLayout()
-        Me.Panel5.SuspendLayout()
+        Me.PanelUserHeader.SuspendLayout()
+        Me.PanelUsers.SuspendLayout()
+        Me.PanelUserList.SuspendLayout()
+        Me.PanelUserButtons.SuspendLayout()
         Me.tcConfig.SuspendLayout()
         Me.tpSonstiges.SuspendLayout()
         Me.gbLizenz.SuspendLayout()
@@ -245,15 +245,15 @@ Partial Class ConfigForm
         Me.gbOlderRevisions.SuspendLayout()
         Me.SuspendLayout()
         '
-        'Panel2
+        'PanelButtons
         '
-        Me.Panel2.Controls.Add(Me.BtnAbbrechen)
-        Me.Panel2.Controls.Add(Me.BtnOK)
-        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Panel2.Location = New System.Drawing.Point(8, 496)
-        Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(603, 32)
-        Me.Panel2.TabIndex = 1
+        Me.PanelButtons.Controls.Add(Me.BtnAbbrechen)
+        Me.PanelButtons.Controls.Add(Me.BtnOK)
+        Me.PanelButtons.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.PanelButtons.Location = New System.Drawing.Point(8, 496)
+        Me.PanelButtons.Name = "PanelButtons"
+        Me.PanelButtons.Size = New System.Drawing.Size(603, 32)
+        Me.PanelButtons.TabIndex = 1
         '
         'BtnAbbrechen
         '
@@ -277,20 +277,20 @@ Partial Class ConfigForm
         Me.BtnOK.TabIndex = 0
         Me.BtnOK.Text = "OK"
         '
-        'Panel3
+        'PanelUserDetails
         '
-        Me.Panel3.Controls.Add(Me.PanelSelection)
-        Me.Panel3.Controls.Add(Me.LabelNoSelection)
-        Me.Panel3.Dock = System.Windows.Forms.DockStyle.Right
-        Me.Panel3.Location = New System.Drawing.Point(279, 4)
-        Me.Panel3.Name = "Panel3"
-        Me.Panel3.Size = New System.Drawing.Size(312, 454)
-        Me.Panel3.TabIndex = 1
+        Me.PanelUserDetails.Controls.Add(Me.PanelSelection)
+        Me.PanelUserDetails.Controls.Add(Me.LabelNoSelection)
+        Me.PanelUserDetails.Dock = System.Windows.Forms.DockStyle.Right
+        Me.PanelUserDetails.Location = New System.Drawing.Point(279, 4)
+        Me.PanelUserDetails.Name = "PanelUserDetails"
+        Me.PanelUserDetails.Size = New System.Drawing.Size(312, 454)
+        Me.PanelUserDetails.TabIndex = 1
         '
         'PanelSelection
         '
         Me.PanelSelection.Controls.Add(Me.PanelPages)
-        Me.PanelSelection.Controls.Add(Me.Panel6)
+        Me.PanelSelection.Controls.Add(Me.PanelUserHeader)
         Me.PanelSelection.Dock = System.Windows.Forms.DockStyle.Fill
         Me.PanelSelection.Location = New System.Drawing.Point(0, 32)
         Me.PanelSelection.Name = "PanelSelection"
@@ -717,25 +717,25 @@ Partial Class ConfigForm
         Me.CheckBoxViewerStatus1.Size = New System.Drawing.Size(16, 16)
         Me.CheckBoxViewerStatus1.TabIndex = 4
         '
-        'Panel6
+        'PanelUserHeader
         '
-        Me.Panel6.Controls.Add(Me.cbSprache)
-        Me.Panel6.Controls.Add(Me.Label45)
-        Me.Panel6.Controls.Add(Me.ButtonImportUserXLS)
-        Me.Panel6.Controls.Add(Me.tbAlias)
-        Me.Panel6.Controls.Add(Me.Label40)
-        Me.Panel6.Controls.Add(Me.tbEMail)
-        Me.Panel6.Controls.Add(Me.Label35)
-        Me.Panel6.Controls.Add(Me.CBStandardBeibehalten)
-        Me.Panel6.Controls.Add(Me.tbUsername)
-        Me.Panel6.Controls.Add(Me.Label2)
-        Me.Panel6.Controls.Add(Me.cbGroup)
-        Me.Panel6.Controls.Add(Me.Label1)
-        Me.Panel6.Dock = System.Windows.Forms.DockStyle.Top
-        Me.Panel6.Location = New System.Drawing.Point(0, 0)
-        Me.Panel6.Name = "Panel6"
-        Me.Panel6.Size = New System.Drawing.Size(312, 170)
-        Me.Panel6.TabIndex = 0
+        Me.PanelUserHeader.Controls.Add(Me.cbSprache)
+        Me.PanelUserHeader.Controls.Add(Me.Label45)
+        Me.PanelUserHeader.Controls.Add(Me.ButtonImportUserXLS)
+        Me.PanelUserHeader.Controls.Add(Me.tbAlias)
+        Me.PanelUserHeader.Controls.Add(Me.Label40)
+        Me.PanelUserHeader.Controls.Add(Me.tbEMail)
+        Me.PanelUserHeader.Controls.Add(Me.Label35)
+        Me.PanelUserHeader.Controls.Add(Me.CBStandardBeibehalten)
+        Me.PanelUserHeader.Controls.Add(Me.tbUsername)
+        Me.PanelUserHeader.Controls.Add(Me.Label2)
+        Me.PanelUserHeader.Controls.Add(Me.cbGroup)
+        Me.PanelUserHeader.Controls.Add(Me.Label1)
+        Me.PanelUserHeader.Dock = System.Windows.Forms.DockStyle.Top
+        Me.PanelUserHeader.Location = New System.Drawing.Point(0, 0)
+        Me.PanelUserHeader.Name = "PanelUserHeader"
+        Me.PanelUserHeader.Size = New System.Drawing.Size(312, 170)
+        Me.PanelUserHeader.TabIndex = 0
         '
         'cbSprache
         '
@@ -862,56 +862,56 @@ Partial Class ConfigForm
         Me.LabelNoSelection.Text = "Wählen Sie einen Benutzer aus"
         Me.LabelNoSelection.TextAlign = System.Drawing.ContentAlignment.BottomCenter
         '
-        'Panel1
+        'PanelUsers
         '
-        Me.Panel1.Controls.Add(Me.Panel4)
-        Me.Panel1.Controls.Add(Me.Panel5)
-        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Panel1.Location = New System.Drawing.Point(4, 4)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(272, 454)
-        Me.Panel1.TabIndex = 0
+        Me.PanelUsers.Controls.Add(Me.PanelUserList)
+        Me.PanelUsers.Controls.Add(Me.PanelUserButtons)
+        Me.PanelUsers.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelUsers.Location = New System.Drawing.Point(4, 4)
+        Me.PanelUsers.Name = "PanelUsers"
+        Me.PanelUsers.Size = New System.Drawing.Size(272, 454)
+        Me.PanelUsers.TabIndex = 0
         '
-        'Panel4
+        'PanelUserList
         '
-        Me.Panel4.Controls.Add(Me.ListView1)
-        Me.Panel4.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.Panel4.Location = New System.Drawing.Point(0, 0)
-        Me.Panel4.Name = "Panel4"
-        Me.Panel4.Size = New System.Drawing.Size(272, 414)
-        Me.Panel4.TabIndex = 1
+        Me.PanelUserList.Controls.Add(Me.lvBenutzer)
+        Me.PanelUserList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.PanelUserList.Location = New System.Drawing.Point(0, 0)
+        Me.PanelUserList.Name = "PanelUserList"
+        Me.PanelUserList.Size = New System.Drawing.Size(272, 414)
+        Me.PanelUserList.TabIndex = 1
         '
-        'ListView1
+        'lvBenutzer
         '
-        Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeader1, Me.ColumnHeader2})
-        Me.ListView1.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ListView1.FullRowSelect = True
-        Me.ListView1.HideSelection = False
-        Me.ListView1.Location = New System.Drawing.Point(0, 0)
-        Me.ListView1.MultiSelect = False
-        Me.ListView1.Name = "ListView1"
-        Me.ListView1.Size = New System.Drawing.Size(272, 414)
-        Me.ListView1.TabIndex = 0
-        Me.ListView1.UseCompatibleStateImageBehavior = False
-        Me.ListView1.View = System.Windows.Forms.View.Details
+        Me.lvBenutzer.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.ColumnHeaderName, Me.ColumnHeaderGruppe})
+        Me.lvBenutzer.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lvBenutzer.FullRowSelect = True
+        Me.lvBenutzer.HideSelection = False
+        Me.lvBenutzer.Location = New System.Drawing.Point(0, 0)
+        Me.lvBenutzer.MultiSelect = False
+        Me.lvBenutzer.Name = "lvBenutzer"
+        Me.lvBenutzer.Size = New System.Drawing.Size(272, 414)
+        Me.lvBenutzer.TabIndex = 0
+        Me.lvBenutzer.UseCompatibleStateImageBehavior = False
+        Me.lvBenutzer.View = System.Windows.Forms.View.Details
         '
-        'ColumnHeader1
+        'ColumnHeaderName
         '
-        Me.ColumnHeader1.Text = "Name"
+        Me.ColumnHeaderName.Text = "Name"
         '
-        'ColumnHeader2
+        'ColumnHeaderGruppe
         '
-        Me.ColumnHeader2.Text = "Gruppe"
+        Me.ColumnHeaderGruppe.Text = "Gruppe"
         '
-        'Panel5
+        'PanelUserButtons
         '
-        Me.Panel5.Controls.Add(Me.BtnEntfernen)
-        Me.Panel5.Controls.Add(Me.BtnHinzufuegen)
-        Me.Panel5.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Panel5.Location = New System.Drawing.Point(0, 414)
-        Me.Panel5.Name = "Panel5"
-        Me.Panel5.Size = New System.Drawing.Size(272, 40)
-        Me.Panel5.TabIndex = 3
+        Me.PanelUserButtons.Controls.Add(Me.BtnEntfernen)
+        Me.PanelUserButtons.Controls.Add(Me.BtnHinzufuegen)
+        Me.PanelUserButtons.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.PanelUserButtons.Location = New System.Drawing.Point(0, 414)
+        Me.PanelUserButtons.Name = "PanelUserButtons"
+        Me.PanelUserButtons.Size = New System.Drawing.Size(272, 40)
+        Me.PanelUserButtons.TabIndex = 3
         '
         'BtnEntfernen
         '
@@ -1110,9 +1110,9 @@ Partial Class ConfigForm
         '
         'tpBenutzer
         '
-        Me.tpBenutzer.Controls.Add(Me.Panel1)
+        Me.tpBenutzer.Controls.Add(Me.PanelUsers)
         Me.tpBenutzer.Controls.Add(Me.Splitter1)
-        Me.tpBenutzer.Controls.Add(Me.Panel3)
+        Me.tpBenutzer.Controls.Add(Me.PanelUserDetails)
         Me.tpBenutzer.Location = New System.Drawing.Point(4, 22)
         Me.tpBenutzer.Name = "tpBenutzer"
         Me.tpBenutzer.Padding = New System.Windows.Forms.Padding(4)
@@ -2333,7 +2333,7 @@ Partial Class ConfigForm
         Me.CancelButton = Me.BtnAbbrechen
         Me.ClientSize = New System.Drawing.Size(619, 536)
         Me.Controls.Add(Me.tcConfig)
-        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.PanelButtons)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
@@ -2342,8 +2342,8 @@ Partial Class ConfigForm
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "Configuration"
-        Me.Panel2.ResumeLayout(False)
-        Me.Panel3.ResumeLayout(False)
+        Me.PanelButtons.ResumeLayout(False)
+        Me.PanelUserDetails.ResumeLayout(False)
         Me.PanelSelection.ResumeLayout(False)
         Me.PanelPages.ResumeLayout(False)
         Me.gbAnwenderOptions.ResumeLayout(False)
@@ -2353,11 +2353,11 @@ Partial Class ConfigForm
         Me.gbAdminOptions.ResumeLayout(False)
         Me.gbViewerOptions.ResumeLayout(False)
         Me.gbBetrachterOptionen.ResumeLayout(False)
-        Me.Panel6.ResumeLayout(False)
-        Me.Panel6.PerformLayout()
-        Me.Panel1.ResumeLayout(False)
-        Me.Panel4.ResumeLayout(False)
-        Me.Panel5.ResumeLayout(False)
+        Me.PanelUserHeader.ResumeLayout(False)
+        Me.PanelUserHeader.PerformLayout()
+        Me.PanelUsers.ResumeLayout(False)
+        Me.PanelUserList.ResumeLayout(False)
+        Me.PanelUserButtons.ResumeLayout(False)
         Me.tcConfig.ResumeLayout(False)
         Me.tpSonstiges.ResumeLayout(False)
         Me.gbLizenz.ResumeLayout(False)

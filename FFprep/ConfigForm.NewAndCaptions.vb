@@ -57,7 +57,7 @@ Partial Public Class ConfigForm
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
 
-        DefaultUserFont = New Font(ListView1.Font, FontStyle.Bold)
+        DefaultUserFont = New Font(lvBenutzer.Font, FontStyle.Bold)
 
 
         With cbGroup
@@ -254,8 +254,8 @@ Partial Public Class ConfigForm
         Label1.Text = trans.late(483, "Benutzergruppe:")
         LabelNoSelection.Text = trans.late(484, "Wählen Sie einen Benutzer aus")
 
-        ColumnHeader1.Text = trans.late(175, "Name")
-        ColumnHeader2.Text = trans.late(485, "Gruppe")
+        ColumnHeaderName.Text = trans.late(175, "Name")
+        ColumnHeaderGruppe.Text = trans.late(485, "Gruppe")
         BtnEntfernen.Text = trans.late(416, "Entfernen")
         BtnHinzufuegen.Text = trans.late(486, "Hinzufügen...")
 

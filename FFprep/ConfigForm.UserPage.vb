@@ -3,14 +3,14 @@ Imports FastFinderCommons
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListView1.SelectedIndexChanged
+    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lvBenutzer.SelectedIndexChanged
         ' Stops the handlers below from writing back the values being loaded. Setting cbGroup,
         ' CBStandardBeibehalten, the check boxes and the text boxes here raises their change
         ' events.
         DuringSet = True
 
-        If ListView1.SelectedItems.Count > 0 Then
-            Dim ausgewählt As ListViewItem = ListView1.SelectedItems(0)
+        If lvBenutzer.SelectedItems.Count > 0 Then
+            Dim ausgewählt As ListViewItem = lvBenutzer.SelectedItems(0)
             Dim Username As String
             Dim Gruppe As Configuration.UserGroup
 
@@ -186,10 +186,10 @@ Partial Public Class ConfigForm
         ' The start values -3 and -1 offset the group entries listed beside the users. For
         ' example, four group rows (one shown as viewer), three users and two viewers give
         ' anzahlUser 3 and anzahlViewer 2.
-        For index As Integer = 0 To ListView1.Items.Count - 1
+        For index As Integer = 0 To lvBenutzer.Items.Count - 1
             ' A row counts as a viewer only when its second column equals this translated text
             ' exactly; every other row counts toward users.
-            If ListView1.Items(index).SubItems(1).Text = trans.late(542, "Betrachter") Then
+            If lvBenutzer.Items(index).SubItems(1).Text = trans.late(542, "Betrachter") Then
                 anzahlViewer += 1
             Else
                 anzahlUser += 1
@@ -224,8 +224,8 @@ Partial Public Class ConfigForm
     End Sub
 
     Private Sub ComboBoxGroup_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbGroup.SelectedIndexChanged
-        If ListView1.SelectedItems.Count > 0 Then
-            Dim ausgewählt As ListViewItem = ListView1.SelectedItems(0)
+        If lvBenutzer.SelectedItems.Count > 0 Then
+            Dim ausgewählt As ListViewItem = lvBenutzer.SelectedItems(0)
             ' markierter Eintrag ist ein Benutzer
             If CType(ausgewählt.Tag, Integer) = -1 Then
                 Dim Username As String = ausgewählt.Text
@@ -237,7 +237,7 @@ Partial Public Class ConfigForm
                     TempConfig.AsObject(Configuration.ConfigItem.UserGroup, Username) = newValue
                     ' Refreshes the panel so the option box and the permissions of the new group
                     ' show.
-                    Me.ListView1_SelectedIndexChanged(Me.ListView1, Nothing)
+                    Me.ListView1_SelectedIndexChanged(Me.lvBenutzer, Nothing)
                 End If
             End If
         End If
@@ -290,7 +290,7 @@ Partial Public Class ConfigForm
                     End If
                 End If
 
-                Me.ListView1_SelectedIndexChanged(Me.ListView1, Nothing)
+                Me.ListView1_SelectedIndexChanged(Me.lvBenutzer, Nothing)
 
             End If
         End If
@@ -595,7 +595,7 @@ Partial Public Class ConfigForm
                 ' Kopieren whenever an entry is selected and to Hinzufügen when none is, and
                 ' SelectedItems(0) relies on that.
                 If Me.BtnHinzufuegen.Text.Equals(trans.late(39, "Kopieren")) Then
-                    Dim ausgewählt As ListViewItem = ListView1.SelectedItems(0)
+                    Dim ausgewählt As ListViewItem = lvBenutzer.SelectedItems(0)
                     ' markierter Eintrag ist ein Benutzer
                     If CType(ausgewählt.Tag, Integer) = -1 Then
                         Dim Username As String = ausgewählt.Text
@@ -619,7 +619,7 @@ Partial Public Class ConfigForm
                     End If
                 End If
 
-                Dim item As ListViewItem = ListView1.Items.Add(newUsername)
+                Dim item As ListViewItem = lvBenutzer.Items.Add(newUsername)
                 setUserItem(item, newUsername)
                 ' Selecting the new row raises the list handler, which shows its settings and
                 ' recounts against the licence.
@@ -630,8 +630,8 @@ Partial Public Class ConfigForm
 
     Private Sub BtnEntfernen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BtnEntfernen.Click
 
-        If ListView1.SelectedItems.Count > 0 Then
-            Dim ausgewählt As ListViewItem = ListView1.SelectedItems(0)
+        If lvBenutzer.SelectedItems.Count > 0 Then
+            Dim ausgewählt As ListViewItem = lvBenutzer.SelectedItems(0)
             ' markierter Eintrag ist ein Benutzer
             If CType(ausgewählt.Tag, Integer) = -1 Then
                 If MsgBox(String.Format(trans.late(549, "Benutzer '{0}' unwiederruflich löschen?"), ausgewählt.Text), MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo, trans.late(550, "Bestätigen")) = MsgBoxResult.Yes Then
@@ -645,7 +645,7 @@ Partial Public Class ConfigForm
                         End If
                     Next
 
-                    Me.ListView1.Items.Remove(ausgewählt)
+                    Me.lvBenutzer.Items.Remove(ausgewählt)
                 End If
             End If
         End If

@@ -40,19 +40,19 @@ Partial Public Class ConfigForm
     ''' one of these fields detaches the handlers from the old control and attaches them to the new
     ''' one.
     ''' </summary>
-    Private WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
-    Private WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColumnHeaderName As System.Windows.Forms.ColumnHeader
+    Private WithEvents ColumnHeaderGruppe As System.Windows.Forms.ColumnHeader
 
-    Private WithEvents Panel2 As System.Windows.Forms.Panel
-    Private WithEvents Panel1 As System.Windows.Forms.Panel
-    Private WithEvents Panel3 As System.Windows.Forms.Panel
-    Private WithEvents ListView1 As System.Windows.Forms.ListView
+    Private WithEvents PanelButtons As System.Windows.Forms.Panel
+    Private WithEvents PanelUsers As System.Windows.Forms.Panel
+    Private WithEvents PanelUserDetails As System.Windows.Forms.Panel
+    Private WithEvents lvBenutzer As System.Windows.Forms.ListView
 
-    Private WithEvents Panel4 As System.Windows.Forms.Panel
-    Private WithEvents Panel5 As System.Windows.Forms.Panel
+    Private WithEvents PanelUserList As System.Windows.Forms.Panel
+    Private WithEvents PanelUserButtons As System.Windows.Forms.Panel
 
 
-    Private WithEvents Panel6 As System.Windows.Forms.Panel
+    Private WithEvents PanelUserHeader As System.Windows.Forms.Panel
     Private WithEvents Label1 As System.Windows.Forms.Label
     Private WithEvents gbViewerOptions As System.Windows.Forms.GroupBox
     Private WithEvents Label2 As System.Windows.Forms.Label

@@ -18,7 +18,7 @@ Public Class ConfigFormTests
 
     Private Sub SelectRow(ByVal f As ConfigForm, ByVal Text As String)
         Ctl(Of TabControl)(f, "tcConfig").SelectedTab = Ctl(Of TabPage)(f, "tpBenutzer")
-        Ctl(Of ListView)(f, "ListView1").Items.Cast(Of ListViewItem).First(Function(i) i.Text = Text).Selected = True
+        Ctl(Of ListView)(f, "lvBenutzer").Items.Cast(Of ListViewItem).First(Function(i) i.Text = Text).Selected = True
     End Sub
 
     ''' <summary>A count from the SQL stand-in's own security tables (_grants, _principals, _members, srv.logins); @UserName is the given user.</summary>
