@@ -287,11 +287,11 @@ Partial Public Class ConfigForm
     ''' </summary>
     Private Sub AssignStringList(ByVal List As StringListEditControl, ByVal CI As ConfigItem, ByVal Title As String, Optional ByVal DirDialog As Boolean = False)
         If DirDialog Then
-            Dim DA As String = TempConfig.AsString(CI)
+            Dim DirList As String = TempConfig.AsString(CI)
             ' An empty string leaves List.Items unchanged. Otherwise "C:\a;D:\b" gives two
             ' entries.
-            If DA.Length > 0 Then
-                List.Items = DA.Split(";"c)
+            If DirList.Length > 0 Then
+                List.Items = DirList.Split(";"c)
             End If
         Else
             List.Items = TempConfig.AsObject(CI)
@@ -305,22 +305,22 @@ Partial Public Class ConfigForm
     Private Sub StringList_Changed(ByVal Sender As StringListEditControl)
         If Not DuringInit Then
             Dim CI As ConfigItem = Sender.Tag
-            Dim nl As New ArrayList(Sender.Items())
+            Dim NewItems As New ArrayList(Sender.Items())
 
             ' Entries are trimmed and blanks dropped, e.g. {" C:\a ", "", "D:\b"} becomes
             ' "C:\a;D:\b".
             If CI = ConfigItem.ParallelDirs Then
-                Dim na As String = ""
-                For Each e As String In nl
+                Dim DirList As String = ""
+                For Each e As String In NewItems
                     e = e.Trim
                     If e.Length > 0 Then
-                        If na.Length > 0 Then na &= ";"
-                        na &= e
+                        If DirList.Length > 0 Then DirList &= ";"
+                        DirList &= e
                     End If
                 Next
-                TempConfig.AsString(CI) = na
+                TempConfig.AsString(CI) = DirList
             Else
-                TempConfig.AsObject(CI) = nl.ToArray(GetType(String))
+                TempConfig.AsObject(CI) = NewItems.ToArray(GetType(String))
             End If
         End If
     End Sub
