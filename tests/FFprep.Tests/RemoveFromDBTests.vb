@@ -98,9 +98,8 @@ Public Class RemoveFromDBTests
     Public Sub RemoveFileByPathThenChecksumElseError()
         Dim dlm As DLM = Prep()
         Dim f As New RemoveFromDBForm
-        For Each m As String() In {New String() {"_dlm", ""}, New String() {"trans", ""}}
-            Dim fi As FieldInfo = GetType(RemoveFromDBForm).GetField(m(0), BindingFlags.Instance Or BindingFlags.NonPublic)
-            fi.SetValue(f, If(m(0) = "_dlm", CObj(dlm), FFPrepMain.trans))
+        For Each Name As String In {"_dlm", "trans"}
+            GetType(RemoveFromDBForm).GetField(Name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, If(Name = "_dlm", CObj(dlm), FFPrepMain.trans))
         Next
         Dim Dir As String = "X:\r" & Id
         AddDok(dlm, Dir & "\a.asm")
