@@ -28,7 +28,7 @@ Public Class RemoveFromDBForm
     Public Sub Execute(ByVal pdlm As FastFinderCommons.DLM, ByVal Config As FastFinderCommons.Configuration.ConfigClass)
         trans = FFPrepMain.trans
         ' Needs only trans, so it may run before Config and _dlm are assigned.
-        RemoveFromDBForm_Load()
+        SetCaptions()
         Me.Config = Config
         _dlm = pdlm
 
@@ -40,7 +40,7 @@ Public Class RemoveFromDBForm
         End Try
     End Sub
 
-    Private Sub RemoveFromDBForm_Load()
+    Private Sub SetCaptions()
         PageSelectFiles.ToolTipText = trans.late(642, "Welche Dokumente sollen entfernt werden?")
         PageSelectFiles.Text = trans.late(641, "Dokumente auswählen")
         Label4.Text = trans.late(643, "Hier können Sie auch einzelne Dateien aus der Auswahl entfernen.")
