@@ -38,10 +38,10 @@ Public Class Addin
                              ByVal AddInInstance As SolidEdgeFramework.AddIn) _
         Implements SolidEdgeFramework.ISolidEdgeAddIn.OnConnection
 
-        Dim s1 As String
-        Dim sVersion As String
-        Dim fullSESetupName As String
-        Dim NewState As String
+        Dim licenceResult As String
+        Dim licenceFolder As String
+        Dim commonsDllPath As String
+        Dim addinFolder As String
         Dim myDocument As SolidEdgeFramework.SolidEdgeDocument
 
         Try
@@ -60,35 +60,35 @@ Public Class Addin
             End If
 
             ' Verify Lizenzierung:
-            sVersion = DB.Config.AsString(Configuration.ConfigItem.ProgramData)
+            licenceFolder = DB.Config.AsString(Configuration.ConfigItem.ProgramData)
             ' When no data folder is configured, the licence is looked up in the add-in's own
             ' folder.
-            If sVersion.Length = 0 Then
-                sVersion = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+            If licenceFolder.Length = 0 Then
+                licenceFolder = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
             End If
-            DB.Lizenz = New FastFinderCommons.Licence(sVersion)
-            s1 = DB.Lizenz.VerifyLicence(DB.SEVersion)
+            DB.Lizenz = New FastFinderCommons.Licence(licenceFolder)
+            licenceResult = DB.Lizenz.VerifyLicence(DB.SEVersion)
             ' An empty result means there is nothing to report. A leading "-" means no valid
             ' licence, and any other text is shown as the end of validity. Either way the
             ' connection carries on.
-            If s1.Length > 0 Then
-                If s1.StartsWith("-") Then
+            If licenceResult.Length > 0 Then
+                If licenceResult.StartsWith("-") Then
                     MsgBox(DB.trans.late(19, "Sie haben keine gültige FastFinder Lizenz für diese Version von Solid Edge.") _
-                           & vbLf & s1, MsgBoxStyle.OkOnly, DB.trans.late(20, "Keine Lizenz"))
+                           & vbLf & licenceResult, MsgBoxStyle.OkOnly, DB.trans.late(20, "Keine Lizenz"))
                 Else
-                    MsgBox(DB.trans.late(63, "Ende der Gültigkeit am ") & vbLf & s1, _
+                    MsgBox(DB.trans.late(63, "Ende der Gültigkeit am ") & vbLf & licenceResult, _
                            MsgBoxStyle.OkOnly, DB.trans.late(60, "Lizenz"))
                 End If
             End If
 
             ' Verify correctversion of dll
-            fullSESetupName = String.Concat(System.IO.Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory), _
+            commonsDllPath = String.Concat(System.IO.Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory), _
                                             "\FastFinderCommons.dll")
             ' The version literal here must match the one passed to GuiVersion above. The
             ' shared library is looked for next to the Solid Edge executable, not next to this
             ' add-in. Because Or evaluates both sides, the version is compared even when the
             ' file is missing.
-            If System.IO.File.Exists(fullSESetupName) = False Or "5.500.34.96" <> Configuration.FFCVersion Then
+            If System.IO.File.Exists(commonsDllPath) = False Or "5.500.34.96" <> Configuration.FFCVersion Then
                 MsgBox(String.Concat(DB.trans.late(724, "Die Datei FastFinderCommons.DLL existiert nicht oder hat eine falsche Version."), Configuration.neueZeile, _
                                     DB.trans.late(725, "Beenden Sie Solid Edge. Es wird dann ein Update durchgefürt."), Configuration.neueZeile, _
                                     DB.trans.late(726, "Starten Sie anschliessend Solid Edge erneut."), Configuration.neueZeile, _
@@ -99,9 +99,9 @@ Public Class Addin
                 ' The updater is started with the add-in folder as its argument. If it fails
                 ' to start, the exception is swallowed, so the message above is the only
                 ' notice.
-                NewState = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
+                addinFolder = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
                 Try
-                    Process.Start(String.Concat(NewState, "\myupdate.exe"), NewState)
+                    Process.Start(String.Concat(addinFolder, "\myupdate.exe"), addinFolder)
                 Catch ex As Exception
                 End Try
 
@@ -133,16 +133,16 @@ Public Class Addin
             Dim conDescription As Char = CChar(vbLf)
             Dim conDirectory As Char = CChar(ChrW(92))  '  "\"
 
-            ' max4 is the highest button index: the field count of FFEdgeCommand minus 2. The
-            ' texts below fill indices 0 to 15, so with 17 fields max4 is 15 and 16 commands
-            ' are registered. A smaller max4 makes those assignments throw, and a larger one
-            ' leaves entries as Nothing.
-            Dim max4 As Integer = GetType(FFEdgeCommand).GetFields.Length - 2
+            ' maxButtonIndex is the field count of FFEdgeCommand minus 2. The texts below fill
+            ' indices 0 to 15, so with 17 fields maxButtonIndex is 15 and 16 commands are
+            ' registered. A smaller maxButtonIndex makes those assignments throw, and a larger
+            ' one leaves entries as Nothing.
+            Dim maxButtonIndex As Integer = GetType(FFEdgeCommand).GetFields.Length - 2
 
-            Dim buttonText(max4) As String
-            Dim description(max4) As String
-            Dim buttonClassification(max4) As String
-            Dim tooltip(max4) As String
+            Dim buttonText(maxButtonIndex) As String
+            Dim description(maxButtonIndex) As String
+            Dim buttonClassification(maxButtonIndex) As String
+            Dim tooltip(maxButtonIndex) As String
 
             buttonText(0) = DB.trans.late(684, "Metadaten bearbeiten")
             description(0) = DB.trans.late(685, "Metadaten bearbeiten!")
@@ -231,8 +231,8 @@ Public Class Addin
 
             ' if 2007 then create dropdown-menü
             If DB.SEVersion > 20 Then
-                ' Von 0 bis max4
-                For i = 0 To max4
+                ' Von 0 bis maxButtonIndex
+                For i = 0 To maxButtonIndex
                     ' Create the list of button commands.
                     currentListBoxItem = DB.ProductName & _
                         i.ToString & conDescription & _
@@ -246,7 +246,7 @@ Public Class Addin
                     buttonClassification(i) = conDescription & buttonClassification(i)
                 Next
             Else
-                For i = 0 To max4
+                For i = 0 To maxButtonIndex
                     If i = 0 Then
                         ' Create the list of button commands.
                         currentListBoxItem = DB.ProductName & _
@@ -307,9 +307,9 @@ Public Class Addin
             ' Call SetAddInInfo to pass information about the add-in back to Solid Edge.  
             Dim setaddininfomodifiers As New System.Reflection.ParameterModifier(10)
             ' The arguments are passed in this order: icon library handle (0 when there is
-            ' none), environment, name, resource numbers, command count (max4 + 1), command
-            ' strings and command IDs.
-            Dim SetAddInInfoargs() As Object = New Object() {dllHandle, EnvCatID, "FastFinder", 101, 102, 101, 102, max4 + 1, items, id}
+            ' none), environment, name, resource numbers, command count (maxButtonIndex + 1),
+            ' command strings and command IDs.
+            Dim SetAddInInfoargs() As Object = New Object() {dllHandle, EnvCatID, "FastFinder", 101, 102, 101, 102, maxButtonIndex + 1, items, id}
             ' Only argument 9, the ID array, is marked by-reference. The late-bound
             ' InvokeMember call is used so this modifier can be applied.
             setaddininfomodifiers(9) = True
@@ -321,15 +321,15 @@ Public Class Addin
             ' Create the command bar buttons.
             If bFirstTime Then
                 If DB.SEVersion > 20 Then
-                    For i = 0 To max4
+                    For i = 0 To maxButtonIndex
                         Dim commandBarButton As SolidEdgeFramework.CommandBarButton
-                        ' IDs.Item(i) equals i, because IDs was filled with 0 to max4 in
-                        ' order.
+                        ' IDs.Item(i) equals i, because IDs was filled with 0 to
+                        ' maxButtonIndex in order.
                         commandBarButton = objaddin.AddCommandBarButton(EnvCatID, DB.ProductName & buttonClassification(i), CInt(IDs.Item(i)))
                         commandBarButton.Style = SolidEdgeFramework.SeButtonStyle.seButtonIconAndCaptionBelow
                     Next
                 Else
-                    For i = 0 To max4
+                    For i = 0 To maxButtonIndex
                         objaddin.AddCommandBarButton(EnvCatID, DB.ProductName, CInt(IDs.Item(i)))
                     Next
                 End If
@@ -400,7 +400,7 @@ Public Class Addin
 
             ' Creates the entries for a Solid Edge Addin Component
             Dim key As Microsoft.Win32.RegistryKey
-            Dim devStudio As String
+            Dim keyName As String
 
             ' CreateSubKey opens the key if it already exists, so registering again overwrites
             ' the values.
@@ -408,7 +408,7 @@ Public Class Addin
 
             ' Debug
 
-            devStudio = key.ToString
+            keyName = key.ToString
 
 
             If key IsNot Nothing Then
@@ -494,7 +494,7 @@ Public Class Addin
     Private Sub applicationEvents_AfterActiveDocumentChange(ByVal theDocument As Object) Handles applicationEvents.AfterActiveDocumentChange
 
         Dim myDocument As SolidEdgeFramework.SolidEdgeDocument
-        Dim doc3 As SolidEdgeDraft.DraftDocument
+        Dim draft As SolidEdgeDraft.DraftDocument
         Dim view As SolidEdgeDraft.DrawingView
 
         If Not theDocument Is Nothing Then
@@ -504,8 +504,8 @@ Public Class Addin
             ' configuration enables it. Because And evaluates both sides, the configuration is
             ' read for every document type.
             If myDocument.Type = SolidEdgeFramework.DocumentTypeConstants.igDraftDocument And DB.Config.AsBoolean(Configuration.ConfigItem.zeichneProjectionenAutomatisch) Then
-                doc3 = CType(theDocument, SolidEdgeDraft.DraftDocument)
-                For Each view In doc3.ActiveSheet.DrawingViews
+                draft = CType(theDocument, SolidEdgeDraft.DraftDocument)
+                For Each view In draft.ActiveSheet.DrawingViews
                     If Not view.IsUpToDate Then
                         view.Update()
                     End If
@@ -513,7 +513,7 @@ Public Class Addin
             End If
 
 
-            ' myDocument and doc3 refer to the same wrapper as theDocument, so neither may be
+            ' myDocument and draft refer to the same wrapper as theDocument, so neither may be
             ' used after this release.
             Marshal.ReleaseComObject(theDocument)
             GC.Collect()
@@ -814,9 +814,9 @@ Public Class Addin
         If DB.getWatchedPathAndName(Doc.getPathAndNameReal, DB.Config.AsString(Configuration.ConfigItem.PathAndNamesToWatch)).Length > 0 Then
 
             Dim FieldValue As Object
-            Dim Typ As String
+            Dim bezeichnung As String
             Dim FieldID As String
-            Dim allValues As FFDocument.SEPropType
+            Dim docValue As FFDocument.SEPropType
 
             For Each row As DataRow In Table.Rows
 
@@ -834,23 +834,23 @@ Public Class Addin
                         FieldID = ""
                     End Try
 
-                    Typ = CStr(row("Bezeichnung"))
-                    Feldname = Typ
+                    bezeichnung = CStr(row("Bezeichnung"))
+                    Feldname = bezeichnung
 
                     ' "custom" is matched case-insensitively, and the row's Bezeichnung is
                     ' then used as the custom property name.
                     If FieldID.ToLower.Equals("custom") Then
-                        FieldValue = Doc.getCustomProperty(Typ)
-                        Feldname = String.Concat(Typ, DB.trans.late(742, " (Benutzerdefiniert)"))
+                        FieldValue = Doc.getCustomProperty(bezeichnung)
+                        Feldname = String.Concat(bezeichnung, DB.trans.late(742, " (Benutzerdefiniert)"))
                     Else
-                        allValues = Doc.Item(DB.Config.DocColumn(Typ).DBFieldID)
+                        docValue = Doc.Item(DB.Config.DocColumn(bezeichnung).DBFieldID)
                         ' A definition that maps to FieldIDs.none counts as missing.
-                        If allValues.FieldID = FastFinderCommons.DLM.FieldIDs.none Then
+                        If docValue.FieldID = FastFinderCommons.DLM.FieldIDs.none Then
                             Debug.WriteLine(String.Concat(CStr(Now), ": fehlerhafte Definition Pflichtfelder ", Feldname))
                             Return True
                         End If
-                        Feldname = DB.Config.UserFriendlyName(allValues.FieldID)
-                        FieldValue = allValues.asString
+                        Feldname = DB.Config.UserFriendlyName(docValue.FieldID)
+                        FieldValue = docValue.asString
                     End If
                 End If
                 If FieldValue.ToString.Trim.Length = 0 Then Return True
@@ -952,22 +952,22 @@ Public Class Addin
 
 
             If DB.isDataAvailable(False) Then
-                Dim AIPW As CreateInPlacePartForm
-                AIPW = New CreateInPlacePartForm
+                Dim inPlaceDialog As CreateInPlacePartForm
+                inPlaceDialog = New CreateInPlacePartForm
 
-                AIPW.Original = New FFDocument(CType(DB.seApp.ActiveDocument, SolidEdgeFramework.SolidEdgeDocument))
+                inPlaceDialog.Original = New FFDocument(CType(DB.seApp.ActiveDocument, SolidEdgeFramework.SolidEdgeDocument))
 
                 ' Collapses doubled backslashes, so "C:\T\\din part.par" becomes "C:\T\din
                 ' part.par"; the leading "\\" of a share path ("\\srv\vorlagen\teil.par") stays.
-                AIPW.Template = If(Template.StartsWith("\\"), "\", "") & Template.Replace("\\", "\")
+                inPlaceDialog.Template = If(Template.StartsWith("\\"), "\", "") & Template.Replace("\\", "\")
 
-                If AIPW.ShowDialog = DialogResult.OK Then
+                If inPlaceDialog.ShowDialog = DialogResult.OK Then
                     Try
-                        Filename = AIPW.myPathAndName
+                        Filename = inPlaceDialog.myPathAndName
                         ' Remembered so that AfterDocumentOpen writes the new part to the
                         ' database.
                         OnCreateInPlacePartFilename = Filename
-                        Template = AIPW.Template
+                        Template = inPlaceDialog.Template
                     Catch ex As Exception
                         Marshal.ThrowExceptionForHR(HRESULT.E_NOTIMPL)
                     End Try
