@@ -1031,19 +1031,19 @@ Partial Friend Class FFDocument
         Dim d14(2) As Double 'Vektor Trägheitsachse
         Dim d15(2) As Double 'Vektor Trägheitsachse
         Dim d16(2) As Double
-        Dim f As Integer ' G
-        Dim g As Double ' Masse
+        Dim status As Integer ' G
+        Dim masse As Double ' Masse
         ' Es wird nur das erste Modell ausgewertet!!!
 
         For i = 1 To SEPartDocument.Models.Count
             Dim m As SolidEdgePart.Model = SEPartDocument.Models.Item(i)
             Try
-                ' The first model whose flag f equals 1 supplies the mass g; models whose call
+                ' The first model whose status equals 1 supplies the mass; models whose call
                 ' throws are skipped.
-                m.GetPhysicalProperties(f, d4, d1, d7, d3, g, d2, d5, d8, d10, d11, _
+                m.GetPhysicalProperties(status, d4, d1, d7, d3, masse, d2, d5, d8, d10, d11, _
                 d12, d6)
-                If f = 1 Then
-                    Return g
+                If status = 1 Then
+                    Return masse
                 End If
             Catch ex As Exception
 
@@ -1052,14 +1052,14 @@ Partial Friend Class FFDocument
         Next
         ' When no model gave a result, the document's user-defined physical properties are used;
         ' if those are missing the result is 0.
-        If g = 0 Then
+        If masse = 0 Then
             ' Kein Part ist up to date
             ' Vllt die User-Eigenschaft:
 
             Try
-                SEPartDocument.GetUserPhysicalProperties(d7, d3, g, d2, d5, d8, d10, d11, _
+                SEPartDocument.GetUserPhysicalProperties(d7, d3, masse, d2, d5, d8, d10, d11, _
                 d12)
-                Return g
+                Return masse
 
             Catch ex As System.Exception
                 ' Wird eine User-Eigenschaft nicht gefunden, wird eine COM-Exception ausgelöst().
@@ -1071,7 +1071,7 @@ Partial Friend Class FFDocument
     End Function
     ' Gewicht durch  GetPhysicalProperties ermitteln
     Private Function getGewichtAssemblyDocument(ByVal SEAssemblyDocument As SolidEdgeAssembly.AssemblyDocument) As Double
-        Dim d1 As Double ' Ergebnis
+        Dim masse As Double ' Ergebnis
         Dim d2, d3, d4 As Double
         Dim d5() As Double = {0, 0, 0}
         Dim d6() As Double = {0, 0, 0}
@@ -1087,19 +1087,19 @@ Partial Friend Class FFDocument
         Dim d19() As Double = {0, 0, 0}
         Dim d21() As Double = {0, 0, 0}
 
-        Dim f1, f2 As Boolean
+        Dim f1, gueltig As Boolean
 
-        ' Only up-to-date assembly physical properties are used. Otherwise, or when f2 is False,
-        ' the result is 0 and getGewicht falls back to DLM_Gewicht.
+        ' Only up-to-date assembly physical properties are used. Otherwise, or when gueltig is
+        ' False, the result is 0 and getGewicht falls back to DLM_Gewicht.
         If SEAssemblyDocument.PhysicalProperties.IsUpToDate Then
 
             Dim a As SolidEdgeAssembly.PhysicalProperties = SEAssemblyDocument.PhysicalProperties
-            a.GetAssemblyPhysicalProperties(d1, d8, d2, d6, d7, d12, d17, d18, d19, d13, _
-            d21, f1, f2)
+            a.GetAssemblyPhysicalProperties(masse, d8, d2, d6, d7, d12, d17, d18, d19, d13, _
+            d21, f1, gueltig)
 
-            ' Wenn Ergebnis > 0 und f2 = true
-            If f2 Then
-                Return d1
+            ' Wenn Ergebnis > 0 und gueltig = true
+            If gueltig Then
+                Return masse
 
             Else
 
@@ -1119,7 +1119,7 @@ Partial Friend Class FFDocument
         Dim d3() As Double 'Zentripunkt
         Dim d4() As Double 'Inertiemoment relativ zum Masstab
         Dim d6 As Double
-        Dim d7 As Double                ' Masse
+        Dim masse As Double                ' Masse
         Dim d8 As Double                'Dichte
         Dim d9 As Double
         Dim d10() As Double
@@ -1130,31 +1130,31 @@ Partial Friend Class FFDocument
         Dim d15() As Double 'Vektor Trägheitsachse
         Dim d16() As Double 'Vektor Trägheitsachse
         Dim d17() As Double
-        Dim f As Integer ' G
+        Dim status As Integer ' G
         ' Es wird nur das erste Modell ausgewertet!!!
         For i = 1 To SEPartDocument.Models.Count
             Dim m As SolidEdgePart.Model = SEPartDocument.Models.Item(i)
 
             Try
-                m.GetPhysicalProperties(f, d2, d5, d9, d6, d7, d3, d4, d10, d12, d11, _
+                m.GetPhysicalProperties(status, d2, d5, d9, d6, masse, d3, d4, d10, d12, d11, _
                 d13, d8)
             Catch ex As Exception
             End Try
 
-            ' As for parts, the first model with f = 1 supplies the mass d7.
-            If f = 1 Then
-                Return d7
+            ' As for parts, the first model with status = 1 supplies the mass.
+            If status = 1 Then
+                Return masse
             End If
         Next
 
-        If d7 = 0 Then
+        If masse = 0 Then
             ' Kein Part ist up to date
             ' Vllt die User-Eigenschaft:
 
             Try
-                SEPartDocument.GetUserPhysicalProperties(d9, d6, d7, d3, d4, d10, d12, d11, _
+                SEPartDocument.GetUserPhysicalProperties(d9, d6, masse, d3, d4, d10, d12, d11, _
                                                          d13)
-                Return d7
+                Return masse
 
             Catch ex As System.Exception
                 ' Wird eine User-Eigenschaft nicht gefunden, wird eine COM-Exception ausgelöst().
@@ -1165,7 +1165,7 @@ Partial Friend Class FFDocument
 
     End Function
     Private Function getGewichtWeldmentDocument(ByVal SEWeldmentDocument As SolidEdgePart.WeldmentDocument) As Double
-        Dim d1, d2, d5 As Double
+        Dim d1, d2, masse As Double
         Dim d3() As Double = {0, 0, 0} 'Zentripunkt
         Dim d4() As Double = {0, 0, 0} 'Inertiemoment relativ zum Masstab
         Dim d6() As Double = {0, 0, 0}
@@ -1184,23 +1184,23 @@ Partial Friend Class FFDocument
         For i = 1 To SEWeldmentDocument.WeldmentModels.Count
             Dim m As SolidEdgePart.WeldmentModel = SEWeldmentDocument.WeldmentModels.Item(i)
             Dim wd1(2), wd4(2), wd6(5), wd9(2), wd10(8), wd15(2) As Double
-            Dim wd2, wd3, wd5, wd8 As Double
-            Dim wf As Integer
-            m.GetPhysicalProperties(wf, wd2, wd3, wd5, wd1, wd4, wd6, wd9, wd10, wd15, wd8)
-            ' The first weldment model with wf = 1 returns its mass wd5. An exception here is not
-            ' caught in this loop and reaches the handler in getGewicht, which turns it into 0.
-            If wf = 1 Then
-                Return wd5
+            Dim wd2, wd3, wMasse, wd8 As Double
+            Dim wStatus As Integer
+            m.GetPhysicalProperties(wStatus, wd2, wd3, wMasse, wd1, wd4, wd6, wd9, wd10, wd15, wd8)
+            ' The first weldment model with wStatus = 1 returns its mass wMasse. An exception here is
+            ' not caught in this loop and reaches the handler in getGewicht, which turns it into 0.
+            If wStatus = 1 Then
+                Return wMasse
             End If
         Next
 
-        If d5 = 0 Then
+        If masse = 0 Then
             ' Kein Part ist up to date
             ' Vllt die User-Eigenschaft:
 
             Try
-                SEWeldmentDocument.GetUserPhysicalProperties(d1, d2, d5, d3, d4, d9, d11, d12, d13)
-                Return d5
+                SEWeldmentDocument.GetUserPhysicalProperties(d1, d2, masse, d3, d4, d9, d11, d12, d13)
+                Return masse
 
             Catch ex As System.Exception
                 ' Wird eine User-Eigenschaft nicht gefunden, wird eine COM-Exception ausgelöst().
