@@ -149,7 +149,7 @@ Partial Friend Class FFDocument
                 End If
 
                 If propToAdd Then
-                    If CInt(prop.Type) = 7 Then
+                    If CInt(prop.Type) = CustomProperty.tillegalOLEDatum Then
 
                     Else
                         al.Add(prop)
@@ -580,7 +580,7 @@ Partial Friend Class FFDocument
                     ' as a date, and reading this field changes the document. For Custom the old
                     ' entry is deleted first and only a non-empty date is written back, so text
                     ' that does not parse as a date ends up removed.
-                    If CInt(prop.Type) <> 64 Then
+                    If CInt(prop.Type) <> CustomProperty.tDate Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
                                 Me.unSet(setname, CStr(tmp))
@@ -612,7 +612,7 @@ Partial Friend Class FFDocument
                     ' Same rewrite for Float columns: a Custom entry not stored as tNumber is
                     ' deleted and re-added only when the parsed value is non-zero, so "0" or
                     ' unparsable text disappears from Custom.
-                    If CInt(prop.Type) <> 3 Then
+                    If CInt(prop.Type) <> CustomProperty.tNumber Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
                                 Me.unSet(setname, CStr(tmp))
@@ -638,7 +638,7 @@ Partial Friend Class FFDocument
                     End Try
                     ' Same rewrite for Int columns, again against tNumber; a zero value leaves the
                     ' Custom entry deleted.
-                    If CInt(prop.Type) <> 3 Then
+                    If CInt(prop.Type) <> CustomProperty.tNumber Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
                                 Me.unSet(setname, CStr(tmp))
@@ -665,7 +665,7 @@ Partial Friend Class FFDocument
                     End Try
                     ' Same rewrite for Bit columns against tBoolean; False leaves the Custom entry
                     ' deleted and only True is written back.
-                    If CInt(prop.Type) <> 11 Then
+                    If CInt(prop.Type) <> CustomProperty.tBoolean Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
 
@@ -1359,7 +1359,7 @@ Partial Friend Class FFDocument
         Dim z1 As New CustomProperty(getPropertyObject("Custom", "DLM_Gewicht", True))
         ' A missing property (type -1) or any type other than tNumber is deleted and recreated as
         ' a number.
-        If z1.Type <> 3 Then ' Falscher Type oder leer
+        If z1.Type <> CustomProperty.tNumber Then ' Falscher Type oder leer
             Me.unSet("Custom", "DLM_Gewicht")
             Me.setPropertyByName("Custom", "DLM_Gewicht", getGewichtNormiert)
         Else
@@ -1664,7 +1664,7 @@ Partial Friend Class FFDocument
             Else
                 Me._name = ""
                 Me.Value = Nothing
-                Me._type = -1
+                Me._type = CustomProperty.tUnKnown
             End If
         End Sub
         Public Property Name() As String
