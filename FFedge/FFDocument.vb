@@ -539,16 +539,16 @@ Partial Friend Class FFDocument
 
             Dim setname As String = FastFinderCommons.DLM.SEPropertySetNames(psi)
 
-            Dim tmp As Object
+            Dim idName As Object
 
 
-            tmp = DB.Config.DocColumn(fid).SEProperty.ID ' NameId
+            idName = DB.Config.DocColumn(fid).SEProperty.ID ' NameId
             ' Custom properties are looked up by name, the other sets by id.
             Select Case psi
                 Case DLM.SEPropertySetNameIds.Custom
-                    prop = getPropertyObject(setname, tmp, True)
+                    prop = getPropertyObject(setname, idName, True)
                 Case Else
-                    prop = getPropertyObject(setname, tmp, False)
+                    prop = getPropertyObject(setname, idName, False)
             End Select
             ' With no matching property, a SEPropType built from the field id is returned, so
             ' callers always get an object back.
@@ -583,16 +583,16 @@ Partial Friend Class FFDocument
                     If CInt(prop.Type) <> CustomProperty.tDate Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
-                                Me.unSet(setname, CStr(tmp))
+                                Me.unSet(setname, CStr(idName))
                                 If d <> Nothing Then
-                                    Me.setPropertyByName(setname, CStr(tmp), d)
+                                    Me.setPropertyByName(setname, CStr(idName), d)
                                     ' Es ist ein Problem:
                                     ' Manchmal lässt sich die Datum Eigenschaft nicht überschreiben
                                     ' Deshalb zuerst das Löschen. Aber auch dieses schlägt fehl.
                                 End If
                             Else
                                 ' psi = Link, DocSum
-                                Me.setPropertyByID(setname, tmp, d)
+                                Me.setPropertyByID(setname, idName, d)
 
                             End If
                         Catch ex As Exception
@@ -615,13 +615,13 @@ Partial Friend Class FFDocument
                     If CInt(prop.Type) <> CustomProperty.tNumber Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
-                                Me.unSet(setname, CStr(tmp))
+                                Me.unSet(setname, CStr(idName))
                                 If f <> 0 Then
-                                    Me.setPropertyByName(setname, CStr(tmp), f)
+                                    Me.setPropertyByName(setname, CStr(idName), f)
                                 End If
                             Else
                                 ' psi = Link, DocSum
-                                Me.setPropertyByID(setname, tmp, f)
+                                Me.setPropertyByID(setname, idName, f)
 
                             End If
                         Catch ex As Exception
@@ -641,13 +641,13 @@ Partial Friend Class FFDocument
                     If CInt(prop.Type) <> CustomProperty.tNumber Then
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
-                                Me.unSet(setname, CStr(tmp))
+                                Me.unSet(setname, CStr(idName))
                                 If i <> 0 Then
-                                    Me.setPropertyByName(setname, CStr(tmp), i)
+                                    Me.setPropertyByName(setname, CStr(idName), i)
                                 End If
                             Else
                                 ' psi = Link, DocSum
-                                Me.setPropertyByID(setname, tmp, i)
+                                Me.setPropertyByID(setname, idName, i)
 
                             End If
                         Catch ex As Exception
@@ -669,15 +669,15 @@ Partial Friend Class FFDocument
                         Try
                             If psi = DLM.SEPropertySetNameIds.Custom Then
 
-                                Me.unSet(setname, CStr(tmp))
+                                Me.unSet(setname, CStr(idName))
 
                                 If b Then
-                                    Me.setPropertyByName(setname, CStr(tmp), b)
+                                    Me.setPropertyByName(setname, CStr(idName), b)
                                 End If
                             Else
                                 ' psi = Link, DocSum
 
-                                Me.setPropertyByID(setname, tmp, b)
+                                Me.setPropertyByID(setname, idName, b)
 
                             End If
                         Catch ex As Exception
@@ -692,15 +692,15 @@ Partial Friend Class FFDocument
 
         End Get
         Set(ByVal value As SEPropType)
-            Dim u As Object
+            Dim idName As Object
             Dim psi As FastFinderCommons.DLM.SEPropertySetNameIds = DB.Config.DocColumn(fid).SEProperty.SetNameId
             Dim setName As String = FastFinderCommons.DLM.SEPropertySetNames(psi)
 
-            u = DB.Config.DocColumn(fid).SEProperty.ID 'NameId
+            idName = DB.Config.DocColumn(fid).SEProperty.ID 'NameId
 
             ' A column whose SE property id is empty has nothing to write to, so the assignment
             ' does nothing.
-            If (u.ToString.Length = 0) Then
+            If (idName.ToString.Length = 0) Then
                 Exit Property
 
             End If
@@ -726,11 +726,11 @@ Partial Friend Class FFDocument
                     ' another type is recreated with the type of value.Value. Text overwrites the
                     ' entry in place.
                     If DB.Config.DocColumn(fid).Type <> SqlDbType.NVarChar Then _
-                    Me.unSet(setName, CStr(u))
-                    Me.setPropertyByName(setName, CStr(u), value.Value)
+                    Me.unSet(setName, CStr(idName))
+                    Me.setPropertyByName(setName, CStr(idName), value.Value)
                 Else
                     ' psi = Link, DocSum
-                    Me.setPropertyByID(setName, u, value.Value)
+                    Me.setPropertyByID(setName, idName, value.Value)
 
                 End If
             Else
@@ -738,7 +738,7 @@ Partial Friend Class FFDocument
                 Select Case psi
                     Case DLM.SEPropertySetNameIds.Custom
 
-                        Me.unSet(setName, CStr(u))
+                        Me.unSet(setName, CStr(idName))
                     ' Link and DocSum properties are not deleted. They are overwritten with
                     ' Nothing or value.Value, only while the current value isSet, and errors are
                     ' ignored.
@@ -750,9 +750,9 @@ Partial Friend Class FFDocument
                             If getProp.isSet Then
 
                                 If value Is Nothing Then
-                                    Me.setPropertyByID(setName, u, Nothing)
+                                    Me.setPropertyByID(setName, idName, Nothing)
                                 Else
-                                    Me.setPropertyByID(setName, u, value.Value)
+                                    Me.setPropertyByID(setName, idName, value.Value)
                                 End If
 
                             End If
@@ -1356,18 +1356,18 @@ Partial Friend Class FFDocument
     End Property
 
     Public Sub setGewicht()
-        Dim z1 As New CustomProperty(getPropertyObject("Custom", "DLM_Gewicht", True))
+        Dim gewichtProp As New CustomProperty(getPropertyObject("Custom", "DLM_Gewicht", True))
         ' A missing property (type -1) or any type other than tNumber is deleted and recreated as
         ' a number.
-        If z1.Type <> CustomProperty.tNumber Then ' Falscher Type oder leer
+        If gewichtProp.Type <> CustomProperty.tNumber Then ' Falscher Type oder leer
             Me.unSet("Custom", "DLM_Gewicht")
             Me.setPropertyByName("Custom", "DLM_Gewicht", getGewichtNormiert)
         Else
-            Dim d1 As Double = getGewichtNormiert
+            Dim gewicht As Double = getGewichtNormiert
             ' An existing numeric entry is written only when the value differs. Because
             ' getGewichtNormiert falls back to DLM_Gewicht when the computed weight is 0, such a
             ' fallback value is not rewritten.
-            If CDbl(z1.Value) <> d1 Then
+            If CDbl(gewichtProp.Value) <> gewicht Then
                 Me.setPropertyByName("Custom", "DLM_Gewicht", getGewichtNormiert)
             End If
         End If
@@ -1376,9 +1376,9 @@ Partial Friend Class FFDocument
     End Sub
 
     Private Function getGewichtseinheit(ByVal SEDoc As SolidEdgeDocument) As String
-        Dim z As Integer
-        z = SEDoc.UnitsOfMeasure.Item(getPositionOfMass).Units
-        Select Case z
+        Dim einheit As Integer
+        einheit = SEDoc.UnitsOfMeasure.Item(getPositionOfMass).Units
+        Select Case einheit
             Case 6
                 Return "g"
             Case 5
@@ -1427,20 +1427,20 @@ Partial Friend Class FFDocument
     Public ReadOnly Property getGewichtsAnzeige() As String
         Get
             ' Rückgabewert : Stellen nach dem Komma
-            Dim z As Integer
+            Dim stellen As Integer
             If Me.SEDocument.Type = DocumentTypeConstants.igDraftDocument Then
                 Dim d As SolidEdgeDocument = Me.FirstModel
                 If d IsNot Nothing Then ' Gewicht aus dem Document
-                    z = d.UnitsOfMeasure.Item(getPositionOfMass).Precision
+                    stellen = d.UnitsOfMeasure.Item(getPositionOfMass).Precision
                 Else
-                    z = 0
+                    stellen = 0
                 End If
 
             Else
-                z = Me.SEDocument.UnitsOfMeasure.Item(getPositionOfMass).Precision
+                stellen = Me.SEDocument.UnitsOfMeasure.Item(getPositionOfMass).Precision
             End If
             Dim ms As String = "0."
-            For i As Integer = 1 To z
+            For i As Integer = 1 To stellen
                 ms = ms & "0"
             Next
             Return Format(getGewichtInGewichtsEinheit, ms) & " " & getGewichtseinheit()
