@@ -9,14 +9,14 @@ Partial Class AddinEventsHandler
     ''' </summary>
     Private Sub OnCommandWithoutDocument(ByVal CommandID As Integer)
         Select Case CommandID
-            Case Is = 9 'Reserve File name
+            Case Is = FFEdgeCommand.DateinamenReservieren 'Reserve File name
                 ' Passing Nothing makes OnReserveFileName ask for a file extension.
                 OnReserveFileName(Nothing)
-            Case Is = 13 'FF-Viewer
+            Case Is = FFEdgeCommand.FFViewer 'FF-Viewer
                 OnFFViewer()
-            Case Is = 14 'Fehlersuchmodus
+            Case Is = FFEdgeCommand.Fehlersuchmodus 'Fehlersuchmodus
                 OnDebug()
-            Case Is = 15 'about
+            Case Is = FFEdgeCommand.Ueber 'about
                 Dim nachricht As String = OnUeber()
                 MsgBox(nachricht, MsgBoxStyle.Information, DB.trans.late(758, "Über FFedge"))
         End Select
@@ -30,7 +30,7 @@ Partial Class AddinEventsHandler
         Dim aDoc As SolidEdgeDocument = DB.seApp.ActiveDocument
         Dim status As DocumentStatus = aDoc.Status
         Select Case CommandID
-            Case Is = 0 'Metadaten
+            Case Is = FFEdgeCommand.Metadaten 'Metadaten
                 Dim daten = DB.isDataAvailable(False)
                 If daten Then
                     Dim mydialog As MetadatenForm = New MetadatenForm(aDoc)
@@ -38,51 +38,51 @@ Partial Class AddinEventsHandler
                     mydialog.ShowDialog()
 
                 End If
-            Case Is = 1 'Importieren/Exportieren
+            Case Is = FFEdgeCommand.ImportExport 'Importieren/Exportieren
                 Dim daten = DB.isDataAvailable(False)
                 If daten Then
                     Dim mydialog As ImportExportForm = New ImportExportForm(aDoc)
                     mydialog.ShowDialog()
                 End If
-            Case 3 'schriftkopf in Zeichnung
+            Case FFEdgeCommand.Schriftkopf 'schriftkopf in Zeichnung
                 Dim daten = DB.isDataAvailable(False)
                 If daten Then
                     Dim mydialog As SchriftkopfForm = New SchriftkopfForm(aDoc)
                     mydialog.ShowDialog()
                 End If
-            Case Is = 2 'Kategorisierung
+            Case Is = FFEdgeCommand.Kategorisierung 'Kategorisierung
                 Dim daten = DB.isDataAvailable(False)
                 If daten Then
                     onKategorisierung(aDoc)
                 End If
-            Case Is = 11 'freigabe
+            Case Is = FFEdgeCommand.Freigabe 'freigabe
                 onFreigabe(aDoc)
-            Case Is = 5 'Speichern unter
+            Case Is = FFEdgeCommand.SpeichernUnter 'Speichern unter
                 onSaveAs(aDoc)
-            Case Is = 6 '6 New version (Revision) 
+            Case Is = FFEdgeCommand.Revision '6 New version (Revision) 
                 onRevision(aDoc)
-            Case Is = 7 'link Update
+            Case Is = FFEdgeCommand.LinkAustauschen 'link Update
                 ' For a read-only document, link replacement is skipped without a message.
                 If Not aDoc.ReadOnly Then
                     OnReplaceLink(aDoc)
                 End If
 
-            Case Is = 8 'SaveCopy als (für eine neue Teil-Nr. oder für eine Zeichnung zu einem neuen Modell)
+            Case Is = FFEdgeCommand.KopieSpeichernUnter 'SaveCopy als (für eine neue Teil-Nr. oder für eine Zeichnung zu einem neuen Modell)
                 onSaveCopyAs(aDoc)
-            Case Is = 9 'reserve File name
+            Case Is = FFEdgeCommand.DateinamenReservieren 'reserve File name
                 OnReserveFileName(Nothing)
-            Case Is = 12 'SE Datei direkt einfügen
+            Case Is = FFEdgeCommand.InDB 'SE Datei direkt einfügen
                 OnInDB(aDoc)
-            Case Is = 4 'Maßstab
+            Case Is = FFEdgeCommand.Massstab 'Maßstab
                 Dim mydoc As FFDocument = New FFDocument(aDoc)
                 mydoc.setMassstab()
-            Case Is = 10 'Pruefung
+            Case Is = FFEdgeCommand.Pruefung 'Pruefung
                 OnPruefung(aDoc)
-            Case Is = 13 'FF-viewer
+            Case Is = FFEdgeCommand.FFViewer 'FF-viewer
                 OnFFViewer()
-            Case Is = 14 'Fehlersuchmodus
+            Case Is = FFEdgeCommand.Fehlersuchmodus 'Fehlersuchmodus
                 OnDebug()
-            Case Is = 15    ' Info zum Dokument
+            Case Is = FFEdgeCommand.Ueber    ' Info zum Dokument
                 ' This repeats the categorizing rules of OnCommandUpdateUI so the info box matches
                 ' the Kategorisieren item. Keep the two in step.
                 Dim datex = New FFDocument(aDoc)
@@ -107,12 +107,12 @@ Partial Class AddinEventsHandler
                         End If
                 End Select
                 ret = ret AndAlso datex.mayKat   ' entweder ich darf alles kategorisieren oder nichts
-                ' typ stays 0 if reading Type fails, and since 0 <> 5 such a document is reported
-                ' as an SE document.
+                ' typ stays 0 if reading Type fails, and since 0 is not igUnknownDocument (5) such
+                ' a document is reported as an SE document.
                 Dim typ As Integer
                 Try
                     typ = aDoc.Type
-                    ret = ret AndAlso typ <> 5
+                    ret = ret AndAlso typ <> DocumentTypeConstants.igUnknownDocument
                 Catch ex As Exception
                 End Try
                 Dim katDarf As String = ""
@@ -122,7 +122,7 @@ Partial Class AddinEventsHandler
                     katDarf = DB.trans.late(747, "darf nicht Kategorisieren!")
                 End If
                 Dim dtypeString = ""
-                If typ <> 5 Then
+                If typ <> DocumentTypeConstants.igUnknownDocument Then
                     dtypeString = DB.trans.late(748, "SE - Dokument")
                 Else
                     dtypeString = DB.trans.late(749, "unbekanntes Dokument")
@@ -189,10 +189,10 @@ Partial Class AddinEventsHandler
             If revision_dialog.ShowDialog = DialogResult.OK Then
                 Try
                     Dim myInternalName As String = doc.getPathAndNameInternal
-                    ' A source with DLMStatus 3 or higher counts as released. If its file is
+                    ' A source with DLMStatus Released (3) or higher counts as released. If its file is
                     ' writable at the end, it gets the read-only attribute again.
                     Dim wasReleased As Boolean = False
-                    If doc.DLMStatus >= 3 Then
+                    If doc.DLMStatus >= DLM.Status.Released Then
                         wasReleased = True
                     End If
                     ' If SaveAs fails on a released document, the document is closed unsaved and
@@ -480,7 +480,7 @@ Partial Class AddinEventsHandler
     ''' </summary>
     Private Sub onFreigabe(ByVal theDocument As SolidEdgeFramework.SolidEdgeDocument)
         Dim myDocument As FFDocument = New FFDocument(theDocument)
-        If myDocument.getStatusByDLM AndAlso myDocument.DLMStatus >= 3 Then
+        If myDocument.getStatusByDLM AndAlso myDocument.DLMStatus >= DLM.Status.Released Then
             Dim mypathandname As String = myDocument.getPathAndNameInternal
             If IO.File.Exists(mypathandname) AndAlso ((IO.File.GetAttributes(mypathandname) And IO.FileAttributes.ReadOnly) > 0) Then
                 MsgBox(DB.trans.late(645, "Diese Funktion steht für schreibgeschützte Dateien nicht zur Verfügung."))
@@ -544,7 +544,7 @@ Partial Class AddinEventsHandler
         replaceDialog.InitialDirectory = myDocument.getPath
         Dim docType As Integer = theDocument.Type
         Select Case docType
-            Case DocumentTypeConstants.igAssemblyDocument, 10
+            Case DocumentTypeConstants.igAssemblyDocument, DocumentTypeConstants.igSyncAssemblyDocument
                 Dim myAsm As Object = theDocument
                 ' Assemblies with members are refused, so no occurrence list is built for them.
                 If myDocument.hasMembers Then
@@ -623,7 +623,7 @@ Partial Class AddinEventsHandler
         If replaceDialog.ShowDialog = DialogResult.OK Then
 
             Select Case docType
-                Case DocumentTypeConstants.igAssemblyDocument, 10
+                Case DocumentTypeConstants.igAssemblyDocument, DocumentTypeConstants.igSyncAssemblyDocument
                     For Each myLink As DB.Link In replaceDialog.SelectedLinks
                         Dim myOcc As Occurrence = myLink.Occurrence
                         myOcc.Replace(myLink.SelectedLink, False)

@@ -74,7 +74,7 @@ Partial Public Class AddinEventsHandler
         Finally
             ' After every command except 7, a full collection runs and waits for finalizers. This
             ' releases the COM wrappers the command dropped.
-            If CommandID <> 7 Then
+            If CommandID <> FFEdgeCommand.LinkAustauschen Then
                 GC.Collect()
                 GC.WaitForPendingFinalizers()
             End If
@@ -90,7 +90,7 @@ Partial Public Class AddinEventsHandler
         Dim ret As Boolean = DB.isDataAvailable(False)
         ' Groups are compared by order. The two thresholds used are >= Anwender and > Anwender.
         Dim gr As Configuration.UserGroup = DB.Config.AsInteger(Configuration.ConfigItem.UserGroup)
-        If CommandID = 14 Then
+        If CommandID = FFEdgeCommand.Fehlersuchmodus Then
             ' The text is rewritten only on the first refresh after OnDebug. Clearing the flag
             ' leaves later refreshes untouched.
             If FehlersuchModusChanged Then
@@ -108,9 +108,9 @@ Partial Public Class AddinEventsHandler
 
         If DB.seApp.ActiveEnvironment.Equals("Application") Then
             Select Case CommandID
-                Case Is = 9 'reserve File name  9
+                Case Is = FFEdgeCommand.DateinamenReservieren 'reserve File name  9
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender
-                Case 13, 14, 15
+                Case FFEdgeCommand.FFViewer, FFEdgeCommand.Fehlersuchmodus, FFEdgeCommand.Ueber
                     'FF-Viewer, Fehlersuchmodus, Über
                 Case Else
                     ' With no document open, every command except 9, 13, 14 and 15 is switched
@@ -127,15 +127,15 @@ Partial Public Class AddinEventsHandler
             Try
                 status = aDoc.Status
             Catch ex As Exception
-                status = 0
+                status = DocumentStatus.igStatusAvailable
                 MsgBox(DB.trans.late(1014, "Dieses Dokument hat einen nicht behebbaren Fehler und sollte gelöscht werden!"), MsgBoxStyle.Information)
                 DB.seApp.Quit()
             End Try
 
             Select Case CommandID
-                Case 0  'Metadaten
+                Case FFEdgeCommand.Metadaten  'Metadaten
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender
-                Case 3, 4  'Schriftkopf, Maßstab
+                Case FFEdgeCommand.Schriftkopf, FFEdgeCommand.Massstab  'Schriftkopf, Maßstab
                     Try
                         Dim typ As Integer = aDoc.Type
                         ret = ret AndAlso typ = DocumentTypeConstants.igDraftDocument
@@ -143,7 +143,7 @@ Partial Public Class AddinEventsHandler
                         ret = False
                     End Try
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender
-                Case 2  'Kategorisieren
+                Case FFEdgeCommand.Kategorisierung  'Kategorisieren
                     ' Categorizing rights are as follows. Benutzerverwalter always has them, and
                     ' Prüfer follows its permission flag. Anwender has them for all documents, or
                     ' otherwise only where the creator ID equals the current user name. Other
@@ -169,25 +169,26 @@ Partial Public Class AddinEventsHandler
                     ret = ret AndAlso aDocument.mayKat   ' entweder ich darf alles kategorisieren oder nichts
                     Try
                         Dim typ As Integer = aDoc.Type
-                        ' Type 5 is excluded. If reading Type fails, ret is left unchanged.
-                        ret = ret AndAlso typ <> 5
+                        ' Unknown documents (type 5) are excluded. If reading Type fails, ret is left
+                        ' unchanged.
+                        ret = ret AndAlso typ <> DocumentTypeConstants.igUnknownDocument
                     Catch ex As Exception
                     End Try
-                Case 5, 8, 9  'Speichern unter, Kopie speichern unter, Dateinamen reservieren
+                Case FFEdgeCommand.SpeichernUnter, FFEdgeCommand.KopieSpeichernUnter, FFEdgeCommand.DateinamenReservieren  'Speichern unter, Kopie speichern unter, Dateinamen reservieren
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender
-                Case 6 'Revision
+                Case FFEdgeCommand.Revision 'Revision
                     ' A revision needs a non-empty Bezeichnung. When askifNotWatched is set,
-                    ' getStatus must also be 3 or higher.
+                    ' getStatus must also be Released (3) or higher.
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender AndAlso aDocument(DLM.FieldIDs.Bezeichnung).asString.Length > 0
                     If ret Then
 
                         Dim wasWatched = DB.Config.AsBoolean(Configuration.ConfigItem.askifNotWatched)
                         If wasWatched Then
-                            ret = aDocument.getStatus >= 3
+                            ret = aDocument.getStatus >= DLM.Status.Released
                         End If
                     End If
 
-                Case 10 'Pruefung
+                Case FFEdgeCommand.Pruefung 'Pruefung
                     ' Status 2 offers forwarding or ending the review and needs a group above
                     ' Anwender. Statuses 0 and 1 offer submission from Anwender upward. Any other
                     ' status shows the submit text but switches the item off.
@@ -204,24 +205,24 @@ Partial Public Class AddinEventsHandler
                     End Select
                     CommandFlags = CommandFlags Or 4
 
-                Case 11 'Freigabe
+                Case FFEdgeCommand.Freigabe 'Freigabe
                     ' Release checks the host's document status, not getStatus, and allows at most
                     ' 2.
-                    ret = ret AndAlso status <= 2
+                    ret = ret AndAlso status <= DocumentStatus.igStatusInReview
                     ret = ret AndAlso gr > Configuration.UserGroup.Anwender
-                Case 7 'Verlinkung ersetzen
+                Case FFEdgeCommand.LinkAustauschen 'Verlinkung ersetzen
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender
                     ' From host status 2 upward, link replacement is off for every group.
-                    If status >= 2 Then
+                    If status >= DocumentStatus.igStatusInReview Then
                         ret = False
                     End If
                     Try
                         Dim typ As Integer = aDoc.Type
-                        ' Type 10 is handled like an assembly, as in OnReplaceLink. Other types
-                        ' get the generic text and are switched off. If Type throws, neither text
-                        ' nor ret changes here.
+                        ' Synchronous assemblies (type 10) are handled like assemblies, as in
+                        ' OnReplaceLink. Other types get the generic text and are switched off. If
+                        ' Type throws, neither text nor ret changes here.
                         Select Case typ
-                            Case SolidEdgeFramework.DocumentTypeConstants.igAssemblyDocument, 10
+                            Case SolidEdgeFramework.DocumentTypeConstants.igAssemblyDocument, SolidEdgeFramework.DocumentTypeConstants.igSyncAssemblyDocument
                                 MenuItemText = DB.trans.late(764, "Verwendete Teile austauschen...")
                                 CommandFlags = CommandFlags Or 4
                             Case SolidEdgeFramework.DocumentTypeConstants.igDraftDocument
