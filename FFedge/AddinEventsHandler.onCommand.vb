@@ -85,28 +85,28 @@ Partial Class AddinEventsHandler
             Case Is = FFEdgeCommand.Ueber    ' Info zum Dokument
                 ' This repeats the categorizing rules of OnCommandUpdateUI so the info box matches
                 ' the Kategorisieren item. Keep the two in step.
-                Dim datex = New FFDocument(aDoc)
+                Dim aDocument = New FFDocument(aDoc)
                 Dim gr As Configuration.UserGroup = DB.Config.AsInteger(Configuration.ConfigItem.UserGroup)
                 Dim ret As Boolean = True
                 Select Case gr
                     Case Configuration.UserGroup.Benutzerverwalter
-                        datex.mayKat = True
+                        aDocument.mayKat = True
                     Case Configuration.UserGroup.Prüfer
                         Dim prueferRechte As Configuration.PrueferPermissions = DB.Config.AsObject(Configuration.ConfigItem.PrueferRights)
-                        datex.mayKat = prueferRechte.MayKat
+                        aDocument.mayKat = prueferRechte.MayKat
                     Case Configuration.UserGroup.Anwender
                         Dim anwenderRechte As Configuration.AnwenderPermissions = DB.Config.AsObject(Configuration.ConfigItem.AnwenderRights)
                         If anwenderRechte.MayKat Then
                             If anwenderRechte.MayKatAll Then
-                                datex.mayKat = True
+                                aDocument.mayKat = True
                             ElseIf anwenderRechte.MayKat Then
-                                If datex(FastFinderCommons.DLM.FieldIDs.CreatorID).asString = DB.GlobalDLM.UserName Then
-                                    datex.mayKat = True
+                                If aDocument(FastFinderCommons.DLM.FieldIDs.CreatorID).asString = DB.GlobalDLM.UserName Then
+                                    aDocument.mayKat = True
                                 End If
                             End If
                         End If
                 End Select
-                ret = ret AndAlso datex.mayKat   ' entweder ich darf alles kategorisieren oder nichts
+                ret = ret AndAlso aDocument.mayKat   ' entweder ich darf alles kategorisieren oder nichts
                 ' typ stays 0 if reading Type fails, and since 0 is not igUnknownDocument (5) such
                 ' a document is reported as an SE document.
                 Dim typ As Integer
@@ -116,7 +116,7 @@ Partial Class AddinEventsHandler
                 Catch ex As Exception
                 End Try
                 Dim katDarf As String = ""
-                If datex.mayKat Then
+                If aDocument.mayKat Then
                     katDarf = DB.trans.late(746, "darf Kategorisieren!")
                 Else
                     katDarf = DB.trans.late(747, "darf nicht Kategorisieren!")
@@ -129,7 +129,7 @@ Partial Class AddinEventsHandler
                 End If
 
                 Dim FF_Uberwacher As String = DB.trans.late(750, "wird vom Fastfinder nicht überwacht.")
-                If datex.isWatched Then
+                If aDocument.isWatched Then
                     FF_Uberwacher = DB.trans.late(751, "wird vom Fastfinder überwacht.")
                 End If
                 Dim nachricht As String = OnUeber() & _
@@ -276,14 +276,14 @@ Partial Class AddinEventsHandler
                     Return
             End Select
         End If
-        Dim revision_dialog As CopyFilenameForm = New CopyFilenameForm
-        revision_dialog.Text = DB.trans.late(761, "Speichern unter")
-        revision_dialog.Daten = doc
-        If revision_dialog.ShowDialog = DialogResult.OK Then
+        Dim fileNameDialog As CopyFilenameForm = New CopyFilenameForm
+        fileNameDialog.Text = DB.trans.late(761, "Speichern unter")
+        fileNameDialog.Daten = doc
+        If fileNameDialog.ShowDialog = DialogResult.OK Then
 
             Try
                 Dim neuerDok = New FFDocument(theDocument)
-                neuerDok.nextFileName = revision_dialog.myPathAndName
+                neuerDok.nextFileName = fileNameDialog.myPathAndName
                 DB.SaveDocToDB(neuerDok, False)
             Catch ex As Exception
                 Utils.ExceptionBox(DB.trans.late(734, "Fehler beim Speichern in Datenbank"), ex)
@@ -295,7 +295,7 @@ Partial Class AddinEventsHandler
                 ' save put the updated properties into the new file. For an unwatched document,
                 ' the properties are updated before the single SaveAs.
                 If iswatched Then
-                    theDocument.SaveAs(revision_dialog.myPathAndName)
+                    theDocument.SaveAs(fileNameDialog.myPathAndName)
                     doc.updateForSave(True)
                     Select Case theDocument.Type
                         Case SolidEdgeFramework.DocumentTypeConstants.igDraftDocument
@@ -313,11 +313,11 @@ Partial Class AddinEventsHandler
                     End Select
                 Else
                     doc.updateForSave(False)
-                    theDocument.SaveAs(revision_dialog.myPathAndName)
+                    theDocument.SaveAs(fileNameDialog.myPathAndName)
                 End If
                 ' SaveAs has already run here, so marking the document as in work needs one more
                 ' save.
-                If revision_dialog.MarkAsInWork Then
+                If fileNameDialog.MarkAsInWork Then
                     theDocument.Status = SolidEdgeFramework.DocumentStatus.igStatusInWork
                     theDocument.Save()
                 End If
@@ -329,9 +329,9 @@ Partial Class AddinEventsHandler
                 If iswatched Then
                     DB.setFileIsClosed(myInternalName)
                 End If
-                DB.setFileIsOpened(revision_dialog.myPathAndName)
+                DB.setFileIsOpened(fileNameDialog.myPathAndName)
             Catch ex As Exception
-                Utils.ExceptionBox(DB.trans.late(734, "Fehler beim Speichern in Datenbank") + ":" + revision_dialog.myPathAndName, ex)
+                Utils.ExceptionBox(DB.trans.late(734, "Fehler beim Speichern in Datenbank") + ":" + fileNameDialog.myPathAndName, ex)
             End Try
 
         End If
@@ -346,10 +346,10 @@ Partial Class AddinEventsHandler
             Return
         End If
 
-        Dim revision_dialog = New CopyFilenameForm()
-        revision_dialog.Text = DB.trans.late(760, "Kopie speichern unter...")
-        revision_dialog.Daten = daten
-        If revision_dialog.ShowDialog = DialogResult.OK Then
+        Dim fileNameDialog = New CopyFilenameForm()
+        fileNameDialog.Text = DB.trans.late(760, "Kopie speichern unter...")
+        fileNameDialog.Daten = daten
+        If fileNameDialog.ShowDialog = DialogResult.OK Then
             ' Takes a snapshot of the open document's fields and status. neuerDok below wraps the
             ' same SE document, and its field changes are reverted from this snapshot at the end.
             Dim bezeichnung As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.Bezeichnung)
@@ -371,7 +371,7 @@ Partial Class AddinEventsHandler
 
             Dim firstRevisionErstellerUser As String
             Dim neuerDok = New FFDocument(theDocument)
-            neuerDok.nextFileName = revision_dialog.myPathAndName
+            neuerDok.nextFileName = fileNameDialog.myPathAndName
             neuerDok.updateForSave(True)
             firstRevisionErstellerUser = DB.Config.AsString(Configuration.ConfigItem.CopySavedByUser)
             ' An empty CopySavedByUser falls back to the current database user name.
@@ -382,9 +382,9 @@ Partial Class AddinEventsHandler
             ' run.
             Try
 
-                theDocument.SaveCopyAs(revision_dialog.myPathAndName)
+                theDocument.SaveCopyAs(fileNameDialog.myPathAndName)
             Catch ex As Exception
-                MsgBox(revision_dialog.myPathAndName + ":" + Configuration.neueZeile + ex.Message, MsgBoxStyle.Critical, DB.trans.late(782, "Menü FFedge : Save or Copy!"))
+                MsgBox(fileNameDialog.myPathAndName + ":" + Configuration.neueZeile + ex.Message, MsgBoxStyle.Critical, DB.trans.late(782, "Menü FFedge : Save or Copy!"))
             End Try
             Try
                 DB.SaveDocToDB(neuerDok, False)
