@@ -17,8 +17,7 @@ Partial Class AddinEventsHandler
             Case Is = FFEdgeCommand.Fehlersuchmodus 'Fehlersuchmodus
                 OnDebug()
             Case Is = FFEdgeCommand.Ueber 'about
-                Dim nachricht As String = OnUeber()
-                MsgBox(nachricht, MsgBoxStyle.Information, DB.trans.late(758, "Über FFedge"))
+                MsgBox(OnUeber(), MsgBoxStyle.Information, DB.trans.late(758, "Über FFedge"))
         End Select
     End Sub
     ''' <summary>
@@ -31,28 +30,24 @@ Partial Class AddinEventsHandler
         Dim status As DocumentStatus = aDoc.Status
         Select Case CommandID
             Case Is = FFEdgeCommand.Metadaten 'Metadaten
-                Dim daten = DB.isDataAvailable(False)
-                If daten Then
+                If DB.isDataAvailable(False) Then
                     Dim mydialog As MetadatenForm = New MetadatenForm(aDoc)
                     mydialog.Text = DB.trans.late(684, "Metadaten bearbeiten")
                     mydialog.ShowDialog()
 
                 End If
             Case Is = FFEdgeCommand.ImportExport 'Importieren/Exportieren
-                Dim daten = DB.isDataAvailable(False)
-                If daten Then
+                If DB.isDataAvailable(False) Then
                     Dim mydialog As ImportExportForm = New ImportExportForm(aDoc)
                     mydialog.ShowDialog()
                 End If
             Case FFEdgeCommand.Schriftkopf 'schriftkopf in Zeichnung
-                Dim daten = DB.isDataAvailable(False)
-                If daten Then
+                If DB.isDataAvailable(False) Then
                     Dim mydialog As SchriftkopfForm = New SchriftkopfForm(aDoc)
                     mydialog.ShowDialog()
                 End If
             Case Is = FFEdgeCommand.Kategorisierung 'Kategorisierung
-                Dim daten = DB.isDataAvailable(False)
-                If daten Then
+                If DB.isDataAvailable(False) Then
                     onKategorisierung(aDoc)
                 End If
             Case Is = FFEdgeCommand.Freigabe 'freigabe
@@ -645,8 +640,6 @@ Partial Class AddinEventsHandler
     ''' Writes the current document to the database as it is, without saving the file.
     ''' </summary>
     Private Sub OnInDB(ByVal theDocument As SolidEdgeFramework.SolidEdgeDocument)
-        Dim myApp As SolidEdgeFramework.Application
-        myApp = DB.seApp
         Utils.WaitBox()
         Try
             DB.SaveDocToDB(New FFDocument(theDocument), False)
@@ -696,11 +689,10 @@ Partial Class AddinEventsHandler
         Dim gr As Configuration.UserGroup = DB.Config.AsInteger(Configuration.ConfigItem.UserGroup)
         Dim gruppenName As String = Configuration.UserGroupDescription(gr)
 
-        Dim nachricht As String = "FFedge" _
+        Return "FFedge" _
                     & Configuration.neueZeile & DB.trans.late(752, "Version") & ": 5.500.34.96" _
                     & Configuration.neueZeile & DB.trans.late(753, "CommonsVersion") & ": " & Configuration.FFCVersion() _
                     & Configuration.neueZeile & DB.trans.late(754, "Benutzergruppe") & ": " & gruppenName _
                     & Configuration.neueZeile
-        Return nachricht
     End Function
 End Class

@@ -182,8 +182,7 @@ Partial Public Class AddinEventsHandler
                     ret = ret AndAlso gr >= Configuration.UserGroup.Anwender AndAlso aDocument(DLM.FieldIDs.Bezeichnung).asString.Length > 0
                     If ret Then
 
-                        Dim wasWatched = DB.Config.AsBoolean(Configuration.ConfigItem.askifNotWatched)
-                        If wasWatched Then
+                        If DB.Config.AsBoolean(Configuration.ConfigItem.askifNotWatched) Then
                             ret = aDocument.getStatus >= DLM.Status.Released
                         End If
                     End If

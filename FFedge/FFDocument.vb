@@ -715,8 +715,7 @@ Partial Friend Class FFDocument
                 ' comparison.
                 Dim getProp = Me.SEProp(fid)
                 If getProp.isSet Then
-                    Dim eql As Boolean = getProp.asString.Equals(value.asString)
-                    If eql Then
+                    If getProp.asString.Equals(value.asString) Then
                         Exit Property
                     End If
                 End If
