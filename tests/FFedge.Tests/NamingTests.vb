@@ -27,7 +27,7 @@ Public Class NamingTests
     End Function
 
     <Fact>
-    Public Sub Job0_MetadataOkWritesValuesAndUserProperties()
+    Public Sub Cmd0_MetadataOkWritesValuesAndUserProperties()
         Dim other = Open("other.par", "DokuBez", Bez)
         other.Properties.Item("SummaryInformation").PropertyByID(2).Value = "Titel " & Bez
         FFedge.DB.SaveDocToDB(New FFedge.FFDocument(other), False)
@@ -62,7 +62,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job0_DraftTakesChosenValuesOfItsModel()
+    Public Sub Cmd0_DraftTakesChosenValuesOfItsModel()
         Dim model = NewFile("model.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "C", "RevDatum", "06.05.2024")
         Dim d = Open("model.dft", New XElement("Link", New XAttribute("path", model)), "DLM_Gewicht", 2.5)
         Dim weight As Drawing.Color
@@ -85,7 +85,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job0_NoAdditionalDocumentBeyondTheHundredSlots()
+    Public Sub Cmd0_NoAdditionalDocumentBeyondTheHundredSlots()
         Dim content As New List(Of Object)
         For i = 0 To 99
             content.AddRange({"ZusDoku_" & i.ToString("00"), "doc" & i})
@@ -104,7 +104,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job2_CategoriseWritesChosenLevels()
+    Public Sub Cmd2_CategoriseWritesChosenLevels()
         Dim g As New DLM
         For Each r In {New Object() {11, -1, "Gehäuse"}, New Object() {11, 3, "Getriebegehäuse"}}
             g.SQLParam(DLM.tsAsmKat, "Unterbaugruppe", r(0))
@@ -125,7 +125,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job5_SaveAsWritesNewFileRowAndMovesOpenRecord()
+    Public Sub Cmd5_SaveAsWritesNewFileRowAndMovesOpenRecord()
         Dim d = Open("alt.par", "DokuBez", Bez, "DLMState", "4")
         Dim old = d.FullName, target = Path.Combine(Dir, "neu.par")
         Expect("Speichern unter", Sub(f) Ok(f, "neu.par"))
@@ -142,7 +142,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job6_NewRevisionSkipsKnownCodesAndProtectsReleasedSource()
+    Public Sub Cmd6_NewRevisionSkipsKnownCodesAndProtectsReleasedSource()
         FFedge.DB.SaveDocToDB(New FFedge.FFDocument(New Doc(App, NewFile("welle-B.par", DocumentTypeConstants.igPartDocument, "DokuBez", Bez, "RevBez", "B"))), False)
         Dim d = Open("welle-A.par", "DokuBez", Bez, "RevBez", "A", "DLMState", "4")
         d.Properties.Item("Custom").Add("Farbe", "rot")   ' not saved yet
@@ -164,7 +164,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job8_SaveCopyResetsCopyAndKeepsOpenDocument()
+    Public Sub Cmd8_SaveCopyResetsCopyAndKeepsOpenDocument()
         Dim d = Open("orig.par", "DokuBez", Bez, "RevBez", "A", "DLMState", "4", "CreatorName", "anna")
         Dim copy = Path.Combine(Dir, "kopie.par")
         Expect("Kopie speichern", Sub(f) Ok(f, "kopie.par"))
@@ -181,7 +181,7 @@ Public Class NamingTests
     End Sub
 
     <Fact>
-    Public Sub Job9_ReservedNameIsStoredOnClipboardAndNotProposedAgain()
+    Public Sub Cmd9_ReservedNameIsStoredOnClipboardAndNotProposedAgain()
         FFedge.DB.Config.AsBoolean(CI.UseNameGenerationHelper) = True
         FFedge.DB.Config.AsString(CI.DateinamenAssiPrefix) = Bez
         FFedge.DB.Config.AsInteger(CI.DateinamenAssiPrefixAnzahlStellen) = -1

@@ -1,7 +1,7 @@
 Imports CI = FastFinderCommons.Configuration.ConfigItem
 
 ''' <summary>The add-in's events and the commands that need no dialog, run as the host runs them.</summary>
-Public Class JobTests
+Public Class EventTests
     Inherits AddinTest
 
     Public Sub New()
@@ -15,7 +15,7 @@ Public Class JobTests
     End Function
 
     <Fact>
-    Public Sub Job1_ConnectRegistersCommandsWarnsAndEnables()
+    Public Sub ConnectRegistersCommandsWarnsAndEnables()
         Assert.Equal(16, Host.Commands.Count)
         Assert.StartsWith("FFedge15" & vbLf & "über", Host.Commands(15))
         Assert.Contains("Keine Lizenz", Dialogs)
@@ -38,7 +38,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job2_OpenCloseQuitKeepRecordsAndRow()
+    Public Sub OpenCloseQuitKeepRecordsAndRow()
         Dim p = NewFile("released.par", DocumentTypeConstants.igPartDocument)
         Dim d = CType(App.Documents.Open(p), Doc)
         d.Properties.Item("Custom").Add("DLMState", "4")
@@ -57,7 +57,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job3_BeforeSaveStampsAndPrompts()
+    Public Sub BeforeSaveStampsAndPrompts()
         Dim part = NewFile("shaft.par", DocumentTypeConstants.igPartDocument, New XAttribute("mass", 2.5))
         Dim p = NewFile("shaft.dft", DocumentTypeConstants.igDraftDocument,
                         New XElement("View", New XAttribute("scale", 0.5)), New XElement("View", New XAttribute("scale", 2)),
@@ -80,7 +80,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job4_ActiveDraftUpdatesOutOfDateViews()
+    Public Sub ActiveDraftUpdatesOutOfDateViews()
         FFedge.DB.Config.AsBoolean(CI.zeichneProjectionenAutomatisch) = True
         Dim p = NewFile("views.dft", DocumentTypeConstants.igDraftDocument, New XElement("View", New XAttribute("scale", 1), New XAttribute("upToDate", False)))
         Dim d = CType(App.Documents.Open(p), Doc)
@@ -88,7 +88,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job5_InPlacePartGetsPathTemplateAndRow()
+    Public Sub InPlacePartGetsPathTemplateAndRow()
         Dim template = "\" & NewFile("template.par", DocumentTypeConstants.igPartDocument).Replace("/", "\")   ' on a share
         FFedge.DB.Config.AsString(CI.TeileTemplate) = template
         App.Documents.Open(NewFile("group.asm", DocumentTypeConstants.igAssemblyDocument))
@@ -111,7 +111,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job6_ScaleInDbViewerDebugAbout()
+    Public Sub ScaleInDbViewerDebugAndAboutCommandsRun()
         Dim p = NewFile("cmds.dft", DocumentTypeConstants.igDraftDocument, New XElement("View", New XAttribute("scale", 0.2)))
         Dim d = CType(App.Documents.Open(p), Doc)
         Host.Sink.OnCommand(4)
