@@ -131,7 +131,7 @@ Public Class Addin
         Try
             ' Add a command bar button to the SolidEdge Part environment.
             Dim conDescription As Char = CChar(vbLf)
-            Dim conDirectory As Char = CChar(ChrW(92))  '  "\"
+            Dim conDirectory As Char = ChrW(92)  '  "\"
 
             ' maxButtonIndex is the field count of FFEdgeCommand minus 2. The texts below fill
             ' indices 0 to 15, so with 17 fields maxButtonIndex is 15 and 16 commands are
