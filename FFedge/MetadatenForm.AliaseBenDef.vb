@@ -43,7 +43,7 @@ Partial Friend Class MetadatenForm
         Next
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub btnAliaseAusKategorisierung_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAliaseAusKategorisierung.Click
         Dim AktWerte() As String = getAliase(Document)
         If AktWerte IsNot Nothing Then
             ' All seven description fields are overwritten only after confirmation. AktWerte must

@@ -30,7 +30,7 @@ Partial Friend Class MetadatenForm
         Me.ColumnHeader1 = New System.Windows.Forms.ColumnHeader()
         Me.ColumnHeader2 = New System.Windows.Forms.ColumnHeader()
         Me.TabHauptwerte = New System.Windows.Forms.TabPage()
-        Me.Button4 = New System.Windows.Forms.Button()
+        Me.btnAliaseAusKategorisierung = New System.Windows.Forms.Button()
         Me.Label13 = New System.Windows.Forms.Label()
         Me.Label12 = New System.Windows.Forms.Label()
         Me.tbHWG = New System.Windows.Forms.TextBox()
@@ -86,7 +86,7 @@ Partial Friend Class MetadatenForm
         Me.Material = New FastFinderCommons.AutoCompleteCombobox()
         Me.Projekt = New FastFinderCommons.AutoCompleteCombobox()
         Me.TabKennung = New System.Windows.Forms.TabPage()
-        Me.Panel2 = New System.Windows.Forms.Panel()
+        Me.PanelPreview = New System.Windows.Forms.Panel()
         Me.picPreview = New System.Windows.Forms.PictureBox()
         Me.RevBez = New System.Windows.Forms.TextBox()
         Me.RevText = New System.Windows.Forms.TextBox()
@@ -128,7 +128,7 @@ Partial Friend Class MetadatenForm
         Me.TabInfo.SuspendLayout()
         Me.TabAllgemein.SuspendLayout()
         Me.TabKennung.SuspendLayout()
-        Me.Panel2.SuspendLayout()
+        Me.PanelPreview.SuspendLayout()
         CType(Me.picPreview, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabControl1.SuspendLayout()
         Me.TabFixedBenDef.SuspendLayout()
@@ -372,7 +372,7 @@ Partial Friend Class MetadatenForm
         'TabHauptwerte
         '
         Me.TabHauptwerte.BackColor = System.Drawing.Color.Transparent
-        Me.TabHauptwerte.Controls.Add(Me.Button4)
+        Me.TabHauptwerte.Controls.Add(Me.btnAliaseAusKategorisierung)
         Me.TabHauptwerte.Controls.Add(Me.Label13)
         Me.TabHauptwerte.Controls.Add(Me.Label12)
         Me.TabHauptwerte.Controls.Add(Me.tbHWG)
@@ -403,13 +403,13 @@ Partial Friend Class MetadatenForm
         Me.TabHauptwerte.Text = "Hauptwerte"
         Me.TabHauptwerte.UseVisualStyleBackColor = True
         '
-        'Button4
+        'btnAliaseAusKategorisierung
         '
-        Me.Button4.Location = New System.Drawing.Point(63, 323)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(152, 23)
-        Me.Button4.TabIndex = 143
-        Me.Button4.Text = "aus Kategorisierung"
+        Me.btnAliaseAusKategorisierung.Location = New System.Drawing.Point(63, 323)
+        Me.btnAliaseAusKategorisierung.Name = "btnAliaseAusKategorisierung"
+        Me.btnAliaseAusKategorisierung.Size = New System.Drawing.Size(152, 23)
+        Me.btnAliaseAusKategorisierung.TabIndex = 143
+        Me.btnAliaseAusKategorisierung.Text = "aus Kategorisierung"
         '
         'Label13
         '
@@ -1045,7 +1045,7 @@ Partial Friend Class MetadatenForm
         'TabKennung
         '
         Me.TabKennung.BackColor = System.Drawing.Color.Transparent
-        Me.TabKennung.Controls.Add(Me.Panel2)
+        Me.TabKennung.Controls.Add(Me.PanelPreview)
         Me.TabKennung.Controls.Add(Me.RevBez)
         Me.TabKennung.Controls.Add(Me.RevText)
         Me.TabKennung.Controls.Add(Me.ANr)
@@ -1064,13 +1064,13 @@ Partial Friend Class MetadatenForm
         Me.TabKennung.Text = "Kennung"
         Me.TabKennung.UseVisualStyleBackColor = True
         '
-        'Panel2
+        'PanelPreview
         '
-        Me.Panel2.Controls.Add(Me.picPreview)
-        Me.Panel2.Location = New System.Drawing.Point(155, 178)
-        Me.Panel2.Name = "Panel2"
-        Me.Panel2.Size = New System.Drawing.Size(355, 175)
-        Me.Panel2.TabIndex = 11
+        Me.PanelPreview.Controls.Add(Me.picPreview)
+        Me.PanelPreview.Location = New System.Drawing.Point(155, 178)
+        Me.PanelPreview.Name = "PanelPreview"
+        Me.PanelPreview.Size = New System.Drawing.Size(355, 175)
+        Me.PanelPreview.TabIndex = 11
         '
         'picPreview
         '
@@ -1514,7 +1514,7 @@ Partial Friend Class MetadatenForm
         Me.TabAllgemein.PerformLayout()
         Me.TabKennung.ResumeLayout(False)
         Me.TabKennung.PerformLayout()
-        Me.Panel2.ResumeLayout(False)
+        Me.PanelPreview.ResumeLayout(False)
         CType(Me.picPreview, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabControl1.ResumeLayout(False)
         Me.TabFixedBenDef.ResumeLayout(False)

@@ -68,7 +68,7 @@ Partial Friend Class MetadatenForm
     Private WithEvents Material As FastFinderCommons.AutoCompleteCombobox
     Private WithEvents Projekt As FastFinderCommons.AutoCompleteCombobox
     Private WithEvents TabKennung As System.Windows.Forms.TabPage
-    Private WithEvents Panel2 As System.Windows.Forms.Panel
+    Private WithEvents PanelPreview As System.Windows.Forms.Panel
     Private WithEvents picPreview As System.Windows.Forms.PictureBox
     Private WithEvents RevBez As System.Windows.Forms.TextBox
     Private WithEvents RevText As System.Windows.Forms.TextBox

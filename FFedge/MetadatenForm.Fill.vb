@@ -84,9 +84,9 @@ Partial Friend Class MetadatenForm
         If Document.isSaved Then
             Dim file As IO.FileInfo = New IO.FileInfo(Document.getPathAndNameReal)
             Try
-                picPreview.Width = Panel2.Width
-                picPreview.Height = Panel2.Height
-                Dim CutImage As Bitmap = Drawing.FileThumbnail.ExtractThumbNail(file, New Size(Panel2.Width, Panel2.Height))
+                picPreview.Width = PanelPreview.Width
+                picPreview.Height = PanelPreview.Height
+                Dim CutImage As Bitmap = Drawing.FileThumbnail.ExtractThumbNail(file, New Size(PanelPreview.Width, PanelPreview.Height))
                 picPreview.Image = CutImage
                 picPreview.Dock = DockStyle.Fill
             Catch ex As Exception

@@ -331,7 +331,7 @@ Partial Friend Class MetadatenForm
     ''' the current user. The date is formatted through the same column definition OnClosed uses
     ''' when it writes the field back.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnErstelltJetztFuellen.Click
+    Private Sub btnErstelltJetztFuellen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnErstelltJetztFuellen.Click
         Dim NameErst As String = DB.Config.AsString(FastFinderCommons.Configuration.ConfigItem.ZielEigenschaftErstelltName, Nothing)
         If NameErst.Length = 0 Then
             If Document.PropertyItems(DLM.FieldIDs.OriginalAutor).isSet Then

@@ -63,7 +63,7 @@ Partial Class MetadatenForm
         lblThema.Text = DB.Config.userFriendlyName(FastFinderCommons.DLM.FieldIDs.Thema) & ":"
 
         TabHauptwerte.Text = DB.trans.late(896, "Hauptwerte")
-        Button4.Text = DB.trans.late(897, "aus Kategorisierung")
+        btnAliaseAusKategorisierung.Text = DB.trans.late(897, "aus Kategorisierung")
         Label13.Text = DB.trans.late(898, "Werte")
         Label12.Text = DB.trans.late(899, "Bezeichnung/Alias")
 

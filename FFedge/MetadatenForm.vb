@@ -38,7 +38,7 @@ Partial Friend Class MetadatenForm
     Private WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
     Private WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
     Private WithEvents TabHauptwerte As System.Windows.Forms.TabPage
-    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents btnAliaseAusKategorisierung As System.Windows.Forms.Button
     Private WithEvents Label13 As System.Windows.Forms.Label
     Private WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents btnErstelltJetztFuellen As System.Windows.Forms.Button
