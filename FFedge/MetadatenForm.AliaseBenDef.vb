@@ -86,19 +86,15 @@ Partial Friend Class MetadatenForm
 
         ' The upper bound of 4 gives five slots, one for each column in KeyCols, from level 0 down
         ' to level 4. The value -1 means no key has been found for that level.
-        Dim lastFoundW(4) As Integer
+        Dim lastFound(4) As Integer
 
         'Den Startwert für die Alias-Ermittlung kann ich nicht aus dem Titel ableiten, sondern nur aus der Key-Spalte, 
         'die ganze Bezeichnung führt oft zu falschen Ergebnissen
-        lastFoundW(0) = -1
-        lastFoundW(1) = -1
-        lastFoundW(2) = -1
-        lastFoundW(3) = -1
-        lastFoundW(4) = -1
-
-        ' Arrays are reference types, so lastFound and lastFoundW are the same array and not a
-        ' copy.
-        Dim lastFound() As Integer = lastFoundW
+        lastFound(0) = -1
+        lastFound(1) = -1
+        lastFound(2) = -1
+        lastFound(3) = -1
+        lastFound(4) = -1
 
         Dim KeyCols() As String = New String() {DFN(FieldIDs.Unterbaugruppe), DFN(FieldIDs.Unterunterbaugruppe), _
                                 DFN(FieldIDs.Untereinzelteil), DFN(FieldIDs.Unteruntereinzelteil), DFN(FieldIDs.Materialausprägung)}
@@ -112,13 +108,13 @@ Partial Friend Class MetadatenForm
 
             Dim ValString As String = ""
             Dim Spalte As String = KeyCols(i)
-            Dim vorherigespalte As String
+            Dim tiefereSpalte As String
             ' The deepest level has no column below it, so the test that the row describes this
             ' level itself is skipped.
             If i = 4 Then
-                vorherigespalte = Nothing
+                tiefereSpalte = Nothing
             Else
-                vorherigespalte = KeyCols(i + 1)
+                tiefereSpalte = KeyCols(i + 1)
             End If
 
             Select Case i
@@ -151,7 +147,7 @@ Partial Friend Class MetadatenForm
                     Next
                     'match = true   --> Schlüssel zumindest für die bisherigen Attribute gleich. 
                     If match AndAlso _
-                        (vorherigespalte Is Nothing OrElse row(vorherigespalte) = -1) AndAlso _
+                        (tiefereSpalte Is Nothing OrElse row(tiefereSpalte) = -1) AndAlso _
                             row("Bezeichnung") = ValString Then
                         ' A hit needs three things: matching parent keys, -1 in the next deeper
                         ' column (the row is this level, not a child of it), and the same
@@ -306,7 +302,7 @@ Partial Friend Class MetadatenForm
         Dim cp As FFDocument.CustomProperty = bBenDefCommit.Tag
         Dim isAdd As Boolean = (cp Is Nothing)
         Dim oldType As Integer
-        Dim nt As Integer = DirectCast(cbBenDefType.SelectedItem, BenDefTypeItem).Value
+        Dim newType As Integer = DirectCast(cbBenDefType.SelectedItem, BenDefTypeItem).Value
 
         If (isAdd) Then
 
@@ -331,11 +327,11 @@ Partial Friend Class MetadatenForm
             End If
 
             oldType = 1
-            cp = New FFDocument.CustomProperty(tbBenDefName.Text, Nothing, nt)
+            cp = New FFDocument.CustomProperty(tbBenDefName.Text, Nothing, newType)
         Else
             oldType = cp.Type
             ' The new type is set before parsing, so the value is checked against that type.
-            cp.Type = nt
+            cp.Type = newType
         End If
 
         Try

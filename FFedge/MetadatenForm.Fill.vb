@@ -86,27 +86,26 @@ Partial Friend Class MetadatenForm
             Try
                 picPreview.Width = PanelPreview.Width
                 picPreview.Height = PanelPreview.Height
-                Dim CutImage As Bitmap = Drawing.FileThumbnail.ExtractThumbNail(file, New Size(PanelPreview.Width, PanelPreview.Height))
-                picPreview.Image = CutImage
+                picPreview.Image = Drawing.FileThumbnail.ExtractThumbNail(file, New Size(PanelPreview.Width, PanelPreview.Height))
                 picPreview.Dock = DockStyle.Fill
             Catch ex As Exception
                 picPreview.Image = Nothing
             End Try
         End If
 
-        ' Group 3 may always categorise. Group 2 follows the checker permission. Group 1 needs
-        ' MayKat plus either MayKatAll or being the author, meaning the author field equals the
+        ' Benutzerverwalter may always categorise. Prüfer follows the checker permission. Anwender
+        ' needs MayKat plus either MayKatAll or being the author, meaning the author field equals the
         ' login name. Any other group leaves mayKat untouched.
         Dim Benutzergruppe As UserGroup = CType(DB.Config.AsInteger(ConfigItem.cfg_UserGroup), UserGroup)
-        If Benutzergruppe = 3 Then
+        If Benutzergruppe = UserGroup.Benutzerverwalter Then
 
             Document.mayKat = True
 
-        ElseIf Benutzergruppe = 2 Then
+        ElseIf Benutzergruppe = UserGroup.Prüfer Then
             Dim Prüfer As PrueferPermissions = DB.Config.AsObject(ConfigItem.cfg_PrueferPermissions)
             Document.mayKat = Prüfer.MayKat
 
-        ElseIf Benutzergruppe = 1 Then
+        ElseIf Benutzergruppe = UserGroup.Anwender Then
             Dim Konstrukteur As AnwenderPermissions = DB.Config.AsObject(ConfigItem.cfg_AnwenderPermissions)
 
             If Konstrukteur.MayKat Then
@@ -181,9 +180,8 @@ Partial Friend Class MetadatenForm
 
             CB.BeginUpdate()
             CB.Items.Clear()
-            ' This is the Tag value, a column name or a property name, not earlier text of the
-            ' box.
-            Dim OldText As String = CB.Tag
+            ' This is the Tag value, a column name or a property name.
+            Dim FieldName As String = CB.Tag
 
             Dim text As String = ""
             Dim sql As String
@@ -191,9 +189,9 @@ Partial Friend Class MetadatenForm
                 ' With {0} as Name and {1} as SWert, this selects the distinct non-empty SWert
                 ' values of the rows whose Name matches the parameter.
                 sql = String.Format("SELECT DISTINCT {1} FROM " & tsBenutzDef.Name & " WHERE {0} = @{0} AND NOT ({1} = '')", "Name", "SWert") & text
-                DB.GlobalDLM.SQLParam(tsBenutzDef, "Name", OldText)
+                DB.GlobalDLM.SQLParam(tsBenutzDef, "Name", FieldName)
             Else
-                sql = "SELECT DISTINCT [" & OldText & "]" & text & " FROM " & tsDoks.Name & " WHERE NOT (" & OldText & " = '')"
+                sql = "SELECT DISTINCT [" & FieldName & "]" & text & " FROM " & tsDoks.Name & " WHERE NOT (" & FieldName & " = '')"
             End If
 
             Dim dr As SqlClient.SqlDataReader = CType(DB.GlobalDLM.SQLExecute(sql, 3, "DLM_SE", Nothing), SqlClient.SqlDataReader)
@@ -203,21 +201,21 @@ Partial Friend Class MetadatenForm
                 ' make one second. For example, a setting of 5 gives 50,000,000 ticks, a
                 ' five-second cap.
                 Dim Limitter As New TimeSpan(DB.Config.AsInteger(ConfigItem.cfg_ComboAutocompleteCap) * 10000000) 'wir wollen nicht länger als x Sekunden warten, sonst kommt die ganze Liste, aber das wollen wir nicht (viel zu langsam/viel zu viele Zeichnungen in der Liste)
-                Dim t0 As DateTime = DateTime.Now
+                Dim Start As DateTime = DateTime.Now
                 While dr.Read
 
                     Try
 
                         ' The time is only checked between rows. Once the cap is passed, a marker
                         ' entry is appended and reading stops, so the list is partial.
-                        If DateTime.Now.Subtract(t0).CompareTo(Limitter) > 0 Then
+                        If DateTime.Now.Subtract(Start).CompareTo(Limitter) > 0 Then
                             CB.Items.Add(DB.trans.late(889, ".diese Liste ist unvollständig."))
                             Exit While
                         End If
                         ' Rows whose value cannot be turned into a String are skipped by the empty
                         ' Catch. Values that are blank after trimming are also left out.
-                        Dim s As String = dr(0)
-                        If Trim(s).Length > 0 Then CB.Items.Add(dr(0))
+                        Dim Wert As String = dr(0)
+                        If Trim(Wert).Length > 0 Then CB.Items.Add(dr(0))
                     Catch
                     End Try
                 End While

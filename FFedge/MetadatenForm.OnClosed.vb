@@ -158,8 +158,8 @@ Partial Friend Class MetadatenForm
         ' Einen doppelten Revisionsbuchstaben am Ende des Dateinamens vermeiden.
 
         Try
-            Dim fa As String  ' Dateiname
-            Dim da As String ' neue Dokumentbezeichnung
+            Dim Dateiname As String
+            Dim DokuBezNeu As String
             Dim letzterBuchstabeName As Char ' letzter Buchstabe des Dateinamens
 
             ' The revision scheme comes from the configuration first, then from the Solid Edge
@@ -180,26 +180,26 @@ Partial Friend Class MetadatenForm
                 End Try
             End If
 
-            fa = _FFDocument.GetFileNameWithoutExtension()
+            Dateiname = _FFDocument.GetFileNameWithoutExtension()
 
-            If fa.EndsWith(_FFDocument.RevBez) Then
+            If Dateiname.EndsWith(_FFDocument.RevBez) Then
                 ' EndsWith of an empty label is always true, so this check keeps an empty RevBez
                 ' from cutting off the last character.
                 If _FFDocument.RevBez.Length > 0 Then
-                    letzterBuchstabeName = fa.Substring(fa.Length - _FFDocument.RevBez.Length - 1, 1)
+                    letzterBuchstabeName = Dateiname.Substring(Dateiname.Length - _FFDocument.RevBez.Length - 1, 1)
 
                     If letzterBuchstabeName < "0" Or letzterBuchstabeName > "z" Or letzterBuchstabeName = revSchema Then
-                        da = fa.Substring(0, System.Math.Max(0, fa.Length - 1 - _FFDocument.RevBez.Length))
+                        DokuBezNeu = Dateiname.Substring(0, System.Math.Max(0, Dateiname.Length - 1 - _FFDocument.RevBez.Length))
                     Else
-                        da = fa
+                        DokuBezNeu = Dateiname
                     End If
                 Else
-                    da = fa
+                    DokuBezNeu = Dateiname
                 End If
             Else
-                da = fa
+                DokuBezNeu = Dateiname
             End If
-            Return da
+            Return DokuBezNeu
         Catch ex As Exception
             Debug.WriteLine(Now & ": " & ex.Message)
             Return ""
@@ -219,10 +219,9 @@ Partial Friend Class MetadatenForm
         Dim m2dForm As New ModelToDraftForm
         m2dForm.Document = Document
         If m2dForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim al As Collections.ArrayList = m2dForm.Results
             Dim StringValue As String
             Dim CharValue As String
-            For Each PropSpec As ModelToDraftForm.PropertySpec In al
+            For Each PropSpec As ModelToDraftForm.PropertySpec In m2dForm.Results
                 Select Case PropSpec.Kind
                     Case ModelToDraftForm.SpecKind.StringKind
                         StringValue = PropSpec.Value
@@ -343,8 +342,7 @@ Partial Friend Class MetadatenForm
 
         Me.ErstelltNameOriginal.Text = NameErst
 
-        Dim t As DateTime = Now
-        Me.ErstelltDatumOriginal.Text = New FFDocument.SEPropType(t, DB.Config.DocColumn(FastFinderCommons.DLM.FieldIDs.ErstelltDatum)).asString
+        Me.ErstelltDatumOriginal.Text = New FFDocument.SEPropType(Now, DB.Config.DocColumn(FastFinderCommons.DLM.FieldIDs.ErstelltDatum)).asString
 
     End Sub
 
@@ -356,20 +354,20 @@ Partial Friend Class MetadatenForm
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.OpenZusDoku.FileName = "*.*"
         If Me.OpenZusDoku.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim dn As String
-            For Each dn In Me.OpenZusDoku.FileNames
+            Dim Dateiname As String
+            For Each Dateiname In Me.OpenZusDoku.FileNames
                 Dim insertPos As Integer = -1
-                Dim check As Boolean
+                Dim belegt As Boolean
                 ' leeren Index suchen (LVI.Tag)
                 For i As Integer = 0 To 99
-                    check = False
+                    belegt = False
                     For Each LVI As Windows.Forms.ListViewItem In Me.lvZusDoku.Items
                         If LVI.Tag = i Then
-                            check = True
+                            belegt = True
                             Exit For
                         End If
                     Next
-                    If check = False Then
+                    If belegt = False Then
                         insertPos = i
                         Exit For
                     End If
@@ -378,7 +376,7 @@ Partial Friend Class MetadatenForm
                     MsgBox(DB.trans.late(908, "Die maximale Anzahl an zusätzlichen Dokumenten ist erreicht."), MsgBoxStyle.Exclamation)
                     Exit For
                 End If
-                AddZusDoku(dn, insertPos)
+                AddZusDoku(Dateiname, insertPos)
             Next
         End If
     End Sub
