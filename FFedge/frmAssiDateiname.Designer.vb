@@ -16,8 +16,8 @@ Partial Class frmAssiDateiname
 
     Private WithEvents rbLfdNr As System.Windows.Forms.RadioButton
     Private WithEvents ButtonVorschau As System.Windows.Forms.Button
-    Private WithEvents Button2 As System.Windows.Forms.Button
-    Private WithEvents Button3 As System.Windows.Forms.Button
+    Private WithEvents ButtonOK As System.Windows.Forms.Button
+    Private WithEvents ButtonCancel As System.Windows.Forms.Button
     Private WithEvents LabelFilename As System.Windows.Forms.Label
     Private WithEvents Label7 As System.Windows.Forms.Label
     Private WithEvents rbDatum As System.Windows.Forms.RadioButton
@@ -56,8 +56,8 @@ Partial Class frmAssiDateiname
         Me.nTo = New System.Windows.Forms.NumericUpDown()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.ButtonVorschau = New System.Windows.Forms.Button()
-        Me.Button2 = New System.Windows.Forms.Button()
-        Me.Button3 = New System.Windows.Forms.Button()
+        Me.ButtonOK = New System.Windows.Forms.Button()
+        Me.ButtonCancel = New System.Windows.Forms.Button()
         Me.LabelFilename = New System.Windows.Forms.Label()
         Me.LblÜberschrift = New System.Windows.Forms.Label()
         Me.PrefixText = New System.Windows.Forms.Label()
@@ -174,27 +174,27 @@ Partial Class frmAssiDateiname
         Me.ButtonVorschau.TabIndex = 3
         Me.ButtonVorschau.Text = "Vorschau"
         '
-        'Button2
+        'ButtonOK
         '
-        Me.Button2.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
-        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.OK
-        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.Button2.Location = New System.Drawing.Point(327, 341)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 4
-        Me.Button2.Text = "OK"
+        Me.ButtonOK.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
+        Me.ButtonOK.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.ButtonOK.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.ButtonOK.Location = New System.Drawing.Point(327, 341)
+        Me.ButtonOK.Name = "ButtonOK"
+        Me.ButtonOK.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonOK.TabIndex = 4
+        Me.ButtonOK.Text = "OK"
         '
-        'Button3
+        'ButtonCancel
         '
-        Me.Button3.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
-        Me.Button3.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.Button3.Location = New System.Drawing.Point(407, 341)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(75, 23)
-        Me.Button3.TabIndex = 5
-        Me.Button3.Text = "Abbrechen"
+        Me.ButtonCancel.Anchor = System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right
+        Me.ButtonCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.ButtonCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.ButtonCancel.Location = New System.Drawing.Point(407, 341)
+        Me.ButtonCancel.Name = "ButtonCancel"
+        Me.ButtonCancel.Size = New System.Drawing.Size(75, 23)
+        Me.ButtonCancel.TabIndex = 5
+        Me.ButtonCancel.Text = "Abbrechen"
         '
         'LabelFilename
         '
@@ -338,9 +338,9 @@ Partial Class frmAssiDateiname
         '
         'frmAssiDateiname
         '
-        Me.AcceptButton = Me.Button2
+        Me.AcceptButton = Me.ButtonOK
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
-        Me.CancelButton = Me.Button3
+        Me.CancelButton = Me.ButtonCancel
         Me.ClientSize = New System.Drawing.Size(489, 371)
         Me.Controls.Add(Me.cbDateinamenAssiSaveChanges)
         Me.Controls.Add(Me.ButtonListeErzeugen)
@@ -357,8 +357,8 @@ Partial Class frmAssiDateiname
         Me.Controls.Add(Me.PrefixText)
         Me.Controls.Add(Me.LblÜberschrift)
         Me.Controls.Add(Me.LabelFilename)
-        Me.Controls.Add(Me.Button3)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.ButtonCancel)
+        Me.Controls.Add(Me.ButtonOK)
         Me.Controls.Add(Me.ButtonVorschau)
         Me.Controls.Add(Me.nTo)
         Me.Controls.Add(Me.Label11)

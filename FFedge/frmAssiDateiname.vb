@@ -23,7 +23,7 @@ Friend Class frmAssiDateiname
     End Property
 
     ''' <summary>
-    ''' Appended as-is to every generated name and passed as the DLM.DFN(8) search parameter. It
+    ''' Appended as-is to every generated name and passed as the FileType search parameter. It
     ''' must be set before the form loads for the heading to show it.
     ''' </summary>
     Public Property Erweiterung() As String
@@ -123,25 +123,25 @@ Friend Class frmAssiDateiname
                     If DB.Config.AsBoolean(ConfigItem.DfnOhneDazuFilter1, Nothing) Then
                         ' The configured text is concatenated into the SQL, so single quotes are
                         ' doubled. Backslash is no escape character in a SQL Server LIKE, so this
-                        ' excludes rows whose lowercased DLM.DFN(9) starts with the text followed
+                        ' excludes rows whose lowercased Path_and_filename starts with the text followed
                         ' by a backslash.
-                        whereClause &= " AND NOT LOWER(" & DLM.DFN(9) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText1, Nothing).ToLower.Replace("'", "''") & "\%'"
+                        whereClause &= " AND NOT LOWER(" & DLM.DFN(DLM.DFNint.Path_and_filename) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText1, Nothing).ToLower.Replace("'", "''") & "\%'"
                     End If
                     If DB.Config.AsBoolean(ConfigItem.DfnOhneDazuFilter2, Nothing) Then
-                        whereClause &= " AND NOT LOWER(" & DLM.DFN(9) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText2, Nothing).ToLower.Replace("'", "''") & "\%'"
+                        whereClause &= " AND NOT LOWER(" & DLM.DFN(DLM.DFNint.Path_and_filename) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText2, Nothing).ToLower.Replace("'", "''") & "\%'"
                     End If
                     If DB.Config.AsBoolean(ConfigItem.DfnOhneDazuFilter3, Nothing) Then
-                        whereClause &= " AND NOT LOWER(" & DLM.DFN(9) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText3, Nothing).ToLower.Replace("'", "''") & "\%'"
+                        whereClause &= " AND NOT LOWER(" & DLM.DFN(DLM.DFNint.Path_and_filename) & ") LIKE '" & DB.Config.AsString(ConfigItem.DfnOhneDazuText3, Nothing).ToLower.Replace("'", "''") & "\%'"
                     End If
                 End If
                 Dim Suche As String
                 If DB.Config.AsBoolean(ConfigItem.SucheUeberAlleErweiterungen, Nothing) Then
-                    Suche = String.Format("SELECT DISTINCT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}{1} ORDER BY {0}", DLM.DFN(7), whereClause)
+                    Suche = String.Format("SELECT DISTINCT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}{1} ORDER BY {0}", DLM.DFN(DLM.DFNint.FileName), whereClause)
                 Else
-                    Suche = String.Format("SELECT DISTINCT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0} AND {1} LIKE @{1}{2} ORDER BY {0}", DLM.DFN(7), DLM.DFN(8), whereClause)
-                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(8), lErweiterung)
+                    Suche = String.Format("SELECT DISTINCT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0} AND {1} LIKE @{1}{2} ORDER BY {0}", DLM.DFN(DLM.DFNint.FileName), DLM.DFN(DLM.DFNint.FileType), whereClause)
+                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileType), lErweiterung)
                 End If
-                DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(7), searchstr)
+                DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileName), searchstr)
 
                 Dim oReader As SqlDataReader = CType(DB.GlobalDLM.SQLExecute(Suche, 3, "DLM_SE", Nothing), SqlDataReader)
 
@@ -153,7 +153,7 @@ Friend Class frmAssiDateiname
                     While oReader.Read()
                         Dim SText As String = ""
                         Try
-                            SText = CStr(oReader(DLM.DFN(7)))
+                            SText = CStr(oReader(DLM.DFN(DLM.DFNint.FileName)))
 
                             Dim sPreLocal As String = ""
                             Dim sLfdLocal As String = ""
@@ -188,7 +188,7 @@ Friend Class frmAssiDateiname
                             End If
 
                             If IsNumeric(sLfdLocal) Then
-                                Dim iLocal As Int64 = CLng(Val(sLfdLocal))
+                                Dim iLfdLocal As Int64 = CLng(Val(sLfdLocal))
 
                                 ' Collects each prefix and postfix found so the dropdowns offer
                                 ' them after "Liste erzeugen". FindStringExact keeps duplicates
@@ -208,8 +208,8 @@ Friend Class frmAssiDateiname
                                 ' The result is one more than the highest number seen in ascending
                                 ' order, and gaps below it are not reused. Example: range 100 to
                                 ' 199 with 100, 101 and 105 present gives 106.
-                                If iLocal <= nTo.Value AndAlso iLocal >= lLfdNr Then
-                                    lLfdNr = iLocal + 1
+                                If iLfdLocal <= nTo.Value AndAlso iLfdLocal >= lLfdNr Then
+                                    lLfdNr = iLfdLocal + 1
                                 End If
                             End If
                         Catch exp As Exception
@@ -265,12 +265,12 @@ Friend Class frmAssiDateiname
                 searchstr = sYear & sMonth & sDay & Format(Nr, "000")
                 Dim Suche As String
                 If DB.Config.AsBoolean(ConfigItem.SucheUeberAlleErweiterungen, Nothing) Then
-                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(7))
+                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(DLM.DFNint.FileName))
                 Else
-                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0} AND {1} LIKE @{1}", DLM.DFN(7), DLM.DFN(8))
-                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(8), lErweiterung)
+                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0} AND {1} LIKE @{1}", DLM.DFN(DLM.DFNint.FileName), DLM.DFN(DLM.DFNint.FileType))
+                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileType), lErweiterung)
                 End If
-                DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(7), searchstr & ".%")
+                DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileName), searchstr & ".%")
                 ' A Nothing result is taken to mean no matching name exists.
                 If DB.GlobalDLM.SQLExecute(Suche, 2, "DLM_SE", Nothing) Is Nothing Then
                     lGenFilename = searchstr & lErweiterung
@@ -296,13 +296,13 @@ Friend Class frmAssiDateiname
                 CompareStr = Now.ToString("yyMMddHHmm")
                 Dim Suche As String
                 If DB.Config.AsBoolean(ConfigItem.SucheUeberAlleErweiterungen, Nothing) Then
-                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(7))
-                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(7), CompareStr & ".%")
+                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(DLM.DFNint.FileName))
+                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileName), CompareStr & ".%")
                 Else
                     ' Unlike the other branch, this compares the whole name including lErweiterung
-                    ' against DLM.DFN(7), not against DLM.DFN(8).
-                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(7))
-                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(7), CompareStr & lErweiterung)
+                    ' against FileName, not against FileType.
+                    Suche = String.Format("SELECT {0} FROM " & DLM.tsDoks.Name & " WHERE {0} LIKE @{0}", DLM.DFN(DLM.DFNint.FileName))
+                    DB.GlobalDLM.SQLParam(DLM.tsDoks, DLM.DFN(DLM.DFNint.FileName), CompareStr & lErweiterung)
                 End If
                 lDateiname = CStr(DB.GlobalDLM.SQLExecute(Suche, 2, "DLM_SE", Nothing))
                 If lDateiname Is Nothing Then
@@ -329,13 +329,13 @@ Friend Class frmAssiDateiname
 
     Private Sub ButtonListeErzeugen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonListeErzeugen.Click
 
-        Dim sFormat As String = ""
+        Dim sPlatzhalter As String = ""
         ' An all-"_" prefix matches every prefix of the set width, so the search fills the Prefix
         ' list with all prefixes in use.
         For I As Integer = 1 To CInt(PrefixAnzahlStellen.Value)
-            sFormat += "_"
+            sPlatzhalter += "_"
         Next
-        Prefix.Text = sFormat
+        Prefix.Text = sPlatzhalter
         DoGenerate_Filename()
 
     End Sub
@@ -429,16 +429,16 @@ Friend Class frmAssiDateiname
         Else
             PrefixText.Text = DB.trans.late(847, "mit ") & PrefixAnzahlStellen.Value.ToString & DB.trans.late(848, " Stellen Prefix:")
             Prefix.Visible = True
-            Dim sFormat As String = ""
+            Dim sPlatzhalter As String = ""
             ' One "_" per position, so an unchanged prefix matches any prefix of that width;
             ' MaxLength keeps typed text within the width.
             For I As Integer = 1 To CInt(PrefixAnzahlStellen.Value)
-                sFormat += "_"
+                sPlatzhalter += "_"
             Next
             Prefix.MaxLength = CInt(PrefixAnzahlStellen.Value)
             Prefix.Items.Clear()
-            Prefix.Items.Add(sFormat)
-            Prefix.SelectedItem = sFormat
+            Prefix.Items.Add(sPlatzhalter)
+            Prefix.SelectedItem = sPlatzhalter
         End If
     End Sub
 
@@ -487,14 +487,14 @@ Friend Class frmAssiDateiname
         Else
             PostfixText.Text = DB.trans.late(852, "mit ") & PostfixAnzahlStellen.Value.ToString & DB.trans.late(853, " Stellen Postfix:")
             Postfix.Visible = True
-            Dim sFormat As String = ""
+            Dim sPlatzhalter As String = ""
             For I As Integer = 1 To CInt(PostfixAnzahlStellen.Value)
-                sFormat += "_"
+                sPlatzhalter += "_"
             Next
             Postfix.MaxLength = CInt(PostfixAnzahlStellen.Value)
             Postfix.Items.Clear()
-            Postfix.Items.Add(sFormat)
-            Postfix.SelectedItem = sFormat
+            Postfix.Items.Add(sPlatzhalter)
+            Postfix.SelectedItem = sPlatzhalter
         End If
     End Sub
 
@@ -526,8 +526,8 @@ Friend Class frmAssiDateiname
         Label8.Text = DB.trans.late(823, "von:")
         Label11.Text = DB.trans.late(824, "bis:")
         ButtonVorschau.Text = DB.trans.late(825, "Vorschau")
-        Button2.Text = DB.trans.late(193, "OK")
-        Button3.Text = DB.trans.late(192, "Abbrechen")
+        ButtonOK.Text = DB.trans.late(193, "OK")
+        ButtonCancel.Text = DB.trans.late(192, "Abbrechen")
         LblÜberschrift.Text = DB.trans.late(826, "Suche nach unbenutztem Dateinamen...")
         PrefixText.Text = DB.trans.late(827, "Prefix:")
         Label2.Text = DB.trans.late(828, "Anzahl Stellen:")
