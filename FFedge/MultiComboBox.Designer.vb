@@ -12,7 +12,7 @@ Partial Friend Class MultiComboBox
                 components.Dispose()
             End If
             ' The drop-down form (and its list box) is no child of this control.
-            F.Dispose()
+            DropDownForm.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub
@@ -31,12 +31,12 @@ Partial Friend Class MultiComboBox
     'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
     'Das Bearbeiten ist mit dem Windows Form-Designer möglich.
     'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
-    Private WithEvents Button1 As System.Windows.Forms.Button
+    Private WithEvents ButtonDropDown As System.Windows.Forms.Button
     Private WithEvents Panel2 As System.Windows.Forms.Panel
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.TextBox1 = New System.Windows.Forms.TextBox
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.ButtonDropDown = New System.Windows.Forms.Button
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.Panel1.SuspendLayout()
         Me.Panel2.SuspendLayout()
@@ -58,22 +58,22 @@ Partial Friend Class MultiComboBox
         Me.Panel1.BackColor = System.Drawing.SystemColors.Window
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Panel1.Controls.Add(Me.Panel2)
-        Me.Panel1.Controls.Add(Me.Button1)
+        Me.Panel1.Controls.Add(Me.ButtonDropDown)
         Me.Panel1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(248, 21)
         Me.Panel1.TabIndex = 1
         '
-        'Button1
+        'ButtonDropDown
         '
-        Me.Button1.BackColor = System.Drawing.SystemColors.Control
-        Me.Button1.Dock = System.Windows.Forms.DockStyle.Right
-        Me.Button1.Location = New System.Drawing.Point(224, 0)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(20, 17)
-        Me.Button1.TabIndex = 1
-        Me.Button1.Text = "+"
+        Me.ButtonDropDown.BackColor = System.Drawing.SystemColors.Control
+        Me.ButtonDropDown.Dock = System.Windows.Forms.DockStyle.Right
+        Me.ButtonDropDown.Location = New System.Drawing.Point(224, 0)
+        Me.ButtonDropDown.Name = "ButtonDropDown"
+        Me.ButtonDropDown.Size = New System.Drawing.Size(20, 17)
+        Me.ButtonDropDown.TabIndex = 1
+        Me.ButtonDropDown.Text = "+"
         '
         'Panel2
         '

@@ -2,8 +2,8 @@ Option Strict On
 
 Partial Friend Class MultiComboBox
 
-    Private F As System.Windows.Forms.Form
-    Private L As System.Windows.Forms.ListBox
+    Private DropDownForm As System.Windows.Forms.Form
+    Private DropDownListBox As System.Windows.Forms.ListBox
 
     Protected Overrides Sub OnTextChanged(ByVal e As System.EventArgs)
         ' Both TextChanged handlers copy text across, so the inequality check stops each
@@ -22,7 +22,7 @@ Partial Friend Class MultiComboBox
 
     Public ReadOnly Property Items() As ListBox.ObjectCollection
         Get
-            Return L.Items
+            Return DropDownListBox.Items
         End Get
     End Property
 
@@ -38,10 +38,10 @@ Partial Friend Class MultiComboBox
 
     Public Property ItemHeight() As Integer
         Get
-            Return L.ItemHeight
+            Return DropDownListBox.ItemHeight
         End Get
         Set(ByVal Value As Integer)
-            L.ItemHeight = Value
+            DropDownListBox.ItemHeight = Value
         End Set
     End Property
 
@@ -66,8 +66,8 @@ Partial Friend Class MultiComboBox
         'Initialisierungen nach dem Aufruf InitializeComponent() hinzufügen
         Me.DropDownWidth = Width
 
-        F = New System.Windows.Forms.Form
-        With F
+        DropDownForm = New System.Windows.Forms.Form
+        With DropDownForm
             .FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
             .ShowInTaskbar = False
             .MinimizeBox = False
@@ -78,9 +78,9 @@ Partial Friend Class MultiComboBox
             AddHandler .Deactivate, AddressOf Me.DropDownDeactivate
         End With
 
-        L = New System.Windows.Forms.ListBox
-        F.Controls.Add(L)
-        With L
+        DropDownListBox = New System.Windows.Forms.ListBox
+        DropDownForm.Controls.Add(DropDownListBox)
+        With DropDownListBox
             .BorderStyle = System.Windows.Forms.BorderStyle.None
             .Dock = System.Windows.Forms.DockStyle.Fill
             AddHandler .SelectedIndexChanged, AddressOf DropDownItemSelect
@@ -88,27 +88,25 @@ Partial Friend Class MultiComboBox
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim Loc As System.Drawing.Point
-        If F.Visible Then
-            F.Hide()
+    Private Sub ButtonDropDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonDropDown.Click
+        If DropDownForm.Visible Then
+            DropDownForm.Hide()
         Else
-            F.Width = Me.DropDownWidth
+            DropDownForm.Width = Me.DropDownWidth
             ' With ItemHeight 13 and MaxDropDownItems 8, the height is 13*8+2 = 106.
-            F.Height = Me.ItemHeight * Me.MaxDropDownItems + 2
+            DropDownForm.Height = Me.ItemHeight * Me.MaxDropDownItems + 2
             ' The drop-down's right edge lines up with this control's right edge, just below it.
             ' With Width 248 and DropDownWidth 300, x is -52.
-            Loc = Me.PointToScreen(New System.Drawing.Point(Me.Width - F.Width, Me.Height))
-            F.Location = Loc
+            DropDownForm.Location = Me.PointToScreen(New System.Drawing.Point(Me.Width - DropDownForm.Width, Me.Height))
 
-            L.SelectedIndex = -1
-            F.Show()
+            DropDownListBox.SelectedIndex = -1
+            DropDownForm.Show()
         End If
     End Sub
 
     Private Sub DropDownDeactivate(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' A click on the button itself closes the list in Button1_Click.
-        If Button1.RectangleToScreen(Button1.ClientRectangle).Contains(Control.MousePosition) Then Return
+        ' A click on the button itself closes the list in ButtonDropDown_Click.
+        If ButtonDropDown.RectangleToScreen(ButtonDropDown.ClientRectangle).Contains(Control.MousePosition) Then Return
         CType(sender, System.Windows.Forms.Form).Hide()
 
     End Sub
@@ -136,7 +134,7 @@ Partial Friend Class MultiComboBox
             End If
             ' Clearing the selection raises SelectedIndexChanged again. The check above turns that
             ' second call into a no-op, and the same entry can be picked repeatedly.
-            L.SelectedIndex = -1
+            DropDownListBox.SelectedIndex = -1
         End If
     End Sub
 
