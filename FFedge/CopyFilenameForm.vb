@@ -37,7 +37,7 @@ Friend Class CopyFilenameForm
                 myPathAndName = Value.getPath & GeneratedFileName
             Else
                 'Wenn das Template noch nicht gespeichert wurde.
-                Dim tmpExtension As String = ""
+                Dim tmpPathAndName As String = ""
                 Me.tbFilename.Text = ""
                 OriginalFolder = Nothing
                 If Config.AsBoolean(ConfigItem.cfg93) Then
@@ -50,7 +50,7 @@ Friend Class CopyFilenameForm
                     GeneratedFileName = "\neu" & myExtension
                 End If
 
-                ' If anything in here throws, tmpExtension stays empty, so myPathAndName becomes
+                ' If anything in here throws, tmpPathAndName stays empty, so myPathAndName becomes
                 ' an empty string.
                 Try
                     Select Case myExtension
@@ -61,22 +61,22 @@ Friend Class CopyFilenameForm
                                 ' cfg59 folder is used instead.
                                 Dim tmpDoc As FFDocument = New FFDocument(Value.FirstModel)
                                 If Not tmpDoc Is Nothing Then
-                                    tmpExtension = System.IO.Path.ChangeExtension(tmpDoc.getPathAndNameReal, ".dft")
+                                    tmpPathAndName = System.IO.Path.ChangeExtension(tmpDoc.getPathAndNameReal, ".dft")
                                 Else
-                                    tmpExtension = Config.AsString(ConfigItem.cfg59) & GeneratedFileName
+                                    tmpPathAndName = Config.AsString(ConfigItem.cfg59) & GeneratedFileName
                                 End If
                             Catch
-                                tmpExtension = Config.AsString(ConfigItem.cfg59) & GeneratedFileName
+                                tmpPathAndName = Config.AsString(ConfigItem.cfg59) & GeneratedFileName
                             End Try
                         Case ".asm", ".pwd"
-                            tmpExtension = Config.AsString(ConfigItem.cfg61) & GeneratedFileName
+                            tmpPathAndName = Config.AsString(ConfigItem.cfg61) & GeneratedFileName
                         Case Else
-                            tmpExtension = Config.AsString(ConfigItem.cfg60) & GeneratedFileName
+                            tmpPathAndName = Config.AsString(ConfigItem.cfg60) & GeneratedFileName
                     End Select
                 Catch
                 End Try
 
-                myPathAndName = tmpExtension
+                myPathAndName = tmpPathAndName
             End If
             ' The Tag keeps the extension so the assistant still gets one when tbFilename is
             ' empty, e.g. "C:\x\neu.dft" gives ".dft".
