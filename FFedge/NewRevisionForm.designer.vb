@@ -16,7 +16,7 @@ Partial Class NewRevisionForm
     'Wird vom Windows Form-Designer benötigt.
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents lvRevText As System.Windows.Forms.Label
+    Friend WithEvents lblRevText As System.Windows.Forms.Label
     Protected WithEvents lbRevision As System.Windows.Forms.Label
     Protected WithEvents tbRevText As System.Windows.Forms.TextBox
     Protected WithEvents tbRevision As System.Windows.Forms.TextBox
@@ -29,7 +29,7 @@ Partial Class NewRevisionForm
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.tbRevText = New System.Windows.Forms.TextBox
-        Me.lvRevText = New System.Windows.Forms.Label
+        Me.lblRevText = New System.Windows.Forms.Label
         Me.tbRevision = New System.Windows.Forms.TextBox
         Me.lbRevision = New System.Windows.Forms.Label
         Me.btnNextRevision = New System.Windows.Forms.Button
@@ -93,15 +93,15 @@ Partial Class NewRevisionForm
         Me.tbRevText.TabIndex = 33
         Me.tbRevText.Text = "TextBox1"
         '
-        'lvRevText
+        'lblRevText
         '
-        Me.lvRevText.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+        Me.lblRevText.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.lvRevText.Location = New System.Drawing.Point(8, 300)
-        Me.lvRevText.Name = "lvRevText"
-        Me.lvRevText.Size = New System.Drawing.Size(616, 20)
-        Me.lvRevText.TabIndex = 17
-        Me.lvRevText.Text = "Beschreibung der Änderungen:"
+        Me.lblRevText.Location = New System.Drawing.Point(8, 300)
+        Me.lblRevText.Name = "lblRevText"
+        Me.lblRevText.Size = New System.Drawing.Size(616, 20)
+        Me.lblRevText.TabIndex = 17
+        Me.lblRevText.Text = "Beschreibung der Änderungen:"
         '
         'tbRevision
         '
@@ -149,7 +149,7 @@ Partial Class NewRevisionForm
         Me.Controls.Add(Me.btnNextRevision)
         Me.Controls.Add(Me.tbRevision)
         Me.Controls.Add(Me.lbRevision)
-        Me.Controls.Add(Me.lvRevText)
+        Me.Controls.Add(Me.lblRevText)
         Me.Controls.Add(Me.tbRevText)
         Me.Name = "NewRevisionForm"
         Me.Controls.SetChildIndex(Me.ButtonAssi, 0)
@@ -164,7 +164,7 @@ Partial Class NewRevisionForm
         Me.Controls.SetChildIndex(Me.ButtonCancel, 0)
         Me.Controls.SetChildIndex(Me.CheckBoxInArbeit, 0)
         Me.Controls.SetChildIndex(Me.tbRevText, 0)
-        Me.Controls.SetChildIndex(Me.lvRevText, 0)
+        Me.Controls.SetChildIndex(Me.lblRevText, 0)
         Me.Controls.SetChildIndex(Me.lbRevision, 0)
         Me.Controls.SetChildIndex(Me.tbRevision, 0)
         Me.Controls.SetChildIndex(Me.btnNextRevision, 0)

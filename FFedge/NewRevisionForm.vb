@@ -12,7 +12,7 @@ Class NewRevisionForm
         LabelFilename.Text = String.Format(DB.trans.late(935, "Dateiname: (Original-Dateiname = {0})"), System.IO.Path.GetFileName(tbFilename.Tag))
         btnNextRevision.Text = DB.trans.late(939, "Nächste")
         lbRevision.Text = String.Format(DB.trans.late(934, "Revision: (Original-Revision {0})"), tbRevision.Tag)
-        lvRevText.Text = DB.trans.late(938, "Beschreibung der Änderungen:")
+        lblRevText.Text = DB.trans.late(938, "Beschreibung der Änderungen:")
 
         ' Assigning tbRevision.Text fires TextChanged, which regenerates the file name and may
         ' show a message box.
