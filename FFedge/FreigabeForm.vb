@@ -4,8 +4,9 @@
 ''' the current status before the dialog and holds the choice after OK.
 ''' </summary>
 Friend Class FreigabeForm
-    ' Solid Edge's DocumentStatus numbers: released 3, baselined 4, obsolete 5, available 0.
-    Private Shared ReadOnly Stati() As Integer = {3, 4, 5, 0}
+    ' Solid Edge's DocumentStatus of each list entry.
+    Private Shared ReadOnly Stati() As Integer = {SolidEdgeFramework.DocumentStatus.igStatusReleased, SolidEdgeFramework.DocumentStatus.igStatusBaselined, _
+        SolidEdgeFramework.DocumentStatus.igStatusObsolete, SolidEdgeFramework.DocumentStatus.igStatusAvailable}
     Private _status As Integer
 
     Public Sub New()
