@@ -183,15 +183,14 @@ Partial Friend Class MetadatenForm
             ' This is the Tag value, a column name or a property name.
             Dim FieldName As String = CB.Tag
 
-            Dim text As String = ""
             Dim sql As String
             If BenutzDef Then
                 ' With {0} as Name and {1} as SWert, this selects the distinct non-empty SWert
                 ' values of the rows whose Name matches the parameter.
-                sql = String.Format("SELECT DISTINCT {1} FROM " & tsBenutzDef.Name & " WHERE {0} = @{0} AND NOT ({1} = '')", "Name", "SWert") & text
+                sql = String.Format("SELECT DISTINCT {1} FROM " & tsBenutzDef.Name & " WHERE {0} = @{0} AND NOT ({1} = '')", "Name", "SWert")
                 DB.GlobalDLM.SQLParam(tsBenutzDef, "Name", FieldName)
             Else
-                sql = "SELECT DISTINCT [" & FieldName & "]" & text & " FROM " & tsDoks.Name & " WHERE NOT (" & FieldName & " = '')"
+                sql = "SELECT DISTINCT [" & FieldName & "] FROM " & tsDoks.Name & " WHERE NOT (" & FieldName & " = '')"
             End If
 
             Dim dr As SqlClient.SqlDataReader = CType(DB.GlobalDLM.SQLExecute(sql, 3, "DLM_SE", Nothing), SqlClient.SqlDataReader)

@@ -139,9 +139,6 @@ Partial Class MetadatenForm
 
         If DB.Config.asBoolean(FastFinderCommons.Configuration.ConfigItem.FIELD_DISPLAY_REQUIREMENT, Nothing) = True Then
 
-            Dim sWhereValue As String = ""
-            Dim enuDialogDocumentType As Windows.Forms.DialogResult = Windows.Forms.DialogResult.OK
-
             Try
 
                 Dim EigenschaftsTabelle As DataTable
@@ -169,8 +166,6 @@ Partial Class MetadatenForm
                 ' not matter. An exception anywhere in this loop is caught by the outer handler,
                 ' which ends the loop; labels already highlighted keep their colour.
                 For Each MyItemRequirement As DataRow In EigenschaftsTabelle.Rows
-
-                    sWhereValue = "egal"
 
                     ' Only rows whose Ja_Nein value converts to True mark a field. All other rows
                     ' are passed over.
