@@ -137,8 +137,7 @@ Partial Friend Class MetadatenForm
     End Sub
 
     Private Sub AssignDBComplete(ByVal CB As FastFinderCommons.AutoCompleteCombobox, ByVal fid As FastFinderCommons.DLM.FieldIDs)
-        Dim ColumnName As String = FastFinderCommons.DLM.DFN(fid)
-        CB.Tag = ColumnName
+        CB.Tag = FastFinderCommons.DLM.DFN(fid)
         AddHandler CB.Enter, AddressOf DBCompleteEnterNormal
     End Sub
 

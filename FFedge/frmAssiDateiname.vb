@@ -40,20 +40,16 @@ Friend Class frmAssiDateiname
     ''' happens when no option is checked.
     ''' </summary>
     Private Sub DoGenerate_Filename()
-        Dim r As Boolean
         If rbLfdNr.Checked Then
-            r = DoGenerateFilenameLfdNr()
-            If r Then
+            If DoGenerateFilenameLfdNr() Then
                 LabelFilename.Text = DB.trans.late(838, "Neuer Dateiname: ") & lGenFilename
             End If
         ElseIf rbDatum.Checked Then
-            r = DoGenerateFilenameDatum()
-            If r Then
+            If DoGenerateFilenameDatum() Then
                 LabelFilename.Text = DB.trans.late(838, "Neuer Dateiname: ") & lGenFilename
             End If
         ElseIf rbTime.Checked Then
-            r = DoGenerateFilenameTime()
-            If r Then
+            If DoGenerateFilenameTime() Then
                 LabelFilename.Text = DB.trans.late(838, "Neuer Dateiname: ") & lGenFilename
             End If
         End If
