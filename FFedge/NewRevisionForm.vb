@@ -39,11 +39,11 @@ Class NewRevisionForm
             ' "-" if that is empty or the call fails.
             If SERevDelim.Length = 0 Then
                 Try
-                    Dim x As Object = Nothing
+                    Dim GlobalDelim As Object = Nothing
 
-                    value.SEDocument.Application.GetGlobalParameter(CType(33, SolidEdgeFramework.ApplicationGlobalConstants), x)
-                    If (Not x Is Nothing) And (x.Length > 0) Then
-                        SERevDelim = x
+                    value.SEDocument.Application.GetGlobalParameter(CType(33, SolidEdgeFramework.ApplicationGlobalConstants), GlobalDelim)
+                    If (Not GlobalDelim Is Nothing) And (GlobalDelim.Length > 0) Then
+                        SERevDelim = GlobalDelim
                     Else
                         SERevDelim = "-"
                     End If
@@ -125,16 +125,16 @@ Class NewRevisionForm
         If OrigRevBez Is Nothing OrElse OrigRevBez.Length = 0 Then
             Return DB.Config.AsString(CFG.Default_Revision, Nothing)
         Else
-            Dim x As Integer
-            If Integer.TryParse(OrigRevBez, x) Then
+            Dim RevNr As Integer
+            If Integer.TryParse(OrigRevBez, RevNr) Then
                 ' Revision ist eine intege-Zahl
-                x += 1
+                RevNr += 1
                 Dim sFormat As String = ""
                 For i As Integer = 0 To OrigRevBez.Length - 1
                     sFormat &= "0"
                 Next
                 ' Zeros keep the original width: "007" gives "008", while "99" gives "100".
-                Return Format(x, sFormat)
+                Return Format(RevNr, sFormat)
             Else
                 Try
                     ' Revision endet auf Buchstaben
