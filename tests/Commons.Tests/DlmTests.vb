@@ -14,7 +14,7 @@ Public Class DlmTests
             dlm.SQLParam(tsDoks, f.Name, DBNull.Value)
         Next
         dlm.SQLParam(tsDoks, DFN(DFNint.Devguid), id)
-        dlm.SQLParam(tsDoks, DFN(7), fileName)
+        dlm.SQLParam(tsDoks, DFN(DFNint.FileName), fileName)
         If extra IsNot Nothing Then extra()
         dlm.SQLExecute(dlm.CreateInsertCommandText(tsDoks), 1, "DLM_SE", Nothing)
     End Sub
@@ -43,7 +43,7 @@ Public Class DlmTests
         Try
             Assert.True(dr.Read())
             Assert.Equal(id, dr.Item(DFN(DFNint.Devguid)))
-            Assert.Equal(Tag & "ä.par", dr.Item(DFN(7)))
+            Assert.Equal(Tag & "ä.par", dr.Item(DFN(DFNint.FileName)))
             Assert.Equal(5, dr.Item("FOPStatus"))
             Assert.Equal(2.5, dr.Item("Gewicht"))
             Assert.Equal(scan, dr.Item("Scan_Date_Time"))
@@ -61,7 +61,7 @@ Public Class DlmTests
             dlm.SQLExecute("", 6, "DLM_SE", Nothing)
         End Try
         ' Deleting the document also deletes its custom properties (ON DELETE CASCADE).
-        dlm.SQLParam(tsDoks, DFN(7), Tag & "%")
+        dlm.SQLParam(tsDoks, DFN(DFNint.FileName), Tag & "%")
         Assert.Equal(1, dlm.SQLExecute("DELETE FROM Doks WHERE FileName LIKE @FileName", 1, "DLM_SE", Nothing))
         dlm.SQLParam(tsBenutzDef, "DokId", id)
         Assert.Null(dlm.SQLExecute("SELECT Name FROM BenutzDef WHERE DokId = @DokId", 2, "DLM_SE", Nothing))
