@@ -8,30 +8,30 @@ Public Class ConfigTests
 
     <Fact>
     Public Sub SavedSettingsAreLoadedWithFallback()
-        Dim c1 As New ConfigClass
-        c1.Load()
-        c1.AsString(ConfigItem.SMTPUser, "") = "group"
-        c1.AsString(ConfigItem.SMTPUser, User) = "mine"
-        c1.AsObject(ConfigItem.PrueferPermissions, User) = New PrueferPermissions With {.MayKat = False}
-        c1.Save(New DLM)
+        Dim writer As New ConfigClass
+        writer.Load()
+        writer.AsString(ConfigItem.SMTPUser, "") = "group"
+        writer.AsString(ConfigItem.SMTPUser, User) = "mine"
+        writer.AsObject(ConfigItem.PrueferPermissions, User) = New PrueferPermissions With {.MayKat = False}
+        writer.Save(New DLM)
         Try
-            Dim c2 As New ConfigClass
-            c2.Load(User)
-            Assert.Equal("mine", c2.AsString(ConfigItem.SMTPUser))
-            Assert.Equal("group", c2.AsString(ConfigItem.SMTPUser, ""))
-            Assert.Equal("group", c2.AsString(ConfigItem.SMTPUser, "TEST\other"))
-            Assert.Equal(".pdf", c2.AsString(ConfigItem.filetypes_pdf, User))
-            Assert.False(CType(c2.AsObject(ConfigItem.cfg_PrueferPermissions), PrueferPermissions).MayKat)
+            Dim userView As New ConfigClass
+            userView.Load(User)
+            Assert.Equal("mine", userView.AsString(ConfigItem.SMTPUser))
+            Assert.Equal("group", userView.AsString(ConfigItem.SMTPUser, ""))
+            Assert.Equal("group", userView.AsString(ConfigItem.SMTPUser, "TEST\other"))
+            Assert.Equal(".pdf", userView.AsString(ConfigItem.filetypes_pdf, User))
+            Assert.False(CType(userView.AsObject(ConfigItem.cfg_PrueferPermissions), PrueferPermissions).MayKat)
         Finally
-            c1.Unset(ConfigItem.SMTPUser, "")
-            c1.Unset(ConfigItem.SMTPUser, User)
-            c1.Unset(ConfigItem.PrueferPermissions, User)
-            c1.Save(New DLM)
+            writer.Unset(ConfigItem.SMTPUser, "")
+            writer.Unset(ConfigItem.SMTPUser, User)
+            writer.Unset(ConfigItem.PrueferPermissions, User)
+            writer.Save(New DLM)
         End Try
-        Dim c3 As New ConfigClass
-        c3.Load()
-        Assert.DoesNotContain(User, c3.LoadedUsers.Cast(Of String))
-        Assert.Equal("", c3.AsString(ConfigItem.SMTPUser, User))
+        Dim reloaded As New ConfigClass
+        reloaded.Load()
+        Assert.DoesNotContain(User, reloaded.LoadedUsers.Cast(Of String))
+        Assert.Equal("", reloaded.AsString(ConfigItem.SMTPUser, User))
     End Sub
 
     <Fact>
