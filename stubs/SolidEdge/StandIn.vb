@@ -614,7 +614,7 @@ Namespace SolidEdgeStandIn
         End Sub
 
         Public Sub GetConnectionInterface(ByRef pIID As Guid) Implements ComTypes.IConnectionPoint.GetConnectionInterface
-            pIID = New Guid("0F539244-4816-11D2-B5AC-080036E8B802")
+            pIID = GetType(ISEAddInEvents).GUID
         End Sub
 
         Public Sub GetConnectionPointContainer(ByRef ppCPC As ComTypes.IConnectionPointContainer) Implements ComTypes.IConnectionPoint.GetConnectionPointContainer
