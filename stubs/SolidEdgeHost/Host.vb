@@ -168,7 +168,7 @@ Public Module Host
 
     Private Sub ListCommands()
         For Each c In AddInObj.Commands
-            Dim text = c.Value.Split(ChrW(10))(1)
+            Dim text = c.Value.Split(vbLf(0))(1)
             Dim enabled = UpdateUI(c.Key, text)
             Console.WriteLine(String.Format("{0,3} {1,-8} {2}", c.Key, If(enabled, "enabled", "disabled"), text))
         Next
