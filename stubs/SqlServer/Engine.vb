@@ -267,7 +267,7 @@ Class Db
                 X("INSERT INTO _principals VALUES('dbo','U',@p0),('public','R',NULL),('db_owner','R',NULL),('db_datareader','R',NULL),('db_datawriter','R',NULL)", login)
                 If InitScript IsNot Nothing Then
                     For Each batch In Regex.Split(IO.File.ReadAllText(InitScript), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
-                        Dim e = Run(batch, Nothing, New Tw, False)
+                        Dim e = Run(batch, Nothing, New TdsWriter, False)
                         If e IsNot Nothing Then Console.WriteLine($"init {name}: {e}")
                     Next
                 End If
@@ -295,7 +295,7 @@ Class Db
     End Function
 
     ''' <summary>Runs a batch (SQL_BATCH, or the statement of sp_executesql when rpc) and writes its tokens; returns the error text.</summary>
-    Function Run(sql As String, prms As List(Of KeyValuePair(Of String, Object)), w As Tw, rpc As Boolean) As String
+    Function Run(sql As String, prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter, rpc As Boolean) As String
         SyncLock Gate
             Dim stmts = SplitStatements(Lex(sql))
             If stmts.Count = 0 Then stmts.Add(New List(Of Tok))
@@ -317,7 +317,7 @@ Class Db
     End Function
 
     ''' <summary>An RPC call of a procedure other than sp_executesql.</summary>
-    Sub RunProc(name As String, prms As List(Of KeyValuePair(Of String, Object)), w As Tw)
+    Sub RunProc(name As String, prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter)
         SyncLock Gate
             Try
                 Proc(name, prms)
@@ -348,7 +348,7 @@ Class Db
     End Function
 
     ''' <summary>Executes one statement; count stays -1 when it has no row count.</summary>
-    Private Sub Exec(t As List(Of Tok), prms As List(Of KeyValuePair(Of String, Object)), w As Tw, ByRef cmdType As Integer, ByRef count As Long)
+    Private Sub Exec(t As List(Of Tok), prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter, ByRef cmdType As Integer, ByRef count As Long)
         If t.Count = 0 Then Return
         Dim u0 = t(0).U, u1 = If(t.Count > 1, t(1).U, "")
         Select Case True
@@ -392,7 +392,7 @@ Class Db
         End Select
     End Sub
 
-    Private Sub Query(sql As String, prms As List(Of KeyValuePair(Of String, Object)), w As Tw, ByRef cmdType As Integer, ByRef count As Long)
+    Private Sub Query(sql As String, prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter, ByRef cmdType As Integer, ByRef count As Long)
         Using cmd = C.CreateCommand()
             cmd.CommandText = sql
             If prms IsNot Nothing Then
@@ -413,7 +413,7 @@ Class Db
     End Sub
 
     ''' <summary>Writes COLMETADATA and ROW tokens; column types from the declared types, else from the values.</summary>
-    Private Function WriteResult(rd As SqliteDataReader, w As Tw) As Long
+    Private Function WriteResult(rd As SqliteDataReader, w As TdsWriter) As Long
         Dim n = rd.FieldCount, rows As New List(Of Object()), decl(n - 1) As String
         Dim getDecl = Sub()
                           For i = 0 To n - 1

@@ -33,8 +33,8 @@ Module Program
     End Sub
 End Module
 
-''' <summary>Token stream writer (little endian, UCS-2 strings).</summary>
-Class Tw
+''' <summary>TDS token stream writer (little endian, UCS-2 strings).</summary>
+Class TdsWriter
     Public ReadOnly Ms As New MemoryStream
     Private ReadOnly B As New BinaryWriter(Ms)
     Sub U8(v As Integer)
@@ -62,7 +62,7 @@ Class Tw
         U8(token) : U16(status) : U16(curCmd) : I64(count)
     End Sub
     Sub Err(num As Integer, cls As Integer, msg As String)
-        Dim t As New Tw
+        Dim t As New TdsWriter
         t.I32(num) : t.U8(1) : t.U8(cls) : t.UsStr(msg) : t.BStr(Environment.MachineName) : t.BStr("") : t.I32(1)
         U8(&HAA) : U16(CInt(t.Ms.Length)) : Raw(t.Ms.ToArray())
     End Sub
@@ -75,28 +75,28 @@ Class Tw
     End Sub
 End Class
 
-''' <summary>Reads values out of a request payload.</summary>
-Class Rd
-    Public ReadOnly D() As Byte
-    Public P As Integer
+''' <summary>Reads values out of a TDS request payload.</summary>
+Class TdsReader
+    Public ReadOnly Data() As Byte
+    Public Pos As Integer
     Sub New(d() As Byte, p As Integer)
-        Me.D = d : Me.P = p
+        Me.Data = d : Me.Pos = p
     End Sub
     Function U8() As Integer
-        P += 1 : Return D(P - 1)
+        Pos += 1 : Return Data(Pos - 1)
     End Function
     Function U16() As Integer
-        P += 2 : Return BitConverter.ToUInt16(D, P - 2)
+        Pos += 2 : Return BitConverter.ToUInt16(Data, Pos - 2)
     End Function
     Function I32() As Integer
-        P += 4 : Return BitConverter.ToInt32(D, P - 4)
+        Pos += 4 : Return BitConverter.ToInt32(Data, Pos - 4)
     End Function
     Function I64() As Long
-        P += 8 : Return BitConverter.ToInt64(D, P - 8)
+        Pos += 8 : Return BitConverter.ToInt64(Data, Pos - 8)
     End Function
     Function Bytes(n As Integer) As Byte()
         Dim r(n - 1) As Byte
-        Array.Copy(D, P, r, 0, n) : P += n : Return r
+        Array.Copy(Data, Pos, r, 0, n) : Pos += n : Return r
     End Function
     Function Str(chars As Integer) As String
         Return Encoding.Unicode.GetString(Bytes(chars * 2))
@@ -132,7 +132,7 @@ Class Rd
                 End Select
             Case &H30, &H34, &H38, &H7F : Dim n = If(t = &H30, 1, If(t = &H34, 2, If(t = &H38, 4, 8))) : Dim b = Bytes(n) : Return If(n = 1, CLng(b(0)), If(n = 2, CLng(BitConverter.ToInt16(b, 0)), If(n = 4, CLng(BitConverter.ToInt32(b, 0)), BitConverter.ToInt64(b, 0))))
             Case &H32 : Return CLng(U8())
-            Case &H3E : P += 8 : Return BitConverter.ToDouble(D, P - 8)
+            Case &H3E : Pos += 8 : Return BitConverter.ToDouble(Data, Pos - 8)
             Case &H1F : Return DBNull.Value
             Case &H6A, &H6C ' DECIMALN / NUMERICN
                 U8() : U8()
@@ -160,7 +160,7 @@ Class Rd
                 Return DbFmt(d)
             Case &HE7, &HEF, &HA7, &HAF, &HA5, &HAD ' (N)VARCHAR, (N)CHAR, VARBINARY, BINARY
                 Dim max = U16()
-                If t <> &HA5 AndAlso t <> &HAD Then P += 5
+                If t <> &HA5 AndAlso t <> &HAD Then Pos += 5
                 Dim b As Byte()
                 If max = &HFFFF Then
                     b = Plp()
@@ -173,7 +173,7 @@ Class Rd
                 Return If(t = &HE7 OrElse t = &HEF, Encoding.Unicode.GetString(b), Encoding.Latin1.GetString(b))
             Case &H63, &H23, &H22 ' NTEXT TEXT IMAGE
                 I32()
-                If t <> &H22 Then P += 5
+                If t <> &H22 Then Pos += 5
                 Dim n = I32()
                 If n = -1 Then Return DBNull.Value
                 Dim b = Bytes(n)
@@ -198,7 +198,7 @@ Class Session
                 Dim type, status As Integer
                 Dim msg = ReadMessage(type, status)
                 If msg Is Nothing Then Exit Do
-                Dim w As New Tw
+                Dim w As New TdsWriter
                 Select Case type
                     Case &H12 : Prelogin(w)
                     Case &H10 : If Not Login(msg, w) Then Send(w) : Exit Do
@@ -247,7 +247,7 @@ Class Session
         Loop
     End Function
 
-    Private Sub Send(w As Tw)
+    Private Sub Send(w As TdsWriter)
         Dim data = w.Ms.ToArray(), pos = 0, id = 1, chunk = PacketSize - 8
         Do
             Dim n = Math.Min(chunk, data.Length - pos), last = pos + n >= data.Length
@@ -258,7 +258,7 @@ Class Session
         Loop
     End Sub
 
-    Private Sub Prelogin(w As Tw)
+    Private Sub Prelogin(w As TdsWriter)
         ' VERSION, ENCRYPTION=NOT_SUP, INSTOPT, THREADID (empty), MARS=0
         Dim opts() As Integer = {0, 6, 1, 1, 2, 1, 3, 0, 4, 1}, off = 26
         For i = 0 To opts.Length - 1 Step 2
@@ -269,7 +269,7 @@ Class Session
         w.Raw({15, 0, 7, &HD0, 0, 0, 2, 0, 0})
     End Sub
 
-    Private Function Login(m() As Byte, w As Tw) As Boolean
+    Private Function Login(m() As Byte, w As TdsWriter) As Boolean
         Dim s = Function(o As Integer) Encoding.Unicode.GetString(m, BitConverter.ToUInt16(m, o), BitConverter.ToUInt16(m, o + 2) * 2)
         Dim user = s(40), dbName = s(68), size = BitConverter.ToInt32(m, 8)
         If (m(25) And &H80) <> 0 Then
@@ -288,7 +288,7 @@ Class Session
         w.EnvStr(1, dbName, "master")
         w.Env(7, Collation, {})
         w.EnvStr(2, "us_english", "")
-        Dim ack As New Tw
+        Dim ack As New TdsWriter
         ack.U8(1) : ack.Raw({&H74, 0, 0, 4}) : ack.BStr("Microsoft SQL Server") : ack.Raw({15, 0, 7, &HD0})
         w.U8(&HAD) : w.U16(CInt(ack.Ms.Length)) : w.Raw(ack.Ms.ToArray())
         Dim old = PacketSize
@@ -298,13 +298,13 @@ Class Session
         Return True
     End Function
 
-    Private Sub Rpc(m() As Byte, w As Tw)
-        Dim r As New Rd(m, BitConverter.ToInt32(m, 0))
+    Private Sub Rpc(m() As Byte, w As TdsWriter)
+        Dim r As New TdsReader(m, BitConverter.ToInt32(m, 0))
         Dim nl = r.U16(), proc = If(nl = &HFFFF, "#" & r.U16(), r.Str(nl))
         r.U16()
         Dim prms As New List(Of KeyValuePair(Of String, Object))
         Try
-            While r.P < m.Length
+            While r.Pos < m.Length
                 Dim name = r.Str(r.U8())
                 r.U8()
                 prms.Add(New KeyValuePair(Of String, Object)(name, r.Value()))
