@@ -11,24 +11,25 @@ Class SqlErr
     End Sub
 End Class
 
-''' <summary>A T-SQL token: w word, i quoted identifier, s string, n number, p @parameter, o operator.</summary>
+''' <summary>A T-SQL token. Kind: w word, i quoted identifier, s string, n number, p @parameter, o operator.</summary>
 Class Tok
-    Public K As Char, T As String
+    Public Kind As Char, Text As String
     Sub New(k As Char, t As String)
-        Me.K = k : Me.T = t
+        Me.Kind = k : Me.Text = t
     End Sub
-    Function U() As String
-        Return If(K = "w"c OrElse K = "p"c, T.ToUpperInvariant(), "")
+    ''' <summary>The text of a word or @parameter in upper case, "" for other tokens.</summary>
+    Function Upper() As String
+        Return If(Kind = "w"c OrElse Kind = "p"c, Text.ToUpperInvariant(), "")
     End Function
     Function IsName() As Boolean
-        Return K = "w"c OrElse K = "i"c
+        Return Kind = "w"c OrElse Kind = "i"c
     End Function
     Function Sqlite() As String
-        Select Case K
-            Case "s"c : Return "'" & T.Replace("'", "''") & "'"
-            Case "i"c : Return """" & T.Replace("""", """""") & """"
-            Case "p"c : Return T.ToLowerInvariant()
-            Case Else : Return T
+        Select Case Kind
+            Case "s"c : Return "'" & Text.Replace("'", "''") & "'"
+            Case "i"c : Return """" & Text.Replace("""", """""") & """"
+            Case "p"c : Return Text.ToLowerInvariant()
+            Case Else : Return Text
         End Select
     End Function
 End Class
@@ -142,8 +143,8 @@ Module Sql
     Function Match(t As List(Of Tok), open As Integer) As Integer
         Dim d = 0
         For i = open To t.Count - 1
-            If t(i).K = "o"c AndAlso t(i).T = "(" Then d += 1
-            If t(i).K = "o"c AndAlso t(i).T = ")" Then d -= 1 : If d = 0 Then Return i
+            If t(i).Kind = "o"c AndAlso t(i).Text = "(" Then d += 1
+            If t(i).Kind = "o"c AndAlso t(i).Text = ")" Then d -= 1 : If d = 0 Then Return i
         Next
         Return t.Count - 1
     End Function
@@ -152,10 +153,10 @@ Module Sql
     Function SplitComma(t As List(Of Tok), from As Integer, [to] As Integer) As List(Of List(Of Tok))
         Dim r As New List(Of List(Of Tok)) From {New List(Of Tok)}, d = 0
         For i = from To [to] - 1
-            If t(i).K = "o"c Then
-                If t(i).T = "(" Then d += 1
-                If t(i).T = ")" Then d -= 1
-                If t(i).T = "," AndAlso d = 0 Then r.Add(New List(Of Tok)) : Continue For
+            If t(i).Kind = "o"c Then
+                If t(i).Text = "(" Then d += 1
+                If t(i).Text = ")" Then d -= 1
+                If t(i).Text = "," AndAlso d = 0 Then r.Add(New List(Of Tok)) : Continue For
             End If
             r(r.Count - 1).Add(t(i))
         Next
@@ -166,15 +167,15 @@ Module Sql
     Function SplitStatements(t As List(Of Tok)) As List(Of List(Of Tok))
         Dim r As New List(Of List(Of Tok)), cur As New List(Of Tok), d = 0
         For Each k In t
-            If k.K = "o"c AndAlso k.T = ";" AndAlso d = 0 Then
+            If k.Kind = "o"c AndAlso k.Text = ";" AndAlso d = 0 Then
                 If cur.Count > 0 Then r.Add(cur) : cur = New List(Of Tok)
                 Continue For
             End If
-            If k.K = "o"c AndAlso k.T = "(" Then d += 1
-            If k.K = "o"c AndAlso k.T = ")" Then d -= 1
-            Dim u = k.U
-            If d = 0 AndAlso cur.Count > 0 AndAlso k.K = "w"c AndAlso Starters.Contains(u) Then
-                Dim first = cur(0).U, prev = cur(cur.Count - 1).U, has = Function(w As String) cur.Any(Function(x) x.U = w)
+            If k.Kind = "o"c AndAlso k.Text = "(" Then d += 1
+            If k.Kind = "o"c AndAlso k.Text = ")" Then d -= 1
+            Dim u = k.Upper
+            If d = 0 AndAlso cur.Count > 0 AndAlso k.Kind = "w"c AndAlso Starters.Contains(u) Then
+                Dim first = cur(0).Upper, prev = cur(cur.Count - 1).Upper, has = Function(w As String) cur.Any(Function(x) x.Upper = w)
                 Dim split = Not {"ON", "UNION", "ALL", "EXCEPT", "INTERSECT", "INSERT"}.Contains(prev)
                 If {"GRANT", "REVOKE", "DENY"}.Contains(first) AndAlso Not (has("TO") OrElse has("FROM")) Then split = False
                 If first = "INSERT" AndAlso u = "SELECT" AndAlso Not has("VALUES") Then split = False
@@ -194,17 +195,17 @@ Module Sql
     Function ToSqlite(t As List(Of Tok)) As String
         Dim sb As New StringBuilder, d = 0, lim As New Dictionary(Of Integer, String), i = 0
         While i < t.Count
-            Dim k = t(i), u = k.U
-            Dim nextIs = Function(j As Integer, s As String) j < t.Count AndAlso (t(j).T = s OrElse t(j).U = s)
-            If k.IsName() AndAlso nextIs(i + 1, ".") AndAlso (k.T.Equals("dbo", StringComparison.OrdinalIgnoreCase) OrElse (i + 2 < t.Count AndAlso t(i + 2).IsName() AndAlso t(i + 2).T.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso nextIs(i + 3, "."))) Then
-                i += If(k.T.Equals("dbo", StringComparison.OrdinalIgnoreCase), 2, 4) : Continue While
+            Dim k = t(i), u = k.Upper
+            Dim nextIs = Function(j As Integer, s As String) j < t.Count AndAlso (t(j).Text = s OrElse t(j).Upper = s)
+            If k.IsName() AndAlso nextIs(i + 1, ".") AndAlso (k.Text.Equals("dbo", StringComparison.OrdinalIgnoreCase) OrElse (i + 2 < t.Count AndAlso t(i + 2).IsName() AndAlso t(i + 2).Text.Equals("dbo", StringComparison.OrdinalIgnoreCase) AndAlso nextIs(i + 3, "."))) Then
+                i += If(k.Text.Equals("dbo", StringComparison.OrdinalIgnoreCase), 2, 4) : Continue While
             End If
-            If k.K = "o"c AndAlso k.T = "(" Then
+            If k.Kind = "o"c AndAlso k.Text = "(" Then
                 d += 1 : sb.Append("(")
-            ElseIf k.K = "o"c AndAlso k.T = ")" Then
+            ElseIf k.Kind = "o"c AndAlso k.Text = ")" Then
                 If lim.ContainsKey(d) Then sb.Append(" LIMIT " & lim(d)) : lim.Remove(d)
                 d -= 1 : sb.Append(")")
-            ElseIf u = "TOP" AndAlso i > 0 AndAlso {"SELECT", "DISTINCT", "ALL"}.Contains(t(i - 1).U) Then
+            ElseIf u = "TOP" AndAlso i > 0 AndAlso {"SELECT", "DISTINCT", "ALL"}.Contains(t(i - 1).Upper) Then
                 If nextIs(i + 1, "(") Then lim(d) = t(i + 2).Sqlite() : i += 3 Else lim(d) = t(i + 1).Sqlite() : i += 1
                 If nextIs(i + 1, "PERCENT") Then i += 1
             ElseIf u = "ISNULL" AndAlso nextIs(i + 1, "(") Then
@@ -216,7 +217,7 @@ Module Sql
             ElseIf u = "CLUSTERED" OrElse u = "NONCLUSTERED" Then
             ElseIf u = "WITH" AndAlso nextIs(i + 1, "(") AndAlso nextIs(i + 2, "NOLOCK") Then
                 i = Match(t, i + 1)
-            ElseIf k.K = "o"c AndAlso k.T = "+" AndAlso ((i > 0 AndAlso t(i - 1).K = "s"c) OrElse (i + 1 < t.Count AndAlso t(i + 1).K = "s"c)) Then
+            ElseIf k.Kind = "o"c AndAlso k.Text = "+" AndAlso ((i > 0 AndAlso t(i - 1).Kind = "s"c) OrElse (i + 1 < t.Count AndAlso t(i + 1).Kind = "s"c)) Then
                 sb.Append("||")
             Else
                 sb.Append(k.Sqlite())
@@ -350,10 +351,10 @@ Class Db
     ''' <summary>Executes one statement; count stays -1 when it has no row count.</summary>
     Private Sub Exec(t As List(Of Tok), prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter, ByRef cmdType As Integer, ByRef count As Long)
         If t.Count = 0 Then Return
-        Dim u0 = t(0).U, u1 = If(t.Count > 1, t(1).U, "")
+        Dim u0 = t(0).Upper, u1 = If(t.Count > 1, t(1).Upper, "")
         Select Case True
             Case u0 = "SET"
-                If u1 = "NOCOUNT" Then NoCount = t(2).U = "ON"
+                If u1 = "NOCOUNT" Then NoCount = t(2).Upper = "ON"
             Case u0 = "USE", u0 = "PRINT", u0 = "CREATE" AndAlso u1 = "DATABASE"
             Case u0 = "BEGIN", u0 = "COMMIT", u0 = "ROLLBACK"
                 X(u0)
@@ -362,29 +363,29 @@ Class Db
                 For Each a In SplitComma(t, p + 1, t.Count)
                     If a.Count = 0 Then Continue For
                     Dim v = a(a.Count - 1)
-                    args.Add(New KeyValuePair(Of String, Object)(If(a.Count > 2 AndAlso a(0).K = "p"c, a(0).T, ""), If(v.U = "NULL", Nothing, v.T)))
+                    args.Add(New KeyValuePair(Of String, Object)(If(a.Count > 2 AndAlso a(0).Kind = "p"c, a(0).Text, ""), If(v.Upper = "NULL", Nothing, v.Text)))
                 Next
-                Proc(t(p).T, args)
+                Proc(t(p).Text, args)
             Case u0 = "GRANT", u0 = "REVOKE", u0 = "DENY"
                 Grant(t)
             Case (u0 = "CREATE" OrElse u0 = "DROP") AndAlso (u1 = "LOGIN" OrElse u1 = "USER" OrElse u1 = "ROLE")
-                Principal(u0, u1, t(2).T, t)
+                Principal(u0, u1, t(2).Text, t)
             Case u0 = "ALTER" AndAlso u1 = "ROLE"
-                RoleMember(t(2).T, t(5).T, t(3).U = "ADD")
+                RoleMember(t(2).Text, t(5).Text, t(3).Upper = "ADD")
             Case u0 = "ALTER" AndAlso u1 = "SERVER"
-                SrvRole(t(6).T, t(3).T, t(4).U = "ADD")
+                SrvRole(t(6).Text, t(3).Text, t(4).Upper = "ADD")
             Case u0 = "CREATE" AndAlso u1 = "TABLE"
                 CreateTable(t)
-            Case u0 = "ALTER" AndAlso u1 = "TABLE" AndAlso t.Count > 3 AndAlso t.FindIndex(Function(x) x.U = "ADD") > 0
-                Dim a = t.FindIndex(Function(x) x.U = "ADD"), ids As New List(Of String)
+            Case u0 = "ALTER" AndAlso u1 = "TABLE" AndAlso t.Count > 3 AndAlso t.FindIndex(Function(x) x.Upper = "ADD") > 0
+                Dim a = t.FindIndex(Function(x) x.Upper = "ADD"), ids As New List(Of String)
                 For Each item In SplitComma(t, a + 1, t.Count)
-                    If item.Count > 0 AndAlso {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).U) Then Throw New SqlErr(50000, "ALTER TABLE ADD CONSTRAINT is not supported by the SQL Server stand-in.")
-                    Dim def = t.Take(a).Concat({Sql.W("ADD"), Sql.W("COLUMN")}).Concat(ColDef(item, t(a - 1).T, ids)).ToList()
+                    If item.Count > 0 AndAlso {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).Upper) Then Throw New SqlErr(50000, "ALTER TABLE ADD CONSTRAINT is not supported by the SQL Server stand-in.")
+                    Dim def = t.Take(a).Concat({Sql.W("ADD"), Sql.W("COLUMN")}).Concat(ColDef(item, t(a - 1).Text, ids)).ToList()
                     X(ToSqlite(def))
                 Next
             Case Else
                 If (u0 = "DELETE" AndAlso u1 <> "FROM") OrElse (u0 = "INSERT" AndAlso u1 <> "INTO") Then t.Insert(1, Sql.W(If(u0 = "DELETE", "FROM", "INTO")))
-                If u0 = "CREATE" AndAlso t.Any(Function(x) x.U = "INDEX") Then t = t.Take(Match(t, t.FindIndex(Function(x) x.T = "(")) + 1).ToList()
+                If u0 = "CREATE" AndAlso t.Any(Function(x) x.Upper = "INDEX") Then t = t.Take(Match(t, t.FindIndex(Function(x) x.Text = "(")) + 1).ToList()
                 Query(ToSqlite(t), prms, w, cmdType, count)
                 If cmdType = &HC1 Then Return
                 cmdType = If(u0 = "INSERT", &HC3, If(u0 = "DELETE", &HC4, If(u0 = "UPDATE", &HC5, 0)))
@@ -539,12 +540,12 @@ Class Db
 
     ''' <summary>CREATE TABLE with SQL Server types: kept as declared types, text columns get COLLATE CI_AS, IDENTITY by trigger.</summary>
     Private Sub CreateTable(t As List(Of Tok))
-        Dim p = t.FindIndex(Function(x) x.T = "("), e = Match(t, p), name = t(p - 1).T, ids As New List(Of String)
+        Dim p = t.FindIndex(Function(x) x.Text = "("), e = Match(t, p), name = t(p - 1).Text, ids As New List(Of String)
         Dim out = t.Take(p + 1).ToList()
         For Each item In SplitComma(t, p + 1, e)
-            If item.Count = 0 OrElse item(0).U = "INDEX" Then Continue For
+            If item.Count = 0 OrElse item(0).Upper = "INDEX" Then Continue For
             If out.Count > p + 1 Then out.Add(New Tok("o"c, ","))
-            If {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).U) Then out.AddRange(Clean(item)) Else out.AddRange(ColDef(item, name, ids))
+            If {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).Upper) Then out.AddRange(Clean(item)) Else out.AddRange(ColDef(item, name, ids))
         Next
         out.Add(New Tok("o"c, ")"))
         X(ToSqlite(out))
@@ -558,8 +559,8 @@ Class Db
     Private Shared Function Clean(it As List(Of Tok)) As List(Of Tok)
         Dim r As New List(Of Tok), i = 0
         While i < it.Count
-            Dim u = it(i).U, nu = If(i + 1 < it.Count, it(i + 1).U, "")
-            If u = "WITH" AndAlso i + 1 < it.Count AndAlso it(i + 1).T = "(" Then
+            Dim u = it(i).Upper, nu = If(i + 1 < it.Count, it(i + 1).Upper, "")
+            If u = "WITH" AndAlso i + 1 < it.Count AndAlso it(i + 1).Text = "(" Then
                 i = Match(it, i + 1)
             ElseIf u = "ON" AndAlso nu <> "DELETE" AndAlso nu <> "UPDATE" Then
                 i += 1
@@ -573,26 +574,26 @@ Class Db
 
     Private Shared Function ColDef(item As List(Of Tok), table As String, ids As List(Of String)) As List(Of Tok)
         Dim it = Clean(item), r As New List(Of Tok) From {it(0)}, i = 1, typ = ""
-        Dim ident = it.Any(Function(x) x.U = "IDENTITY")
+        Dim ident = it.Any(Function(x) x.Upper = "IDENTITY")
         If it.Count > 1 AndAlso it(1).IsName() Then
-            typ = it(1).T.ToLowerInvariant() : r.Add(W(it(1).T)) : i = 2
-            If i < it.Count AndAlso it(i).T = "(" Then
+            typ = it(1).Text.ToLowerInvariant() : r.Add(W(it(1).Text)) : i = 2
+            If i < it.Count AndAlso it(i).Text = "(" Then
                 Dim e = Match(it, i)
-                If Not it.Skip(i).Take(e - i).Any(Function(x) x.U = "MAX") Then r.AddRange(it.GetRange(i, e - i + 1))
+                If Not it.Skip(i).Take(e - i).Any(Function(x) x.Upper = "MAX") Then r.AddRange(it.GetRange(i, e - i + 1))
                 i = e + 1
             End If
         End If
-        If ident Then ids.Add(it(0).T)
-        If {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname", "uniqueidentifier", "xml"}.Contains(typ) AndAlso Not it.Any(Function(x) x.U = "COLLATE") Then r.Add(W("COLLATE")) : r.Add(W("CI_AS"))
+        If ident Then ids.Add(it(0).Text)
+        If {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname", "uniqueidentifier", "xml"}.Contains(typ) AndAlso Not it.Any(Function(x) x.Upper = "COLLATE") Then r.Add(W("COLLATE")) : r.Add(W("CI_AS"))
         While i < it.Count
-            Dim u = it(i).U
+            Dim u = it(i).Upper
             If u = "IDENTITY" Then
-                If i + 1 < it.Count AndAlso it(i + 1).T = "(" Then i = Match(it, i + 1)
-            ElseIf u = "NOT" AndAlso ident AndAlso i + 1 < it.Count AndAlso it(i + 1).U = "NULL" Then
+                If i + 1 < it.Count AndAlso it(i + 1).Text = "(" Then i = Match(it, i + 1)
+            ElseIf u = "NOT" AndAlso ident AndAlso i + 1 < it.Count AndAlso it(i + 1).Upper = "NULL" Then
                 i += 1
             ElseIf u = "COLLATE" AndAlso i + 1 < it.Count Then
-                r.Add(it(i)) : r.Add(W(If(it(i + 1).T.ToUpperInvariant().Contains("_CS"), "BINARY", "CI_AS"))) : i += 1
-            ElseIf u = "DEFAULT" AndAlso i + 2 < it.Count AndAlso it(i + 1).K = "w"c AndAlso it(i + 2).T = "(" Then
+                r.Add(it(i)) : r.Add(W(If(it(i + 1).Text.ToUpperInvariant().Contains("_CS"), "BINARY", "CI_AS"))) : i += 1
+            ElseIf u = "DEFAULT" AndAlso i + 2 < it.Count AndAlso it(i + 1).Kind = "w"c AndAlso it(i + 2).Text = "(" Then
                 Dim e = Match(it, i + 2)
                 r.Add(it(i)) : r.Add(New Tok("o"c, "(")) : r.AddRange(it.GetRange(i + 1, e - i)) : r.Add(New Tok("o"c, ")")) : i = e
             Else
@@ -618,7 +619,7 @@ Class Db
                 If Not Exists("DELETE FROM srv.logins WHERE name=@p0 RETURNING 1", name) Then Throw New SqlErr(15151, $"Cannot drop the login '{name}', because it does not exist or you do not have permission.")
             Case "CREATE USER"
                 If Exists("SELECT 1 FROM _principals WHERE name=@p0", name) Then Throw New SqlErr(15023, $"User, group, or role '{name}' already exists in the current database.")
-                Dim l = t.FindIndex(Function(x) x.U = "LOGIN"), login = If(l > 0, If(t(l - 1).U = "WITHOUT", Nothing, t(l + 1).T), name)
+                Dim l = t.FindIndex(Function(x) x.Upper = "LOGIN"), login = If(l > 0, If(t(l - 1).Upper = "WITHOUT", Nothing, t(l + 1).Text), name)
                 If login IsNot Nothing Then
                     If Not Exists("SELECT 1 FROM srv.logins WHERE name=@p0", login) Then
                         If Not login.Contains("\") Then Throw New SqlErr(15007, $"'{login}' is not a valid login or you do not have permission.")
@@ -637,13 +638,13 @@ Class Db
     End Sub
 
     Private Sub Grant(t As List(Of Tok))
-        Dim onI = t.FindIndex(Function(x) x.U = "ON"), toI = t.FindIndex(Function(x) x.U = "TO" OrElse x.U = "FROM")
-        If onI < 0 OrElse toI < onI OrElse t(0).U = "DENY" Then Return
-        Dim obj = t.Take(toI).Last(Function(x) x.IsName()).T
-        Dim privs = t.Skip(1).Take(onI - 1).Where(Function(x) x.K = "w"c AndAlso x.U <> "PRIVILEGES").Select(Function(x) x.U)
-        For Each pr In t.Skip(toI + 1).TakeWhile(Function(x) x.U <> "WITH" AndAlso x.U <> "CASCADE" AndAlso x.U <> "AS").Where(Function(x) x.IsName())
+        Dim onI = t.FindIndex(Function(x) x.Upper = "ON"), toI = t.FindIndex(Function(x) x.Upper = "TO" OrElse x.Upper = "FROM")
+        If onI < 0 OrElse toI < onI OrElse t(0).Upper = "DENY" Then Return
+        Dim obj = t.Take(toI).Last(Function(x) x.IsName()).Text
+        Dim privs = t.Skip(1).Take(onI - 1).Where(Function(x) x.Kind = "w"c AndAlso x.Upper <> "PRIVILEGES").Select(Function(x) x.Upper)
+        For Each pr In t.Skip(toI + 1).TakeWhile(Function(x) x.Upper <> "WITH" AndAlso x.Upper <> "CASCADE" AndAlso x.Upper <> "AS").Where(Function(x) x.IsName())
             For Each priv In privs
-                X(If(t(0).U = "GRANT", "INSERT OR IGNORE INTO _grants VALUES(@p0,@p1,@p2)", "DELETE FROM _grants WHERE principal=@p0 AND obj=@p1 AND priv=@p2"), pr.T, obj, priv)
+                X(If(t(0).Upper = "GRANT", "INSERT OR IGNORE INTO _grants VALUES(@p0,@p1,@p2)", "DELETE FROM _grants WHERE principal=@p0 AND obj=@p1 AND priv=@p2"), pr.Text, obj, priv)
             Next
         Next
     End Sub
