@@ -229,7 +229,7 @@ Module Sql
         Return sb.ToString()
     End Function
 
-    Function W(s As String) As Tok
+    Function WordToken(s As String) As Tok
         Return New Tok("w"c, s)
     End Function
 End Module
@@ -238,34 +238,34 @@ End Module
 Class Db
     Implements IDisposable
     Public NoCount As Boolean
-    Private ReadOnly C As SqliteConnection, Login As String
+    Private ReadOnly Connection As SqliteConnection, Login As String
 
     Sub New(name As String, login As String)
         Me.Login = login
         SyncLock Gate
             Dim file = Path.Combine(DataDir, name & ".sqlite"), isNew = Not IO.File.Exists(file)
-            C = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = file, .Pooling = False}.ToString())
-            C.Open()
-            C.CreateCollation("CI_AS", AddressOf CiCompare)
-            C.CreateFunction(Of Object, Object, Object)("like", Function(p, v) TLike(p, v, ""))
-            C.CreateFunction(Of Object, Object, Object, Object)("like", Function(p, v, e) TLike(p, v, ToStr(e)))
-            C.CreateFunction(Of Object, Object)("lower", Function(x) If(TypeOf x Is String, CStr(x).ToLowerInvariant(), x))
-            C.CreateFunction(Of Object, Object)("upper", Function(x) If(TypeOf x Is String, CStr(x).ToUpperInvariant(), x))
-            C.CreateFunction(Of Object, Object)("len", Function(x) If(TypeOf x Is DBNull OrElse x Is Nothing, Nothing, CObj(CLng(ToStr(x).TrimEnd(" "c).Length))))
-            C.CreateFunction(Of Object, Object, Object)("charindex", Function(a, b) CLng(ToStr(b).IndexOf(ToStr(a), StringComparison.OrdinalIgnoreCase) + 1))
+            Connection = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = file, .Pooling = False}.ToString())
+            Connection.Open()
+            Connection.CreateCollation("CI_AS", AddressOf CiCompare)
+            Connection.CreateFunction(Of Object, Object, Object)("like", Function(p, v) TLike(p, v, ""))
+            Connection.CreateFunction(Of Object, Object, Object, Object)("like", Function(p, v, e) TLike(p, v, ToStr(e)))
+            Connection.CreateFunction(Of Object, Object)("lower", Function(x) If(TypeOf x Is String, CStr(x).ToLowerInvariant(), x))
+            Connection.CreateFunction(Of Object, Object)("upper", Function(x) If(TypeOf x Is String, CStr(x).ToUpperInvariant(), x))
+            Connection.CreateFunction(Of Object, Object)("len", Function(x) If(TypeOf x Is DBNull OrElse x Is Nothing, Nothing, CObj(CLng(ToStr(x).TrimEnd(" "c).Length))))
+            Connection.CreateFunction(Of Object, Object, Object)("charindex", Function(a, b) CLng(ToStr(b).IndexOf(ToStr(a), StringComparison.OrdinalIgnoreCase) + 1))
             For Each f In {"getdate", "sysdatetime", "current_timestamp"}
-                C.CreateFunction(f, Function() DbFmt(DateTime.Now))
+                Connection.CreateFunction(f, Function() DbFmt(DateTime.Now))
             Next
-            C.CreateFunction("getutcdate", Function() DbFmt(DateTime.UtcNow))
-            C.CreateFunction("newid", Function() Guid.NewGuid().ToString())
-            X("PRAGMA journal_mode=WAL; PRAGMA foreign_keys=ON; ATTACH DATABASE @p0 AS srv;" &
+            Connection.CreateFunction("getutcdate", Function() DbFmt(DateTime.UtcNow))
+            Connection.CreateFunction("newid", Function() Guid.NewGuid().ToString())
+            Scalar("PRAGMA journal_mode=WAL; PRAGMA foreign_keys=ON; ATTACH DATABASE @p0 AS srv;" &
               "CREATE TABLE IF NOT EXISTS srv.logins(name TEXT PRIMARY KEY COLLATE CI_AS, sysadmin INTEGER NOT NULL DEFAULT 0);" &
               "CREATE TABLE IF NOT EXISTS main._principals(name TEXT PRIMARY KEY COLLATE CI_AS, type TEXT, login TEXT COLLATE CI_AS);" &
               "CREATE TABLE IF NOT EXISTS main._members(role TEXT COLLATE CI_AS, member TEXT COLLATE CI_AS, PRIMARY KEY(role, member));" &
               "CREATE TABLE IF NOT EXISTS main._grants(principal TEXT COLLATE CI_AS, obj TEXT COLLATE CI_AS, priv TEXT, PRIMARY KEY(principal, obj, priv));" &
               "INSERT OR IGNORE INTO srv.logins(name) VALUES(@p1);", Path.Combine(DataDir, "_server.sqlite"), login)
             If isNew Then
-                X("INSERT INTO _principals VALUES('dbo','U',@p0),('public','R',NULL),('db_owner','R',NULL),('db_datareader','R',NULL),('db_datawriter','R',NULL)", login)
+                Scalar("INSERT INTO _principals VALUES('dbo','U',@p0),('public','R',NULL),('db_owner','R',NULL),('db_datareader','R',NULL),('db_datawriter','R',NULL)", login)
                 If InitScript IsNot Nothing Then
                     For Each batch In Regex.Split(IO.File.ReadAllText(InitScript), "^\s*GO\s*$", RegexOptions.Multiline Or RegexOptions.IgnoreCase)
                         Dim e = Run(batch, Nothing, New TdsWriter, False)
@@ -277,12 +277,12 @@ Class Db
     End Sub
 
     Sub Dispose() Implements IDisposable.Dispose
-        C.Dispose()
+        Connection.Dispose()
     End Sub
 
     ''' <summary>Runs SQL with positional parameters @p0, @p1 ... and returns the first value.</summary>
-    Private Function X(sql As String, ParamArray a() As Object) As Object
-        Using cmd = C.CreateCommand()
+    Private Function Scalar(sql As String, ParamArray a() As Object) As Object
+        Using cmd = Connection.CreateCommand()
             cmd.CommandText = sql
             For i = 0 To a.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, If(a(i), DBNull.Value))
@@ -357,7 +357,7 @@ Class Db
                 If u1 = "NOCOUNT" Then NoCount = t(2).Upper = "ON"
             Case u0 = "USE", u0 = "PRINT", u0 = "CREATE" AndAlso u1 = "DATABASE"
             Case u0 = "BEGIN", u0 = "COMMIT", u0 = "ROLLBACK"
-                X(u0)
+                Scalar(u0)
             Case u0 = "EXEC", u0 = "EXECUTE", u0.StartsWith("SP_")
                 Dim p = If(u0.StartsWith("SP_"), 0, 1), args As New List(Of KeyValuePair(Of String, Object))
                 For Each a In SplitComma(t, p + 1, t.Count)
@@ -380,11 +380,11 @@ Class Db
                 Dim a = t.FindIndex(Function(x) x.Upper = "ADD"), ids As New List(Of String)
                 For Each item In SplitComma(t, a + 1, t.Count)
                     If item.Count > 0 AndAlso {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).Upper) Then Throw New SqlErr(50000, "ALTER TABLE ADD CONSTRAINT is not supported by the SQL Server stand-in.")
-                    Dim def = t.Take(a).Concat({Sql.W("ADD"), Sql.W("COLUMN")}).Concat(ColDef(item, t(a - 1).Text, ids)).ToList()
-                    X(ToSqlite(def))
+                    Dim def = t.Take(a).Concat({WordToken("ADD"), WordToken("COLUMN")}).Concat(ColDef(item, t(a - 1).Text, ids)).ToList()
+                    Scalar(ToSqlite(def))
                 Next
             Case Else
-                If (u0 = "DELETE" AndAlso u1 <> "FROM") OrElse (u0 = "INSERT" AndAlso u1 <> "INTO") Then t.Insert(1, Sql.W(If(u0 = "DELETE", "FROM", "INTO")))
+                If (u0 = "DELETE" AndAlso u1 <> "FROM") OrElse (u0 = "INSERT" AndAlso u1 <> "INTO") Then t.Insert(1, WordToken(If(u0 = "DELETE", "FROM", "INTO")))
                 If u0 = "CREATE" AndAlso t.Any(Function(x) x.Upper = "INDEX") Then t = t.Take(Match(t, t.FindIndex(Function(x) x.Text = "(")) + 1).ToList()
                 Query(ToSqlite(t), prms, w, cmdType, count)
                 If cmdType = &HC1 Then Return
@@ -394,7 +394,7 @@ Class Db
     End Sub
 
     Private Sub Query(sql As String, prms As List(Of KeyValuePair(Of String, Object)), w As TdsWriter, ByRef cmdType As Integer, ByRef count As Long)
-        Using cmd = C.CreateCommand()
+        Using cmd = Connection.CreateCommand()
             cmd.CommandText = sql
             If prms IsNot Nothing Then
                 For Each p In prms
@@ -548,10 +548,10 @@ Class Db
             If {"CONSTRAINT", "PRIMARY", "UNIQUE", "FOREIGN", "CHECK"}.Contains(item(0).Upper) Then out.AddRange(Clean(item)) Else out.AddRange(ColDef(item, name, ids))
         Next
         out.Add(New Tok("o"c, ")"))
-        X(ToSqlite(out))
+        Scalar(ToSqlite(out))
         For Each col In ids
             Dim q = """" & name.Replace("""", """""") & """", qc = """" & col.Replace("""", """""") & """"
-            X($"CREATE TRIGGER ""{name.Replace("""", "")}__identity"" AFTER INSERT ON {q} FOR EACH ROW WHEN NEW.{qc} IS NULL BEGIN UPDATE {q} SET {qc} = NEW.rowid WHERE rowid = NEW.rowid; END")
+            Scalar($"CREATE TRIGGER ""{name.Replace("""", "")}__identity"" AFTER INSERT ON {q} FOR EACH ROW WHEN NEW.{qc} IS NULL BEGIN UPDATE {q} SET {qc} = NEW.rowid WHERE rowid = NEW.rowid; END")
         Next
     End Sub
 
@@ -576,7 +576,7 @@ Class Db
         Dim it = Clean(item), r As New List(Of Tok) From {it(0)}, i = 1, typ = ""
         Dim ident = it.Any(Function(x) x.Upper = "IDENTITY")
         If it.Count > 1 AndAlso it(1).IsName() Then
-            typ = it(1).Text.ToLowerInvariant() : r.Add(W(it(1).Text)) : i = 2
+            typ = it(1).Text.ToLowerInvariant() : r.Add(WordToken(it(1).Text)) : i = 2
             If i < it.Count AndAlso it(i).Text = "(" Then
                 Dim e = Match(it, i)
                 If Not it.Skip(i).Take(e - i).Any(Function(x) x.Upper = "MAX") Then r.AddRange(it.GetRange(i, e - i + 1))
@@ -584,7 +584,7 @@ Class Db
             End If
         End If
         If ident Then ids.Add(it(0).Text)
-        If {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname", "uniqueidentifier", "xml"}.Contains(typ) AndAlso Not it.Any(Function(x) x.Upper = "COLLATE") Then r.Add(W("COLLATE")) : r.Add(W("CI_AS"))
+        If {"char", "varchar", "nchar", "nvarchar", "text", "ntext", "sysname", "uniqueidentifier", "xml"}.Contains(typ) AndAlso Not it.Any(Function(x) x.Upper = "COLLATE") Then r.Add(WordToken("COLLATE")) : r.Add(WordToken("CI_AS"))
         While i < it.Count
             Dim u = it(i).Upper
             If u = "IDENTITY" Then
@@ -592,7 +592,7 @@ Class Db
             ElseIf u = "NOT" AndAlso ident AndAlso i + 1 < it.Count AndAlso it(i + 1).Upper = "NULL" Then
                 i += 1
             ElseIf u = "COLLATE" AndAlso i + 1 < it.Count Then
-                r.Add(it(i)) : r.Add(W(If(it(i + 1).Text.ToUpperInvariant().Contains("_CS"), "BINARY", "CI_AS"))) : i += 1
+                r.Add(it(i)) : r.Add(WordToken(If(it(i + 1).Text.ToUpperInvariant().Contains("_CS"), "BINARY", "CI_AS"))) : i += 1
             ElseIf u = "DEFAULT" AndAlso i + 2 < it.Count AndAlso it(i + 1).Kind = "w"c AndAlso it(i + 2).Text = "(" Then
                 Dim e = Match(it, i + 2)
                 r.Add(it(i)) : r.Add(New Tok("o"c, "(")) : r.AddRange(it.GetRange(i + 1, e - i)) : r.Add(New Tok("o"c, ")")) : i = e
@@ -607,14 +607,14 @@ Class Db
     ' ---- security catalogue ----
 
     Private Function Exists(sql As String, name As String) As Boolean
-        Return X(sql, name) IsNot Nothing
+        Return Scalar(sql, name) IsNot Nothing
     End Function
 
     Private Sub Principal(op As String, kind As String, name As String, t As List(Of Tok))
         Select Case op & " " & kind
             Case "CREATE LOGIN"
                 If Exists("SELECT 1 FROM srv.logins WHERE name=@p0", name) Then Throw New SqlErr(15025, $"The server principal '{name}' already exists.")
-                X("INSERT INTO srv.logins(name) VALUES(@p0)", name)
+                Scalar("INSERT INTO srv.logins(name) VALUES(@p0)", name)
             Case "DROP LOGIN"
                 If Not Exists("DELETE FROM srv.logins WHERE name=@p0 RETURNING 1", name) Then Throw New SqlErr(15151, $"Cannot drop the login '{name}', because it does not exist or you do not have permission.")
             Case "CREATE USER"
@@ -623,17 +623,17 @@ Class Db
                 If login IsNot Nothing Then
                     If Not Exists("SELECT 1 FROM srv.logins WHERE name=@p0", login) Then
                         If Not login.Contains("\") Then Throw New SqlErr(15007, $"'{login}' is not a valid login or you do not have permission.")
-                        X("INSERT INTO srv.logins(name) VALUES(@p0)", login) ' a Windows principal: known to the domain
+                        Scalar("INSERT INTO srv.logins(name) VALUES(@p0)", login) ' a Windows principal: known to the domain
                     End If
                     If Exists("SELECT 1 FROM _principals WHERE login=@p0", login) Then Throw New SqlErr(15063, "The login already has an account under a different user name.")
                 End If
-                X("INSERT INTO _principals VALUES(@p0,'U',@p1)", name, login)
+                Scalar("INSERT INTO _principals VALUES(@p0,'U',@p1)", name, login)
             Case "DROP USER", "DROP ROLE"
                 If Not Exists($"DELETE FROM _principals WHERE name=@p0 AND type='{kind(0)}' RETURNING 1", name) Then Throw New SqlErr(15151, $"Cannot drop the {kind.ToLowerInvariant()} '{name}', because it does not exist or you do not have permission.")
-                X("DELETE FROM _members WHERE member=@p0 OR role=@p0", name)
+                Scalar("DELETE FROM _members WHERE member=@p0 OR role=@p0", name)
             Case "CREATE ROLE"
                 If Exists("SELECT 1 FROM _principals WHERE name=@p0", name) Then Throw New SqlErr(15023, $"User, group, or role '{name}' already exists in the current database.")
-                X("INSERT INTO _principals VALUES(@p0,'R',NULL)", name)
+                Scalar("INSERT INTO _principals VALUES(@p0,'R',NULL)", name)
         End Select
     End Sub
 
@@ -644,7 +644,7 @@ Class Db
         Dim privs = t.Skip(1).Take(onI - 1).Where(Function(x) x.Kind = "w"c AndAlso x.Upper <> "PRIVILEGES").Select(Function(x) x.Upper)
         For Each pr In t.Skip(toI + 1).TakeWhile(Function(x) x.Upper <> "WITH" AndAlso x.Upper <> "CASCADE" AndAlso x.Upper <> "AS").Where(Function(x) x.IsName())
             For Each priv In privs
-                X(If(t(0).Upper = "GRANT", "INSERT OR IGNORE INTO _grants VALUES(@p0,@p1,@p2)", "DELETE FROM _grants WHERE principal=@p0 AND obj=@p1 AND priv=@p2"), pr.Text, obj, priv)
+                Scalar(If(t(0).Upper = "GRANT", "INSERT OR IGNORE INTO _grants VALUES(@p0,@p1,@p2)", "DELETE FROM _grants WHERE principal=@p0 AND obj=@p1 AND priv=@p2"), pr.Text, obj, priv)
             Next
         Next
     End Sub
@@ -652,12 +652,12 @@ Class Db
     Private Sub RoleMember(role As String, member As String, add As Boolean)
         If Not Exists("SELECT 1 FROM _principals WHERE name=@p0 AND type='R'", role) Then Throw New SqlErr(15151, $"Cannot alter the role '{role}', because it does not exist or you do not have permission.")
         If Not Exists("SELECT 1 FROM _principals WHERE name=@p0", member) Then Throw New SqlErr(15151, $"Cannot {If(add, "add", "drop")} the principal '{member}', because it does not exist or you do not have permission.")
-        X(If(add, "INSERT OR IGNORE INTO _members VALUES(@p0,@p1)", "DELETE FROM _members WHERE role=@p0 AND member=@p1"), role, member)
+        Scalar(If(add, "INSERT OR IGNORE INTO _members VALUES(@p0,@p1)", "DELETE FROM _members WHERE role=@p0 AND member=@p1"), role, member)
     End Sub
 
     Private Sub SrvRole(login As String, role As String, add As Boolean)
         If Not Exists("SELECT 1 FROM srv.logins WHERE name=@p0", login) Then Throw New SqlErr(15007, $"'{login}' is not a valid login or you do not have permission.")
-        If role.Equals("sysadmin", StringComparison.OrdinalIgnoreCase) Then X("UPDATE srv.logins SET sysadmin=@p1 WHERE name=@p0", login, If(add, 1, 0))
+        If role.Equals("sysadmin", StringComparison.OrdinalIgnoreCase) Then Scalar("UPDATE srv.logins SET sysadmin=@p1 WHERE name=@p0", login, If(add, 1, 0))
     End Sub
 
     Private Sub Proc(name As String, args As List(Of KeyValuePair(Of String, Object)))
