@@ -20,12 +20,12 @@ Module Program
         Directory.CreateDirectory(DataDir)
         Dim addr As IPAddress = Nothing
         If Not IPAddress.TryParse(listen, addr) Then addr = Dns.GetHostAddresses(listen)(0)
-        Dim l As New TcpListener(addr, port)
-        l.Start()
+        Dim listener As New TcpListener(addr, port)
+        listener.Start()
         Console.WriteLine($"listening on {listen}:{port}")
         Dim spid = 50
         Do
-            Dim c = l.AcceptTcpClient()
+            Dim c = listener.AcceptTcpClient()
             spid += 1
             Dim s As New Session(c, spid)
             Call New Thread(AddressOf s.Run) With {.IsBackground = True}.Start()
@@ -185,11 +185,11 @@ End Class
 
 ''' <summary>One client connection: reads TDS messages and answers them.</summary>
 Class Session
-    Private ReadOnly Cl As TcpClient, Ns As NetworkStream, Spid As Integer
+    Private ReadOnly Client As TcpClient, NetStream As NetworkStream, Spid As Integer
     Private PacketSize As Integer = 4096, Db As Db
 
     Sub New(c As TcpClient, spid As Integer)
-        Cl = c : Ns = c.GetStream() : Me.Spid = spid
+        Client = c : NetStream = c.GetStream() : Me.Spid = spid
     End Sub
 
     Sub Run()
@@ -219,14 +219,14 @@ Class Session
             Console.Error.WriteLine(ex)
         Finally
             Db?.Dispose()
-            Cl.Close()
+            Client.Close()
         End Try
     End Sub
 
     Private Function ReadExact(n As Integer) As Byte()
         Dim b(n - 1) As Byte, got = 0
         While got < n
-            Dim r = Ns.Read(b, got, n - got)
+            Dim r = NetStream.Read(b, got, n - got)
             If r <= 0 Then Return Nothing
             got += r
         End While
@@ -252,7 +252,7 @@ Class Session
         Do
             Dim n = Math.Min(chunk, data.Length - pos), last = pos + n >= data.Length
             Dim h() As Byte = {4, CByte(If(last, 1, 0)), CByte((n + 8) >> 8), CByte((n + 8) And 255), CByte(Spid >> 8), CByte(Spid And 255), CByte(id And 255), 0}
-            Ns.Write(h, 0, 8) : Ns.Write(data, pos, n)
+            NetStream.Write(h, 0, 8) : NetStream.Write(data, pos, n)
             pos += n : id += 1
             If last Then Exit Do
         Loop
