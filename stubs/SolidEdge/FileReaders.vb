@@ -5,16 +5,16 @@ Imports SolidEdgeStandIn
 Namespace SolidEdgeFileProperties
 
     Public Class [Property]
-        Inherits XProp
+        Inherits XmlProperty
     End Class
 
     Public Class Properties
-        Inherits XProps(Of [Property])
+        Inherits XmlProperties(Of [Property])
     End Class
 
     ''' <summary>The property sets of "file" or "file.asm!member", read from disk.</summary>
     Public Class PropertySets
-        Inherits XSets(Of [Property], Properties)
+        Inherits XmlPropertySets(Of [Property], Properties)
 
         Public Sub Open(FileName As String, Optional [ReadOnly] As Boolean = True)
             Root = FileFormat.PropertyRoot(FileName)

@@ -93,15 +93,15 @@ Namespace SolidEdgeFramework
     End Interface
 
     Public Class [Property]
-        Inherits XProp
+        Inherits XmlProperty
     End Class
 
     Public Class Properties
-        Inherits XProps(Of [Property])
+        Inherits XmlProperties(Of [Property])
     End Class
 
     Public Class PropertySets
-        Inherits XSets(Of [Property], Properties)
+        Inherits XmlPropertySets(Of [Property], Properties)
     End Class
 
     Public Class UnitOfMeasure

@@ -89,7 +89,7 @@ Namespace SolidEdgeStandIn
     End Module
 
     ''' <summary>One Property element; an element not yet in the file is added on the first write.</summary>
-    Public Class XProp
+    Public Class XmlProperty
         Friend E As XElement
         Friend Attach As Action
 
@@ -130,7 +130,7 @@ Namespace SolidEdgeStandIn
     End Class
 
     ''' <summary>One PropertySet element: Item by 1-based index or name, PropertyByID, Add.</summary>
-    Public Class XProps(Of T As {XProp, New})
+    Public Class XmlProperties(Of T As {XmlProperty, New})
         Implements IEnumerable
         Friend E As XElement
         Friend Owner As XElement
@@ -202,7 +202,7 @@ Namespace SolidEdgeStandIn
     End Class
 
     ''' <summary>The property sets under a document (or member) element; unknown names give an empty set.</summary>
-    Public Class XSets(Of TP As {XProp, New}, TS As {XProps(Of TP), New})
+    Public Class XmlPropertySets(Of TP As {XmlProperty, New}, TS As {XmlProperties(Of TP), New})
         Implements IEnumerable
         Friend Root As XElement
 
