@@ -116,28 +116,28 @@ Namespace SolidEdgeDraft
 
         Public ReadOnly Property DrawingViews As SeCollection(Of DrawingView)
             Get
-                Return New SeCollection(Of DrawingView)(Root.Elements("View").Select(Function(v) New DrawingView With {.E = v}))
+                Return New SeCollection(Of DrawingView)(Root.Elements("View").Select(Function(v) New DrawingView With {.Element = v}))
             End Get
         End Property
     End Class
 
     Public Class DrawingView
-        Friend E As XElement
+        Friend Element As XElement
 
         Public ReadOnly Property ScaleFactor As Double
             Get
-                Return FileFormat.Num(E, "scale", 1)
+                Return FileFormat.Num(Element, "scale", 1)
             End Get
         End Property
 
         Public ReadOnly Property IsUpToDate As Boolean
             Get
-                Return CStr(E.Attribute("upToDate")) <> "false"
+                Return CStr(Element.Attribute("upToDate")) <> "false"
             End Get
         End Property
 
         Public Sub Update()
-            E.SetAttributeValue("upToDate", Nothing)
+            Element.SetAttributeValue("upToDate", Nothing)
         End Sub
     End Class
 

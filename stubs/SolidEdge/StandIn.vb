@@ -90,71 +90,71 @@ Namespace SolidEdgeStandIn
 
     ''' <summary>One Property element; an element not yet in the file is added on the first write.</summary>
     Public Class XmlProperty
-        Friend E As XElement
+        Friend Element As XElement
         Friend Attach As Action
 
         Public ReadOnly Property Name As String
             Get
-                Return If(CStr(E.Attribute("name")), "")
+                Return If(CStr(Element.Attribute("name")), "")
             End Get
         End Property
 
         Public ReadOnly Property Type As Integer
             Get
-                Dim a = E.Attribute("type")
+                Dim a = Element.Attribute("type")
                 Return If(a Is Nothing, 30, CInt(a.Value))
             End Get
         End Property
 
         Public Property Value As Object
             Get
-                Return FileFormat.Parse(CStr(E.Attribute("clr")), E.Value)
+                Return FileFormat.Parse(CStr(Element.Attribute("clr")), Element.Value)
             End Get
             Set(v As Object)
                 Attach()
                 If v Is Nothing Then
-                    E.SetAttributeValue("clr", Nothing)
-                    E.Value = ""
+                    Element.SetAttributeValue("clr", Nothing)
+                    Element.Value = ""
                 Else
                     Dim clr = FileFormat.ClrName(v)
-                    E.SetAttributeValue("clr", clr)
-                    E.SetAttributeValue("type", FileFormat.TypeNumber(clr))
-                    E.Value = FileFormat.ToText(v, clr)
+                    Element.SetAttributeValue("clr", clr)
+                    Element.SetAttributeValue("type", FileFormat.TypeNumber(clr))
+                    Element.Value = FileFormat.ToText(v, clr)
                 End If
             End Set
         End Property
 
         Public Sub Delete()
-            If E.Parent IsNot Nothing Then E.Remove()
+            If Element.Parent IsNot Nothing Then Element.Remove()
         End Sub
     End Class
 
     ''' <summary>One PropertySet element: Item by 1-based index or name, PropertyByID, Add.</summary>
     Public Class XmlProperties(Of T As {XmlProperty, New})
         Implements IEnumerable
-        Friend E As XElement
+        Friend Element As XElement
         Friend Owner As XElement
 
         Public ReadOnly Property Name As String
             Get
-                Return CStr(E.Attribute("name"))
+                Return CStr(Element.Attribute("name"))
             End Get
         End Property
 
         Public ReadOnly Property Count As Integer
             Get
-                Return E.Elements("Property").Count
+                Return Element.Elements("Property").Count
             End Get
         End Property
 
         Default Public ReadOnly Property Item(index As Object) As T
             Get
                 If TypeOf index Is String Then
-                    Dim x = E.Elements("Property").FirstOrDefault(Function(p) CStr(p.Attribute("name")) = CStr(index))
+                    Dim x = Element.Elements("Property").FirstOrDefault(Function(p) CStr(p.Attribute("name")) = CStr(index))
                     If x Is Nothing Then Throw New ArgumentException("No property named " & CStr(index))
                     Return Wrap(x)
                 End If
-                Return Wrap(E.Elements("Property").ElementAt(CInt(index) - 1))
+                Return Wrap(Element.Elements("Property").ElementAt(CInt(index) - 1))
             End Get
         End Property
 
@@ -163,7 +163,7 @@ Namespace SolidEdgeStandIn
         Public Function PropertyByID(ID As Object) As T
             Dim key = CStr(ID), name As String = Nothing
             If TypeOf ID Is String Then name = key Else StandardNames.TryGetValue(Me.Name & "|" & key, name)
-            Dim x = E.Elements("Property").FirstOrDefault(Function(p) CStr(p.Attribute("id")) = key OrElse
+            Dim x = Element.Elements("Property").FirstOrDefault(Function(p) CStr(p.Attribute("id")) = key OrElse
                 (name IsNot Nothing AndAlso CStr(p.Attribute("name")) = name))
             If x Is Nothing Then
                 x = New XElement("Property", New XAttribute("id", key))
@@ -188,16 +188,16 @@ Namespace SolidEdgeStandIn
 
         Private Function Wrap(x As XElement) As T
             Dim p As New T
-            p.E = x
+            p.Element = x
             p.Attach = Sub()
-                           If E.Parent Is Nothing Then Owner.Add(E)
-                           If x.Parent Is Nothing Then E.Add(x)
+                           If Element.Parent Is Nothing Then Owner.Add(Element)
+                           If x.Parent Is Nothing Then Element.Add(x)
                        End Sub
             Return p
         End Function
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return E.Elements("Property").Select(Function(x) Wrap(x)).ToList().GetEnumerator()
+            Return Element.Elements("Property").Select(Function(x) Wrap(x)).ToList().GetEnumerator()
         End Function
     End Class
 
@@ -213,7 +213,7 @@ Namespace SolidEdgeStandIn
 
         Private Function Wrap(x As XElement) As TS
             Dim s As New TS
-            s.E = x
+            s.Element = x
             s.Owner = Root
             Return s
         End Function
@@ -438,13 +438,13 @@ Namespace SolidEdgeStandIn
             Get
                 ' a link placed "count" times is that many occurrences
                 Return New SeCollection(Of SolidEdgeAssembly.Occurrence)(Links.SelectMany(Function(l) Enumerable.Repeat(l, CInt(FileFormat.Num(l, "count", 1)))).
-                    Select(Function(l) New SolidEdgeAssembly.Occurrence With {.E = l, .Owner = Me}))
+                    Select(Function(l) New SolidEdgeAssembly.Occurrence With {.Element = l, .Owner = Me}))
             End Get
         End Property
 
         Public ReadOnly Property ModelLinks As SeCollection(Of SolidEdgeDraft.ModelLink) Implements SolidEdgeDraft.DraftDocument.ModelLinks
             Get
-                Return New SeCollection(Of SolidEdgeDraft.ModelLink)(Links.Select(Function(l) New SolidEdgeDraft.ModelLink With {.E = l, .Owner = Me}))
+                Return New SeCollection(Of SolidEdgeDraft.ModelLink)(Links.Select(Function(l) New SolidEdgeDraft.ModelLink With {.Element = l, .Owner = Me}))
             End Get
         End Property
 
@@ -457,12 +457,12 @@ Namespace SolidEdgeStandIn
 
     ''' <summary>A Link element seen as an assembly occurrence or a draft model link.</summary>
     Public Class LinkBase
-        Friend E As XElement
+        Friend Element As XElement
         Friend Owner As Doc
 
         Friend ReadOnly Property Target As String
             Get
-                Return FileFormat.Resolve(Owner.FullName, CStr(E.Attribute("path")))
+                Return FileFormat.Resolve(Owner.FullName, CStr(Element.Attribute("path")))
             End Get
         End Property
 
@@ -471,7 +471,7 @@ Namespace SolidEdgeStandIn
         End Function
 
         Friend Sub Retarget(NewFileName As String)
-            E.SetAttributeValue("path", NewFileName)
+            Element.SetAttributeValue("path", NewFileName)
         End Sub
     End Class
 
