@@ -140,7 +140,8 @@ Module Sql
         Return r
     End Function
 
-    Function Match(t As List(Of Tok), open As Integer) As Integer
+    ''' <summary>The index of the ")" that closes the "(" at open (the last token when none does).</summary>
+    Function ClosingParen(t As List(Of Tok), open As Integer) As Integer
         Dim d = 0
         For i = open To t.Count - 1
             If t(i).Kind = "o"c AndAlso t(i).Text = "(" Then d += 1
@@ -216,7 +217,7 @@ Module Sql
                 sb.Append("last_insert_rowid")
             ElseIf u = "CLUSTERED" OrElse u = "NONCLUSTERED" Then
             ElseIf u = "WITH" AndAlso nextIs(i + 1, "(") AndAlso nextIs(i + 2, "NOLOCK") Then
-                i = Match(t, i + 1)
+                i = ClosingParen(t, i + 1)
             ElseIf k.Kind = "o"c AndAlso k.Text = "+" AndAlso ((i > 0 AndAlso t(i - 1).Kind = "s"c) OrElse (i + 1 < t.Count AndAlso t(i + 1).Kind = "s"c)) Then
                 sb.Append("||")
             Else
@@ -385,7 +386,7 @@ Class Db
                 Next
             Case Else
                 If (u0 = "DELETE" AndAlso u1 <> "FROM") OrElse (u0 = "INSERT" AndAlso u1 <> "INTO") Then t.Insert(1, WordToken(If(u0 = "DELETE", "FROM", "INTO")))
-                If u0 = "CREATE" AndAlso t.Any(Function(x) x.Upper = "INDEX") Then t = t.Take(Match(t, t.FindIndex(Function(x) x.Text = "(")) + 1).ToList()
+                If u0 = "CREATE" AndAlso t.Any(Function(x) x.Upper = "INDEX") Then t = t.Take(ClosingParen(t, t.FindIndex(Function(x) x.Text = "(")) + 1).ToList()
                 Query(ToSqlite(t), prms, w, cmdType, count)
                 If cmdType = &HC1 Then Return
                 cmdType = If(u0 = "INSERT", &HC3, If(u0 = "DELETE", &HC4, If(u0 = "UPDATE", &HC5, 0)))
@@ -540,7 +541,7 @@ Class Db
 
     ''' <summary>CREATE TABLE with SQL Server types: kept as declared types, text columns get COLLATE CI_AS, IDENTITY by trigger.</summary>
     Private Sub CreateTable(t As List(Of Tok))
-        Dim p = t.FindIndex(Function(x) x.Text = "("), e = Match(t, p), name = t(p - 1).Text, ids As New List(Of String)
+        Dim p = t.FindIndex(Function(x) x.Text = "("), e = ClosingParen(t, p), name = t(p - 1).Text, ids As New List(Of String)
         Dim out = t.Take(p + 1).ToList()
         For Each item In SplitComma(t, p + 1, e)
             If item.Count = 0 OrElse item(0).Upper = "INDEX" Then Continue For
@@ -561,7 +562,7 @@ Class Db
         While i < it.Count
             Dim u = it(i).Upper, nu = If(i + 1 < it.Count, it(i + 1).Upper, "")
             If u = "WITH" AndAlso i + 1 < it.Count AndAlso it(i + 1).Text = "(" Then
-                i = Match(it, i + 1)
+                i = ClosingParen(it, i + 1)
             ElseIf u = "ON" AndAlso nu <> "DELETE" AndAlso nu <> "UPDATE" Then
                 i += 1
             ElseIf Not {"CLUSTERED", "NONCLUSTERED", "ROWGUIDCOL", "SPARSE"}.Contains(u) Then
@@ -578,7 +579,7 @@ Class Db
         If it.Count > 1 AndAlso it(1).IsName() Then
             typ = it(1).Text.ToLowerInvariant() : r.Add(WordToken(it(1).Text)) : i = 2
             If i < it.Count AndAlso it(i).Text = "(" Then
-                Dim e = Match(it, i)
+                Dim e = ClosingParen(it, i)
                 If Not it.Skip(i).Take(e - i).Any(Function(x) x.Upper = "MAX") Then r.AddRange(it.GetRange(i, e - i + 1))
                 i = e + 1
             End If
@@ -588,13 +589,13 @@ Class Db
         While i < it.Count
             Dim u = it(i).Upper
             If u = "IDENTITY" Then
-                If i + 1 < it.Count AndAlso it(i + 1).Text = "(" Then i = Match(it, i + 1)
+                If i + 1 < it.Count AndAlso it(i + 1).Text = "(" Then i = ClosingParen(it, i + 1)
             ElseIf u = "NOT" AndAlso ident AndAlso i + 1 < it.Count AndAlso it(i + 1).Upper = "NULL" Then
                 i += 1
             ElseIf u = "COLLATE" AndAlso i + 1 < it.Count Then
                 r.Add(it(i)) : r.Add(WordToken(If(it(i + 1).Text.ToUpperInvariant().Contains("_CS"), "BINARY", "CI_AS"))) : i += 1
             ElseIf u = "DEFAULT" AndAlso i + 2 < it.Count AndAlso it(i + 1).Kind = "w"c AndAlso it(i + 2).Text = "(" Then
-                Dim e = Match(it, i + 2)
+                Dim e = ClosingParen(it, i + 2)
                 r.Add(it(i)) : r.Add(New Tok("o"c, "(")) : r.AddRange(it.GetRange(i + 1, e - i)) : r.Add(New Tok("o"c, ")")) : i = e
             Else
                 r.Add(it(i))
