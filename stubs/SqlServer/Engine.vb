@@ -307,7 +307,7 @@ Class Db
                     Exec(stmts(i), prms, w, cmdType, count)
                     w.Done(If(rpc, &HFF, &HFD), If(rpc OrElse i < stmts.Count - 1, 1, 0) Or If(count >= 0 AndAlso Not NoCount, &H10, 0), cmdType, Math.Max(count, 0))
                 Catch ex As Exception
-                    Dim e = Map(ex)
+                    Dim e = ToSqlErr(ex)
                     w.Err(e.Num, 16, e.Message)
                     w.Done(If(rpc, &HFE, &HFD), 2, 0, 0)
                     Return e.Message
@@ -325,13 +325,13 @@ Class Db
                 Proc(name, prms)
                 w.U8(&H79) : w.I32(0) : w.Done(&HFE, 0, 0, 0)
             Catch ex As Exception
-                Dim e = Map(ex)
+                Dim e = ToSqlErr(ex)
                 w.Err(e.Num, 16, e.Message) : w.Done(&HFE, 2, 0, 0)
             End Try
         End SyncLock
     End Sub
 
-    Private Shared Function Map(ex As Exception) As SqlErr
+    Private Shared Function ToSqlErr(ex As Exception) As SqlErr
         If TypeOf ex Is SqlErr Then Return CType(ex, SqlErr)
         Dim m = ex.Message, g = Function(rx As String) Regex.Match(m, rx).Groups(1).Value
         Dim se = TryCast(ex, SqliteException)
