@@ -239,10 +239,9 @@ End Module
 Class Db
     Implements IDisposable
     Public NoCount As Boolean
-    Private ReadOnly Connection As SqliteConnection, Login As String
+    Private ReadOnly Connection As SqliteConnection
 
     Sub New(name As String, login As String)
-        Me.Login = login
         SyncLock Gate
             Dim file = Path.Combine(DataDir, name & ".sqlite"), isNew = Not IO.File.Exists(file)
             Connection = New SqliteConnection(New SqliteConnectionStringBuilder With {.DataSource = file, .Pooling = False}.ToString())
