@@ -485,8 +485,8 @@ Partial Class AddinEventsHandler
         ' With an empty Bezeichnung, Yes leaves the release so the metadata can be entered first.
         ' No continues with the release.
         If myDocument(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString.Length = 0 Then
-            Dim Txt0 As String = String.Format(DB.trans.late(655, "Für eine möglich spätere Revisionierung sollte ein {0} eingegeben sein!") & Configuration.neueZeile & DB.trans.late(707, "Wollen Sie den {0} jetzt eingeben?") & Configuration.neueZeile & DB.trans.late(722, "Dann starten Sie die Metadateneingabe nachdem Sie auf Ja geklickt haben!"), DB.Config.UserFriendlyName(FastFinderCommons.DLM.FieldIDs.Bezeichnung))
-            If MsgBox(Txt0, MsgBoxStyle.YesNo, DB.trans.late(32, "Freigabe")) = MsgBoxResult.Yes Then
+            Dim frage As String = String.Format(DB.trans.late(655, "Für eine möglich spätere Revisionierung sollte ein {0} eingegeben sein!") & Configuration.neueZeile & DB.trans.late(707, "Wollen Sie den {0} jetzt eingeben?") & Configuration.neueZeile & DB.trans.late(722, "Dann starten Sie die Metadateneingabe nachdem Sie auf Ja geklickt haben!"), DB.Config.UserFriendlyName(FastFinderCommons.DLM.FieldIDs.Bezeichnung))
+            If MsgBox(frage, MsgBoxStyle.YesNo, DB.trans.late(32, "Freigabe")) = MsgBoxResult.Yes Then
                 Return
             End If
         End If
