@@ -3,7 +3,7 @@ Imports FastFinderCommons
 Partial Public Class ConfigForm
     Inherits System.Windows.Forms.Form
 
-    Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lvBenutzer.SelectedIndexChanged
+    Private Sub lvBenutzer_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lvBenutzer.SelectedIndexChanged
         ' Stops the handlers below from writing back the values being loaded. Setting cbGroup,
         ' CBStandardBeibehalten, the check boxes and the text boxes here raises their change
         ' events.
@@ -237,7 +237,7 @@ Partial Public Class ConfigForm
                     TempConfig.AsObject(Configuration.ConfigItem.UserGroup, Username) = newValue
                     ' Refreshes the panel so the option box and the permissions of the new group
                     ' show.
-                    Me.ListView1_SelectedIndexChanged(Me.lvBenutzer, Nothing)
+                    Me.lvBenutzer_SelectedIndexChanged(Me.lvBenutzer, Nothing)
                 End If
             End If
         End If
@@ -290,7 +290,7 @@ Partial Public Class ConfigForm
                     End If
                 End If
 
-                Me.ListView1_SelectedIndexChanged(Me.lvBenutzer, Nothing)
+                Me.lvBenutzer_SelectedIndexChanged(Me.lvBenutzer, Nothing)
 
             End If
         End If
