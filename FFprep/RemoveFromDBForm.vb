@@ -219,7 +219,7 @@ Public Class RemoveFromDBForm
         End If
     End Sub
 
-    Private Sub rbCleanDB_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SelectAllDBFiles(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If rbCleanDB.Checked Then
             Cursor = Cursors.WaitCursor
             Try
