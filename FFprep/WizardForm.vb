@@ -65,7 +65,7 @@ Public Class WizardForm
         End If
         Working = True
         CancelPressed = False
-        Dim Enabled As Boolean = ButtonNext.Enabled
+        Dim NextEnabled As Boolean = ButtonNext.Enabled
         ButtonBack.Enabled = False : ButtonNext.Enabled = False
         Try
             Refresh()
@@ -74,7 +74,7 @@ Public Class WizardForm
             Working = False
             If PagesControl.SelectedTab Is Page Then
                 ButtonBack.Enabled = Page IsNot FirstPage
-                ButtonNext.Enabled = Enabled
+                ButtonNext.Enabled = NextEnabled
             End If
         End Try
     End Sub
