@@ -16,7 +16,7 @@ Public Class StringListEditControl
     Private WithEvents btnAdd As New Button
     Private WithEvents btnChange As New Button
     Private WithEvents btnRemove As New Button
-    Private Folders As New FolderBrowserDialog
+    Private FolderBrowser As New FolderBrowserDialog
 
     Public Sub New()
         Size = New Size(568, 170)
@@ -44,7 +44,7 @@ Public Class StringListEditControl
         btnChange.Text = trans.late(917, "Ändern")
         btnRemove.Text = trans.late(416, "Entfernen")
         btnBrowse.Visible = DirDialog
-        Folders.Description = Title
+        FolderBrowser.Description = Title
     End Sub
 
     Public Property Items() As String()
@@ -58,8 +58,8 @@ Public Class StringListEditControl
     End Property
 
     Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBrowse.Click
-        If tbItem.Text.Length > 0 Then Folders.SelectedPath = tbItem.Text
-        If Folders.ShowDialog(Me) = DialogResult.OK Then tbItem.Text = Folders.SelectedPath
+        If tbItem.Text.Length > 0 Then FolderBrowser.SelectedPath = tbItem.Text
+        If FolderBrowser.ShowDialog(Me) = DialogResult.OK Then tbItem.Text = FolderBrowser.SelectedPath
     End Sub
 
     Private Sub lbItems_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lbItems.SelectedIndexChanged
