@@ -693,7 +693,7 @@ Module FFSyncMain
     ''' <returns>Returns True if found</returns>
     ''' <remarks></remarks>
     Private Function exitstsInDB(strFilename As String, ByRef IsUpToDate As Boolean) As Boolean
-        Dim LastModifiedDOKDate As Date
+        Dim LastScanDate As Date
         Dim LastModifiedDOKID As Guid
         Dim mySql As String = "SELECT " & DFN(DFNint.Scan_Date_Time) & ", " & DFN(DFNint.Devguid) & " FROM " & tsDoks.Name & " WHERE " & DFN(DFNint.Path_and_filename) & " = '" & strFilename.Replace("'", "''") & "'"
         Dim dr As SqlDataReader = theDLM.SQLExecute(mySql, 3, "DLM_SE", Nothing)
@@ -702,7 +702,7 @@ Module FFSyncMain
                 ' If several rows share the path, the values of the last row read win. IsUpToDate
                 ' is left untouched when there is no row.
                 While dr.Read
-                    LastModifiedDOKDate = CDate(dr.Item(DFN(DFNint.Scan_Date_Time)))
+                    LastScanDate = CDate(dr.Item(DFN(DFNint.Scan_Date_Time)))
                     LastModifiedDOKID = CType(dr.Item(DFN(DFNint.Devguid)), Guid)
                 End While
 
@@ -710,7 +710,7 @@ Module FFSyncMain
                 ' The file counts as up to date when the stored scan time is at or after its last
                 ' write time. Because the scan time is set to Now on insert, any save after the
                 ' last scan triggers a delete and re-add.
-                IsUpToDate = Date.Compare(LastModifiedDOKDate, LastWriteTime) >= 0
+                IsUpToDate = Date.Compare(LastScanDate, LastWriteTime) >= 0
                 Return True
             End If
             Return False
