@@ -225,22 +225,22 @@ Public Class Addin
             buttonClassification(15) = DB.trans.late(711, "Sonstiges")
 
 
-            Dim listBoxItems As New ArrayList
+            Dim commandStrings As New ArrayList
             Dim IDs As New ArrayList
-            Dim currentListBoxItem As String
+            Dim commandString As String
 
             ' if 2007 then create dropdown-menü
             If DB.SEVersion > 20 Then
                 ' Von 0 bis maxButtonIndex
                 For i = 0 To maxButtonIndex
                     ' Create the list of button commands.
-                    currentListBoxItem = DB.ProductName & _
+                    commandString = DB.ProductName & _
                         i.ToString & conDescription & _
                         buttonText(i) & conDescription & _
                         description(i) & conDescription & _
                         tooltip(i)
 
-                    listBoxItems.Add(currentListBoxItem)
+                    commandStrings.Add(commandString)
 
                     IDs.Add(i)
                     buttonClassification(i) = conDescription & buttonClassification(i)
@@ -249,13 +249,13 @@ Public Class Addin
                 For i = 0 To maxButtonIndex
                     If i = 0 Then
                         ' Create the list of button commands.
-                        currentListBoxItem = DB.ProductName & _
+                        commandString = DB.ProductName & _
                             i.ToString & conDescription & _
                             buttonText(i) & conDescription & _
                             description(i) & conDescription & _
                             tooltip(i)
 
-                        listBoxItems.Add(currentListBoxItem)
+                        commandStrings.Add(commandString)
 
                         IDs.Add(i)
                     Else
@@ -264,24 +264,24 @@ Public Class Addin
                         ' 15 must be set, or Equals throws.
                         If buttonClassification(i).Equals(buttonClassification(i - 1)) Then
                             ' Create the list of button commands.
-                            currentListBoxItem = DB.ProductName & _
+                            commandString = DB.ProductName & _
                                 i.ToString & conDescription & _
                                 buttonText(i) & conDescription & _
                                 description(i) & conDescription & _
                                 tooltip(i)
 
-                            listBoxItems.Add(currentListBoxItem)
+                            commandStrings.Add(commandString)
 
                             IDs.Add(i)
                         Else
                             ' Create the list of button commands.
-                            currentListBoxItem = DB.ProductName & _
+                            commandString = DB.ProductName & _
                                 i.ToString & conDescription & _
                                 conDirectory & _
                                 buttonText(i) & conDescription & _
                                 description(i) & conDescription & _
                                 tooltip(i)
-                            listBoxItems.Add(currentListBoxItem)
+                            commandStrings.Add(commandString)
 
                             IDs.Add(i)
                         End If
@@ -291,7 +291,7 @@ Public Class Addin
 
             ' Typed ToArray gives String and Integer arrays instead of Object arrays for
             ' SetAddInInfo.
-            Dim items As Array = listBoxItems.ToArray(GetType(String))
+            Dim items As Array = commandStrings.ToArray(GetType(String))
             Dim id As Array = IDs.ToArray(GetType(Integer))
 
             ' Get the Assembly and check for FFedgeIcons.dll
@@ -893,15 +893,15 @@ Public Class Addin
 
             AppendToTitle = ""
 
-            Dim filePath As Object ' Object - since passed in via refernec, late-binding is used - UserPath is retrieved as Object, and (because Option Strict is turned on and Object Late Binding is used) is explicity cast as String
-            filePath = Nothing
+            Dim userPathValue As Object ' Object - since passed in via refernec, late-binding is used - UserPath is retrieved as Object, and (because Option Strict is turned on and Object Late Binding is used) is explicity cast as String
+            userPathValue = Nothing
             ' The user path comes back by reference as an Object and stays empty when none is
             ' returned.
-            DB.seApp.GetGlobalParameter(SolidEdgeFramework.ApplicationGlobalConstants.seApplicationGlobalUserPath, filePath)
+            DB.seApp.GetGlobalParameter(SolidEdgeFramework.ApplicationGlobalConstants.seApplicationGlobalUserPath, userPathValue)
             Dim UserPath As String
             UserPath = ""
-            If Not filePath Is Nothing Then
-                UserPath = filePath.ToString
+            If Not userPathValue Is Nothing Then
+                UserPath = userPathValue.ToString
             End If
 
             ' We need to call a method that returns a path and filename of
