@@ -351,7 +351,7 @@ Partial Class AddinEventsHandler
             Dim revbez As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevisionsBez)
             Dim zeichnungsnummer As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer)
             Dim revdatum As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.Datum)
-            Dim released As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.DLMState)
+            Dim dlmState As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.DLMState)
             Dim creator As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.CreatorID)
             Dim revtext1 As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevText1)
             Dim revtext2 As FFDocument.SEPropType = daten(FastFinderCommons.DLM.FieldIDs.RevText2)
@@ -391,7 +391,7 @@ Partial Class AddinEventsHandler
             daten(FastFinderCommons.DLM.FieldIDs.RevisionsBez) = revbez
             daten(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer) = zeichnungsnummer
             daten(FastFinderCommons.DLM.FieldIDs.Datum) = revdatum
-            daten(FastFinderCommons.DLM.FieldIDs.DLMState) = released
+            daten(FastFinderCommons.DLM.FieldIDs.DLMState) = dlmState
             daten(FastFinderCommons.DLM.FieldIDs.CreatorID) = creator
             daten(FastFinderCommons.DLM.FieldIDs.RevText1) = revtext1
             daten(FastFinderCommons.DLM.FieldIDs.RevText2) = revtext2
@@ -509,9 +509,9 @@ Partial Class AddinEventsHandler
                     Case Else
                         myDocument.SEDocument.Status = DocumentStatus.igStatusAvailable
                         myDocument(FastFinderCommons.DLM.FieldIDs.PruefDatum) = New FFDocument.SEPropType(Now, DB.Config.DocColumn(FastFinderCommons.DLM.FieldIDs.PruefDatum))
-                        Dim CreatorName As String = DB.Config.AsString(Configuration.ConfigItem.CopySavedByUser)
-                        If CreatorName.Length = 0 Then CreatorName = DB.GlobalDLM.UserName
-                        myDocument(FastFinderCommons.DLM.FieldIDs.Pruefer) = New FFDocument.SEPropType(CreatorName, DB.Config.DocColumn(FastFinderCommons.DLM.FieldIDs.Pruefer))
+                        Dim PrueferName As String = DB.Config.AsString(Configuration.ConfigItem.CopySavedByUser)
+                        If PrueferName.Length = 0 Then PrueferName = DB.GlobalDLM.UserName
+                        myDocument(FastFinderCommons.DLM.FieldIDs.Pruefer) = New FFDocument.SEPropType(PrueferName, DB.Config.DocColumn(FastFinderCommons.DLM.FieldIDs.Pruefer))
                         myDocument.DLMStatus = myDialog.Status
                 End Select
                 Try
