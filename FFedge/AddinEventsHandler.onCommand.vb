@@ -535,7 +535,7 @@ Partial Class AddinEventsHandler
     Private Sub OnReplaceLink(ByVal theDocument As SolidEdgeFramework.SolidEdgeDocument)
         Dim myDocument As FFDocument = New FFDocument(theDocument)
         Dim replaceDialog As SelRevisionsForm = New SelRevisionsForm()
-        Dim listeList As List(Of DB.Link) = New List(Of DB.Link)
+        Dim linkList As List(Of DB.Link) = New List(Of DB.Link)
         replaceDialog.InitialDirectory = myDocument.getPath
         Dim docType As Integer = theDocument.Type
         Select Case docType
@@ -564,7 +564,7 @@ Partial Class AddinEventsHandler
                                 rlist = New List(Of DB.Revision)
                                 rlist.Add(New DB.Revision(tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, tmpDoc.RevBez, tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer).asString, tmpDoc(FastFinderCommons.DLM.FieldIDs.Benennung).asString))
                             End If
-                            listeList.Add(New DB.Link(tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rlist, occ))
+                            linkList.Add(New DB.Link(tmpDoc.getPathAndNameInternal, tmpDoc(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rlist, occ))
                         End If
                     Next
                 Finally
@@ -603,7 +603,7 @@ Partial Class AddinEventsHandler
                         If rList.Count = 0 Then
                             rList.Add(New DB.Revision(myModeldocument(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, myModeldocument.RevBez, myModeldocument.getPathAndNameInternal, myModeldocument(FastFinderCommons.DLM.FieldIDs.Zeichnungsnummer).asString, myModeldocument(FastFinderCommons.DLM.FieldIDs.Benennung).asString))
                         End If
-                        listeList.Add(New DB.Link(myModeldocument.getPathAndNameInternal, myModeldocument(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rList, mylink))
+                        linkList.Add(New DB.Link(myModeldocument.getPathAndNameInternal, myModeldocument(FastFinderCommons.DLM.FieldIDs.Bezeichnung).asString, rList, mylink))
                     End If
                 Next
 
@@ -614,7 +614,7 @@ Partial Class AddinEventsHandler
                 Throw New NotImplementedException(String.Format(DB.trans.late(771, "AutoUpdate von Dokumenten des Typs {0} nicht implementiert."), theDocument.Type))
 
         End Select
-        replaceDialog.Links = listeList
+        replaceDialog.Links = linkList
         If replaceDialog.ShowDialog = DialogResult.OK Then
 
             Select Case docType
@@ -653,15 +653,15 @@ Partial Class AddinEventsHandler
     ''' The configured path is started as it is. Start failures are ignored without a message.
     ''' </summary>
     Private Sub OnFFViewer()
-        Dim currentProcess As New Process
-        currentProcess.StartInfo.UseShellExecute = True
-        currentProcess.StartInfo.RedirectStandardOutput = False
-        currentProcess.StartInfo.FileName = DB.Config.AsString(Configuration.ConfigItem.FFViewerPath)
+        Dim viewerProcess As New Process
+        viewerProcess.StartInfo.UseShellExecute = True
+        viewerProcess.StartInfo.RedirectStandardOutput = False
+        viewerProcess.StartInfo.FileName = DB.Config.AsString(Configuration.ConfigItem.FFViewerPath)
         Try
-            currentProcess.Start()
+            viewerProcess.Start()
             ' The main window exists only once the viewer waits for input.
-            currentProcess.WaitForInputIdle(5000)
-            SetForegroundWindow(currentProcess.MainWindowHandle)
+            viewerProcess.WaitForInputIdle(5000)
+            SetForegroundWindow(viewerProcess.MainWindowHandle)
         Catch ex As Exception
         End Try
     End Sub
