@@ -1113,7 +1113,7 @@ Partial Friend Class FFDocument
             Return 0
         End If
     End Function
-    Private Function getGewichtSheetMetalDocument(ByVal SEPartDocument As SolidEdgePart.SheetMetalDocument) As Double
+    Private Function getGewichtSheetMetalDocument(ByVal SESheetMetalDocument As SolidEdgePart.SheetMetalDocument) As Double
         Dim d1, d2, d5 As Double
         Dim d3() As Double 'Zentripunkt
         Dim d4() As Double 'Inertiemoment relativ zum Masstab
@@ -1131,8 +1131,8 @@ Partial Friend Class FFDocument
         Dim d17() As Double
         Dim status As Integer ' G
         ' Es wird nur das erste Modell ausgewertet!!!
-        For i = 1 To SEPartDocument.Models.Count
-            Dim m As SolidEdgePart.Model = SEPartDocument.Models.Item(i)
+        For i = 1 To SESheetMetalDocument.Models.Count
+            Dim m As SolidEdgePart.Model = SESheetMetalDocument.Models.Item(i)
 
             Try
                 m.GetPhysicalProperties(status, d2, d5, d9, d6, masse, d3, d4, d10, d12, d11, _
@@ -1151,7 +1151,7 @@ Partial Friend Class FFDocument
             ' Vllt die User-Eigenschaft:
 
             Try
-                SEPartDocument.GetUserPhysicalProperties(d9, d6, masse, d3, d4, d10, d12, d11, _
+                SESheetMetalDocument.GetUserPhysicalProperties(d9, d6, masse, d3, d4, d10, d12, d11, _
                                                          d13)
                 Return masse
 
