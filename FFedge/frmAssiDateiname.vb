@@ -86,10 +86,10 @@ Friend Class frmAssiDateiname
             ' Only the leading digits shared by both range ends go into the LIKE pattern; the
             ' remaining digits become "_" wildcards below. Example: 3 digits, range 100 to 199
             ' formats to "100" and "199", common part "1", pattern digits "1__".
-            Dim NrFrom As String = CommonPrefix(Format(nFrom.Value, sFormat), Format(nTo.Value, sFormat))
+            Dim NrGemeinsam As String = CommonPrefix(Format(nFrom.Value, sFormat), Format(nTo.Value, sFormat))
             Dim searchstr As String
             If iPrefixStellen = -1 Then
-                searchstr = Prefix.Text & NrFrom
+                searchstr = Prefix.Text & NrGemeinsam
             Else
                 ' Pads with "_", the LIKE single-character wildcard, up to the fixed prefix width.
                 ' The padding is written back into the combo box text, which later forms part of
@@ -97,9 +97,9 @@ Friend Class frmAssiDateiname
                 While Prefix.Text.Length < iPrefixStellen
                     Prefix.Text &= "_"
                 End While
-                searchstr = Prefix.Text.Substring(0, iPrefixStellen) & NrFrom
+                searchstr = Prefix.Text.Substring(0, iPrefixStellen) & NrGemeinsam
             End If
-            For I As Integer = 1 To iLfdStellenGes - NrFrom.Length
+            For I As Integer = 1 To iLfdStellenGes - NrGemeinsam.Length
                 searchstr &= "_"
             Next
             If iPostfixStellen < 0 Then
