@@ -439,29 +439,29 @@ Friend Class frmAssiDateiname
     End Sub
 
     Private Sub ChangeLfdNr()
-        Dim HochValStr As String = "0"
+        Dim sBereichFormat As String = "0"
         rbLfdNr.Text = DB.trans.late(849, "über laufende Nummer Anzahl Stellen : ") & LfdNummerAnzahlStellen.Value.ToString
 
         cbRange.Items.Clear()
         cbRange.Items.Add(DB.trans.late(836, "Benutzerdefiniert"))
 
-        HochValStr = "0"
+        sBereichFormat = "0"
         ZehnHochAnz = 1
         ' Builds a zero format with "," every three digits from the right. "," is the group
         ' separator placeholder, so the current culture's separator is shown. Example: 8 digits
         ' give "00,000,000" and ZehnHochAnz 10,000,000.
         For i As Integer = 1 To CInt(LfdNummerAnzahlStellen.Value) - 1
-            HochValStr = "0" & HochValStr
+            sBereichFormat = "0" & sBereichFormat
             If (i + 1) Mod 3 = 0 Then
-                HochValStr = "," & HochValStr
+                sBereichFormat = "," & sBereichFormat
             End If
             ZehnHochAnz = ZehnHochAnz * 10
         Next
 
-        cbRange.Items.Add(Format(0, HochValStr) & DB.trans.late(837, " bis ") & Format(10 * ZehnHochAnz - 1, HochValStr))
+        cbRange.Items.Add(Format(0, sBereichFormat) & DB.trans.late(837, " bis ") & Format(10 * ZehnHochAnz - 1, sBereichFormat))
 
         For i As Integer = 0 To 9
-            cbRange.Items.Add(Format(i * ZehnHochAnz, HochValStr) & DB.trans.late(837, " bis ") & Format((i + 1) * ZehnHochAnz - 1, HochValStr))
+            cbRange.Items.Add(Format(i * ZehnHochAnz, sBereichFormat) & DB.trans.late(837, " bis ") & Format((i + 1) * ZehnHochAnz - 1, sBereichFormat))
         Next
         ' The list was just cleared, so this raises cbRange_SelectedIndexChanged, which resets
         ' nFrom and nTo to the full range for the new digit count.
