@@ -211,28 +211,28 @@ Class NewRevisionForm
         If ((OrigRevBez Is Nothing) OrElse (OrigRevBez.Length = 0)) Then
             If (Not OrigFilename Is Nothing) Then
                 Dim Ext As String = IO.Path.GetExtension(OrigFilename)
-                Dim newFName As String = IO.Path.GetFileNameWithoutExtension(OrigFilename)
-                Return newFName & SERevDelim & tbRevision.Text & Ext
+                Dim OrigName As String = IO.Path.GetFileNameWithoutExtension(OrigFilename)
+                Return OrigName & SERevDelim & tbRevision.Text & Ext
             End If
         End If
         If ((Not OrigRevBez Is Nothing) AndAlso (Not OrigFilename Is Nothing) AndAlso (OrigRevBez.Length > 0)) Then
             Dim Ext As String = IO.Path.GetExtension(OrigFilename)
-            Dim newFName As String = IO.Path.GetFileNameWithoutExtension(OrigFilename)
-            If newFName.EndsWith(OrigRevBez) Then
+            Dim OrigName As String = IO.Path.GetFileNameWithoutExtension(OrigFilename)
+            If OrigName.EndsWith(OrigRevBez) Then
                 ' The old code is replaced when the name is only the code, or when the character
                 ' before it is the delimiter or lies outside "0" to "z". Otherwise that character
                 ' counts as part of the name and the new code is appended. With delimiter "-", old
                 ' "B" and new "C": "Part-B" gives "Part-C", "B" gives "C", but "ShaftB" gives
                 ' "ShaftB-C".
-                Dim c As Char = If(newFName.Length > OrigRevBez.Length, newFName.Substring(newFName.Length - OrigRevBez.Length - 1, 1), SERevDelim)
+                Dim c As Char = If(OrigName.Length > OrigRevBez.Length, OrigName.Substring(OrigName.Length - OrigRevBez.Length - 1, 1), SERevDelim)
                 ' wann wird nicht angefügt sondern ersetzt ?
                 If c < "0" Or c > "z" Or c = SERevDelim Then
-                    Return newFName.Substring(0, newFName.Length - OrigRevBez.Length) & tbRevision.Text & Ext
+                    Return OrigName.Substring(0, OrigName.Length - OrigRevBez.Length) & tbRevision.Text & Ext
                 Else
-                    Return newFName & SERevDelim & tbRevision.Text & Ext
+                    Return OrigName & SERevDelim & tbRevision.Text & Ext
                 End If
             Else
-                Return newFName & SERevDelim & tbRevision.Text & Ext
+                Return OrigName & SERevDelim & tbRevision.Text & Ext
             End If
         Else
             Return Nothing
