@@ -140,7 +140,7 @@ Class NewRevisionForm
                     ' Revision endet auf Buchstaben
                     ' zunächst einen Buchstaben weiterzählen
                     ' das Ende wird dann gegebenenfalls gesetzt
-                    Dim RevBez2 As String = New String(OrigRevBez)
+                    Dim NextRevBez As String = New String(OrigRevBez)
                     ' Letters count up from the right with carry: "z" and "Z" wrap and move on to
                     ' the left, so "Az" gives "Ba". A space becomes "a" and an underscore becomes
                     ' "A", and either ends the carry. Any other character, or a carry past the
@@ -149,19 +149,19 @@ Class NewRevisionForm
                         Dim c As Char = OrigRevBez.Chars(i)
                         If (c >= "a"c AndAlso c <= "z"c) Or c = " "c Then
                             If c = "z"c Then
-                                RevBez2 = ReplaceCharAt(RevBez2, i, "a"c)
+                                NextRevBez = ReplaceCharAt(NextRevBez, i, "a"c)
                             ElseIf c = " "c Then
-                                Return ReplaceCharAt(RevBez2, i, "a"c)
+                                Return ReplaceCharAt(NextRevBez, i, "a"c)
                             Else
-                                Return ReplaceCharAt(RevBez2, i, Chr(Asc(c) + 1))
+                                Return ReplaceCharAt(NextRevBez, i, Chr(Asc(c) + 1))
                             End If
                         ElseIf (c >= "A"c AndAlso c <= "Z"c) Or c = "_"c Then
                             If c = "Z"c Then
-                                RevBez2 = ReplaceCharAt(RevBez2, i, "A"c)
+                                NextRevBez = ReplaceCharAt(NextRevBez, i, "A"c)
                             ElseIf c = "_"c Then
-                                Return ReplaceCharAt(RevBez2, i, "A"c)
+                                Return ReplaceCharAt(NextRevBez, i, "A"c)
                             Else
-                                Return ReplaceCharAt(RevBez2, i, Chr(Asc(c) + 1))
+                                Return ReplaceCharAt(NextRevBez, i, Chr(Asc(c) + 1))
                             End If
                         Else
                             Return Nothing
