@@ -157,8 +157,8 @@ Partial Friend Class MetadatenForm
     ''' The Tag holds a property name, not a column name. With no name the Tag stays Nothing, so
     ''' entering the box loads nothing until a name is put in the Tag.
     ''' </summary>
-    Public Shared Sub AssignDBComplete(ByVal CB As FastFinderCommons.AutoCompleteCombobox, Optional ByVal ColumnName As String = Nothing)
-        CB.Tag = ColumnName
+    Public Shared Sub AssignDBComplete(ByVal CB As FastFinderCommons.AutoCompleteCombobox, Optional ByVal PropertyName As String = Nothing)
+        CB.Tag = PropertyName
         AddHandler CB.Enter, AddressOf DBCompleteEnterBenutzDef
     End Sub
     Private Shared Sub DBCompleteEnterNormal(ByVal sender As Object, ByVal e As System.EventArgs)
