@@ -385,11 +385,11 @@ Partial Friend Class MetadatenForm
     ''' Column 0 shows the file name and subitem 1 holds the full path that OnClosed stores; Tag
     ''' holds the slot index.
     ''' </summary>
-    Private Function AddZusDoku(ByVal Name As String, ByVal Number As Integer) As Windows.Forms.ListViewItem
+    Private Function AddZusDoku(ByVal PathAndName As String, ByVal Number As Integer) As Windows.Forms.ListViewItem
 
-        Dim LVItem As Windows.Forms.ListViewItem = Me.lvZusDoku.Items.Add(Path.GetFileName(Name))
+        Dim LVItem As Windows.Forms.ListViewItem = Me.lvZusDoku.Items.Add(Path.GetFileName(PathAndName))
         With LVItem
-            .SubItems.Add(Name)
+            .SubItems.Add(PathAndName)
             .Tag = Number
         End With
         Return LVItem
