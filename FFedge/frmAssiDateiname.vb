@@ -147,9 +147,9 @@ Friend Class frmAssiDateiname
                 Postfix.BeginUpdate()
                 Try
                     While oReader.Read()
-                        Dim SText As String = ""
+                        Dim sDateiname As String = ""
                         Try
-                            SText = CStr(oReader(DLM.DFN(DLM.DFNint.FileName)))
+                            sDateiname = CStr(oReader(DLM.DFN(DLM.DFNint.FileName)))
 
                             Dim sPreLocal As String = ""
                             Dim sLfdLocal As String = ""
@@ -158,29 +158,29 @@ Friend Class frmAssiDateiname
                             ' iLfdStellenGes digits, then the fixed postfix or everything up to
                             ' the 4-character extension.
                             If iPrefixStellen >= 0 Then
-                                sPreLocal = SText.Substring(0, iPrefixStellen)
+                                sPreLocal = sDateiname.Substring(0, iPrefixStellen)
                                 If iPostfixStellen > 0 Then
-                                    sPostLocal = SText.Substring(iPrefixStellen + iLfdStellenGes, iPostfixStellen)
+                                    sPostLocal = sDateiname.Substring(iPrefixStellen + iLfdStellenGes, iPostfixStellen)
                                 Else
-                                    sPostLocal = SText.Substring(iPrefixStellen + iLfdStellenGes, SText.Length - iPrefixStellen - iLfdStellenGes - 4)
+                                    sPostLocal = sDateiname.Substring(iPrefixStellen + iLfdStellenGes, sDateiname.Length - iPrefixStellen - iLfdStellenGes - 4)
                                 End If
-                                sLfdLocal = SText.Substring(iPrefixStellen, iLfdStellenGes)
+                                sLfdLocal = sDateiname.Substring(iPrefixStellen, iLfdStellenGes)
                             Else
                                 ' With "%" the number is taken as the iLfdStellenGes characters
                                 ' right before the extension. Names too short to hold it leave
                                 ' sLfdLocal empty and are skipped by IsNumeric.
                                 If Prefix.Text = "%" Then
-                                    If SText.Length - 4 >= iLfdStellenGes Then
-                                        sPreLocal = SText.Substring(0, SText.Length - iLfdStellenGes - 4)
-                                        sLfdLocal = SText.Substring(SText.Length - iLfdStellenGes - 4, iLfdStellenGes)
+                                    If sDateiname.Length - 4 >= iLfdStellenGes Then
+                                        sPreLocal = sDateiname.Substring(0, sDateiname.Length - iLfdStellenGes - 4)
+                                        sLfdLocal = sDateiname.Substring(sDateiname.Length - iLfdStellenGes - 4, iLfdStellenGes)
                                     Else
                                         sLfdLocal = ""
                                     End If
                                 Else
                                     sPreLocal = Prefix.Text
-                                    sLfdLocal = SText.Substring(Prefix.Text.Length, iLfdStellenGes)
+                                    sLfdLocal = sDateiname.Substring(Prefix.Text.Length, iLfdStellenGes)
                                 End If
-                                sPostLocal = SText.Substring(sPreLocal.Length + sLfdLocal.Length, SText.Length - sPreLocal.Length - sLfdLocal.Length - 4)
+                                sPostLocal = sDateiname.Substring(sPreLocal.Length + sLfdLocal.Length, sDateiname.Length - sPreLocal.Length - sLfdLocal.Length - 4)
                             End If
 
                             If IsNumeric(sLfdLocal) Then
@@ -211,7 +211,7 @@ Friend Class frmAssiDateiname
                         Catch exp As Exception
                             ' A row that fails to parse, e.g. with Substring out of range, is
                             ' reported with its name, and the loop goes on with the next row.
-                            Utils.ExceptionBox(exp.Message & SText, exp)
+                            Utils.ExceptionBox(exp.Message & sDateiname, exp)
                         End Try
                     End While
                 Finally
