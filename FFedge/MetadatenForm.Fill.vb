@@ -120,11 +120,11 @@ Partial Friend Class MetadatenForm
         End If
 
 
-        ' Here mayKat can only be cleared, never granted. Document type 5 is excluded. If Type
-        ' cannot be read, the earlier result stands.
+        ' Here mayKat can only be cleared, never granted. Unknown documents (type 5) are excluded.
+        ' If Type cannot be read, the earlier result stands.
         Try
             Dim DokTyp As Integer = theDocument.Type
-            Document.mayKat = Document.mayKat AndAlso DokTyp <> 5
+            Document.mayKat = Document.mayKat AndAlso DokTyp <> SE.DocumentTypeConstants.igUnknownDocument
         Catch
         End Try
 
